@@ -1,0 +1,57 @@
+Partial Class Job
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents tabManualSQL As System.Windows.Forms.TabPage
+    Friend WithEvents tabManualLinking As System.Windows.Forms.TabPage
+    Friend WithEvents tabManualCompletion As System.Windows.Forms.TabPage
+    Friend WithEvents tabManualPreview As System.Windows.Forms.TabPage
+    Friend WithEvents cmdMDautoConnect As System.Windows.Forms.Button
+    Friend WithEvents txtMDautoPassword As System.Windows.Forms.TextBox
+    Friend WithEvents txtMDautoUID As System.Windows.Forms.TextBox
+    Friend WithEvents Label58 As System.Windows.Forms.Label
+    Friend WithEvents Label59 As System.Windows.Forms.Label
+    Friend WithEvents Label60 As System.Windows.Forms.Label
+    Friend WithEvents cmbMDDSNList As System.Windows.Forms.ComboBox
+    Friend WithEvents Label61 As System.Windows.Forms.Label
+    Friend WithEvents Label62 As System.Windows.Forms.Label
+    Friend WithEvents cmbMDautoTables As System.Windows.Forms.ComboBox
+    Friend WithEvents txtMDFilter4 As System.Windows.Forms.TextBox
+    Friend WithEvents cmbMDCondition4 As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbMDRecordSelect4 As System.Windows.Forms.ComboBox
+    Friend WithEvents txtMDFilter3 As System.Windows.Forms.TextBox
+    Friend WithEvents cmbMDLink3 As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbMDCondition3 As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbMDRecordSelect3 As System.Windows.Forms.ComboBox
+    Friend WithEvents txtMDFilter2 As System.Windows.Forms.TextBox
+    Friend WithEvents cmbMDLink2 As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbMDCondition2 As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbMDRecordSelect2 As System.Windows.Forms.ComboBox
+    Friend WithEvents Label30 As System.Windows.Forms.Label
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents txtMDFilter1 As System.Windows.Forms.TextBox
+    Friend WithEvents cmbMDLink1 As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbMDCondition1 As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbMDRecordSelect1 As System.Windows.Forms.ComboBox
+    Friend WithEvents cmdMDClearLinking As System.Windows.Forms.Button
+    Friend WithEvents Label56 As System.Windows.Forms.Label
+    Friend WithEvents Label46 As System.Windows.Forms.Label
+    Friend WithEvents cmbMDVarLink10 As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbMDVarLink9 As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbMDVarLink8 As System.Windows.Forms.ComboBox
+    Friend WithEvents Label34 As System.Windows.Forms.Label
+    Friend WithEvents Label37 As System.Windows.Forms.Label
+    Friend WithEvents Label38 As System.Windows.Forms.Label
+    Friend WithEvents cmbMDVarLink7 As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbMDVarLink6 As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbMDVarLink5 As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbMDVarLink4 As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbMDVarLink3 As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbMDVarLink2 As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbMDVarLink1 As System.Windows.Forms.ComboBox
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+End Class

@@ -1,0 +1,57 @@
+Partial Class UserInterface
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents grdEmailAccounts As System.Windows.Forms.DataGridView
+    Friend WithEvents Label30 As System.Windows.Forms.Label
+    Friend WithEvents Label33 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox9 As System.Windows.Forms.GroupBox
+    Friend WithEvents btnFTPCancel As System.Windows.Forms.Button
+    Friend WithEvents btnFTPDelete As System.Windows.Forms.Button
+    Friend WithEvents btnFTPEdit As System.Windows.Forms.Button
+    Friend WithEvents btnFTPAdd As System.Windows.Forms.Button
+    Friend WithEvents pnlFTPServers As System.Windows.Forms.GroupBox
+    Friend WithEvents pnlFTPSecurity As System.Windows.Forms.GroupBox
+    Friend WithEvents pnlFTPTransMode As System.Windows.Forms.GroupBox
+    Friend WithEvents optFTPActive As System.Windows.Forms.RadioButton
+    Friend WithEvents optFTPPassive As System.Windows.Forms.RadioButton
+    Friend WithEvents optFTPSecSSL As System.Windows.Forms.RadioButton
+    Friend WithEvents optFTPSecNone As System.Windows.Forms.RadioButton
+    Friend WithEvents optFTPSecAuthTLS As System.Windows.Forms.RadioButton
+    Friend WithEvents btnEmailSendTest As System.Windows.Forms.Button
+    Friend WithEvents grdFTPServers As System.Windows.Forms.DataGridView
+    Friend WithEvents Label36 As System.Windows.Forms.Label
+    Friend WithEvents Label35 As System.Windows.Forms.Label
+    Friend WithEvents Label34 As System.Windows.Forms.Label
+    Friend WithEvents Label29 As System.Windows.Forms.Label
+    Friend WithEvents Label28 As System.Windows.Forms.Label
+    Friend WithEvents Label27 As System.Windows.Forms.Label
+    Friend WithEvents chkFTPAnonymous As System.Windows.Forms.CheckBox
+    Friend WithEvents txtFTPDescription As System.Windows.Forms.TextBox
+    Friend WithEvents txtFTPPassword As System.Windows.Forms.TextBox
+    Friend WithEvents txtFTPUserName As System.Windows.Forms.TextBox
+    Friend WithEvents txtFTPPortNum As System.Windows.Forms.TextBox
+    Friend WithEvents txtFTPServerName As System.Windows.Forms.TextBox
+    Friend WithEvents txtFTPDefaultPath As System.Windows.Forms.TextBox
+    Friend WithEvents Label37 As System.Windows.Forms.Label
+    Friend WithEvents StartupFade As System.Windows.Forms.Timer
+    Friend WithEvents WebBrowser1 As System.Windows.Forms.WebBrowser
+    Friend WithEvents grdProcessGroup As System.Windows.Forms.DataGridView
+    Friend WithEvents txtCurrentActivity As System.Windows.Forms.TextBox
+    Friend WithEvents Label39 As System.Windows.Forms.Label
+    Friend WithEvents pnlReportStoage As System.Windows.Forms.Panel
+    Friend WithEvents Label40 As System.Windows.Forms.Label
+    Friend WithEvents pnlUserMaintenance As System.Windows.Forms.Panel
+    Friend WithEvents Label41 As System.Windows.Forms.Label
+    Friend WithEvents grdRptGroups As System.Windows.Forms.DataGridView
+    Friend WithEvents pnlStoredReports As System.Windows.Forms.Panel
+    Friend WithEvents grdRpt As System.Windows.Forms.DataGridView
+    Friend WithEvents Button12 As System.Windows.Forms.Button
+    Friend WithEvents mnuReport As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents PreviewToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PreviewToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmdNewProcessGroup As System.Windows.Forms.Button
+    Friend WithEvents mnuProcessGroup As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents mnuProcessAdd As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuProcessEdit As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuProcessDelete As System.Windows.Forms.ToolStripMenuItem
+End Class

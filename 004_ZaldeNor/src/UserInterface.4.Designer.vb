@@ -1,0 +1,57 @@
+Partial Class UserInterface
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuProcessRunNow As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuProcessRecalculate As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents wrkMainSearch As System.ComponentModel.BackgroundWorker
+    Friend WithEvents wrkActivity As System.ComponentModel.BackgroundWorker
+    Friend WithEvents chkAutoRefresh As System.Windows.Forms.CheckBox
+    Friend WithEvents cmdAutoRefresh As System.Windows.Forms.Button
+    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents ServiceController1 As System.ServiceProcess.ServiceController
+    Friend WithEvents cmdServiceStop As System.Windows.Forms.Button
+    Friend WithEvents cmdServiceRestart As System.Windows.Forms.Button
+    Friend WithEvents cmdServicePause As System.Windows.Forms.Button
+    Friend WithEvents cmdServiceStart As System.Windows.Forms.Button
+    Friend WithEvents grpServiceCurrStatus As System.Windows.Forms.GroupBox
+    Friend WithEvents lblServiceAdmin As System.Windows.Forms.Label
+    Friend WithEvents Label48 As System.Windows.Forms.Label
+    Friend WithEvents Label47 As System.Windows.Forms.Label
+    Friend WithEvents Label49 As System.Windows.Forms.Label
+    Friend WithEvents Label51 As System.Windows.Forms.Label
+    Friend WithEvents Label52 As System.Windows.Forms.Label
+    Friend WithEvents Label54 As System.Windows.Forms.Label
+    Friend WithEvents cmdFTPTest As System.Windows.Forms.Button
+    Friend WithEvents crvEvents As CrystalDecisions.Windows.Forms.CrystalReportViewer
+    Friend WithEvents cmdClearLog As System.Windows.Forms.Button
+    Friend WithEvents Button4 As System.Windows.Forms.Button
+    Friend WithEvents Button3 As System.Windows.Forms.Button
+    Friend WithEvents Label55 As System.Windows.Forms.Label
+    Friend WithEvents Label50 As System.Windows.Forms.Label
+    Friend WithEvents grdLateProcessGroup As System.Windows.Forms.DataGridView
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuProcessHold As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuProcessResume As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents grpServiceSettings As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox11 As System.Windows.Forms.GroupBox
+    Friend WithEvents optRunReschedule As System.Windows.Forms.RadioButton
+    Friend WithEvents optReschedule As System.Windows.Forms.RadioButton
+    Friend WithEvents optNothing As System.Windows.Forms.RadioButton
+    Friend WithEvents GroupBox10 As System.Windows.Forms.GroupBox
+    Friend WithEvents numQueueDepth As System.Windows.Forms.NumericUpDown
+    Friend WithEvents cmdSavePublicSettings As System.Windows.Forms.Button
+    Friend WithEvents lblHoldProGrp As System.Windows.Forms.Label
+    Friend WithEvents grdHoldProcessGroup As System.Windows.Forms.DataGridView
+    Friend WithEvents Button5 As System.Windows.Forms.Button
+    Friend WithEvents Button2 As System.Windows.Forms.Button
+    Friend WithEvents Label58 As System.Windows.Forms.Label
+    Friend WithEvents trvReportList As System.Windows.Forms.TreeView
+    Friend WithEvents chkClientLocked As System.Windows.Forms.CheckBox
+    Friend WithEvents grpClientType As System.Windows.Forms.GroupBox
+    Friend WithEvents optClientAdmin As System.Windows.Forms.RadioButton
+    Friend WithEvents optClientViewer As System.Windows.Forms.RadioButton
+    Friend WithEvents optClientNormal As System.Windows.Forms.RadioButton
+    Friend WithEvents trvClientList As System.Windows.Forms.TreeView
+    Friend WithEvents grpUserGeneral As System.Windows.Forms.GroupBox
+End Class
