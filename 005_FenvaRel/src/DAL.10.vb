@@ -6,7 +6,7 @@ Partial Public Class DAL
 #Region "Scheduling"
     Private Function CalculateScheduleWeekly(ByVal SchedObject As SDL.Schedule) As SDL.ScheduleInfo
         Dim MethodID As Short = 2364
-        If clsCurrentSoftwareSettings.DebugLevel >= DebugLevel.Debug Then LogEvent(0, "DAL", MethodID, "Entering proceedure", "")
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", MethodID, "Entering proceedure", "")
 
         Try
 
@@ -134,7 +134,7 @@ Partial Public Class DAL
             CurrentSChedInfoObject.NextRunDate = dNextScheduled
 
 
-            If clsCurrentSoftwareSettings.DebugLevel >= DebugLevel.Debug Then LogEvent(0, "DAL", MethodID, "Exiting proceedure", "")
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", MethodID, "Exiting proceedure", "")
             Return CurrentSChedInfoObject
         Catch ex As Exception
             ' Errors are logged and raised, and the caller receives Nothing rather than an
@@ -147,7 +147,7 @@ Partial Public Class DAL
 
     Private Function CalculateScheduleMonthly(ByVal SchedObject As SDL.Schedule) As SDL.ScheduleInfo
         Dim MethodID As Short = 2365
-        If clsCurrentSoftwareSettings.DebugLevel >= DebugLevel.Debug Then LogEvent(0, "DAL", MethodID, "Entering proceedure", "")
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", MethodID, "Entering proceedure", "")
         Try
 
 
@@ -333,7 +333,7 @@ Partial Public Class DAL
                 End If
             End If
             CurrentSChedInfoObject.NextRunDate = dNextScheduled
-            If clsCurrentSoftwareSettings.DebugLevel >= DebugLevel.Debug Then LogEvent(0, "DAL", MethodID, "Exiting proceedure", "")
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", MethodID, "Exiting proceedure", "")
             Return CurrentSChedInfoObject
 
 
@@ -347,7 +347,7 @@ Partial Public Class DAL
 
     Public Function ErrorReschedule(ByVal SchedIDNum As Short, ByVal ProGrpIDNum As Short, ByVal ErrorMode As ErrorMode) As Boolean
         Dim MethodID As Short = 2370
-        If clsCurrentSoftwareSettings.DebugLevel >= DebugLevel.Debug Then LogEvent(0, "DAL", MethodID, "Entering proceedure", "")
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", MethodID, "Entering proceedure", "")
         Try
             Dim dCurrentDateTime As DateTime
             If clsCurrentSoftwareSettings.TimeFrom = TimeAs.Database Then
@@ -404,7 +404,7 @@ Partial Public Class DAL
 
     Public Function UpdateScheduleStatus(ByVal SchedIDNum As Short, ByVal Status As GroupStatus) As Boolean
         Dim MethodID As Short = 2375
-        If clsCurrentSoftwareSettings.DebugLevel >= DebugLevel.Debug Then LogEvent(0, "DAL", MethodID, "Entering proceedure", "")
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", MethodID, "Entering proceedure", "")
 
         Try
 
@@ -429,7 +429,7 @@ Partial Public Class DAL
     Public Function GetNextJobNumber() As Short
         Dim MethodID As Short = 2400
 
-        If clsCurrentSoftwareSettings.DebugLevel >= DebugLevel.Debug Then LogEvent(0, "DAL", MethodID, "Entering proceedure", "")
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", MethodID, "Entering proceedure", "")
         Dim MyTrans As SqlClient.SqlTransaction
         Dim MyDR As SqlClient.SqlDataReader = Nothing
         Dim LastNextJobIDNum, NextJobIDNum As Short
@@ -463,7 +463,7 @@ Partial Public Class DAL
             ' table now holds 42 and 42 is returned.
             If NextJobIDNum = LastNextJobIDNum + 1 Then
                 MyTrans.Commit()
-                If clsCurrentSoftwareSettings.DebugLevel >= DebugLevel.Debug Then LogEvent(0, "DAL", MethodID, "Exiting proceedure", "")
+                If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", MethodID, "Exiting proceedure", "")
                 Return NextJobIDNum
             Else
                 MyTrans.Rollback()

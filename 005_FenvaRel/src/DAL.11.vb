@@ -12,7 +12,7 @@ Partial Public Class DAL
         Const ProcID As Short = 2402
         Dim clsSQLDR1 As SqlDataReader = Nothing
         ' Entry and exit logging happens only at the Excessive debug level.
-        If clsCurrentSoftwareSettings.DebugLevel >= SDL.DebugLevel.Excessive Then LogEvent(SDL.ErrType.System, "DAL", ProcID, "Entering proceedure", "")
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", ProcID, "Entering proceedure", "")
         Try
             clsSQLCommand1.CommandText = "Select * from Syrotor_ProGrp_Job where JobIDNum = " & JobInfo.IDNum.ToString
 
@@ -106,13 +106,13 @@ Partial Public Class DAL
             ' Clearing the parameters leaves the shared command without leftovers for the next
             ' query.
             clsSQLCommand1.Parameters.Clear()
-            If clsCurrentSoftwareSettings.DebugLevel >= SDL.DebugLevel.Excessive Then LogEvent(SDL.ErrType.System, "DAL", ProcID, "Exiting proceedure", "")
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", ProcID, "Exiting proceedure", "")
             Return True
         Catch ex As Exception
             ' The reader is closed on failure so the shared connection can still run later
             ' commands.
             If clsSQLDR1 IsNot Nothing AndAlso clsSQLDR1.IsClosed = False Then clsSQLDR1.Close()
-            LogEvent(SDL.ErrType.System, "DAL", ProcID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
+            LogEvent(0, "DAL", ProcID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
             RaiseEvent ErrorHasHappened("Error updating job. ID:" & ProcID.ToString, ex.Message, ex.StackTrace.ToString, False)
 
             Return False
@@ -129,7 +129,7 @@ Partial Public Class DAL
         Dim cls1SQL As SqlDataAdapter = Nothing
         Dim ds1 As DataSet = Nothing
 
-        If clsCurrentSoftwareSettings.DebugLevel >= SDL.DebugLevel.Excessive Then LogEvent(SDL.ErrType.System, "DAL", ProcID, "Entering proceedure", "")
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", ProcID, "Entering proceedure", "")
         Try
             ' Sequence numbers for this group are handled first, because the query below sorts on
             ' SeqNum.
@@ -142,12 +142,12 @@ Partial Public Class DAL
             ds1 = New DataSet
             cls1SQL.Fill(ds1, "Syrotor_ProGrp_Job")
 
-            If clsCurrentSoftwareSettings.DebugLevel >= SDL.DebugLevel.Excessive Then LogEvent(SDL.ErrType.System, "DAL", ProcID, "Exiting proceedure", "")
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", ProcID, "Exiting proceedure", "")
             Return ds1
         Catch ex As Exception
             cls1SQL.Dispose()
             ds1.Dispose()
-            LogEvent(SDL.ErrType.System, "DAL", ProcID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
+            LogEvent(0, "DAL", ProcID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
             RaiseEvent ErrorHasHappened("Error retrieving Jobs ID:" & ProcID.ToString, ex.Message, ex.StackTrace.ToString, False)
 
             Return Nothing
@@ -161,7 +161,7 @@ Partial Public Class DAL
 
 
         Const ProcID As Short = 2404
-        If clsCurrentSoftwareSettings.DebugLevel >= SDL.DebugLevel.Excessive Then LogEvent(SDL.ErrType.System, "DAL", ProcID, "Entering proceedure", "")
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", ProcID, "Entering proceedure", "")
         Dim clsSQLDR1 As SqlDataReader = Nothing
         Dim NullJobObject As SDL.JobDetail
         Dim ReturnID As New SDL.JobDetail
@@ -282,11 +282,11 @@ Partial Public Class DAL
             End If
 
             clsSQLDR1.Close()
-            If clsCurrentSoftwareSettings.DebugLevel >= SDL.DebugLevel.Excessive Then LogEvent(SDL.ErrType.System, "DAL", ProcID, "Exiting proceedure", "")
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", ProcID, "Exiting proceedure", "")
             Return ReturnID
         Catch ex As Exception
             If clsSQLDR1 IsNot Nothing AndAlso clsSQLDR1.IsClosed = False Then clsSQLDR1.Close()
-            LogEvent(SDL.ErrType.System, "DAL", ProcID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
+            LogEvent(0, "DAL", ProcID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
             RaiseEvent ErrorHasHappened("Error loading job detail object ID:" & ProcID.ToString, ex.Message, ex.StackTrace.ToString, False)
             Return NullJobObject
         Finally
@@ -301,7 +301,7 @@ Partial Public Class DAL
     Public Function DeleteJobDetail(ByVal IDNum As Short) As Boolean
 
         Const ProcID As Short = 2405
-        If clsCurrentSoftwareSettings.DebugLevel >= SDL.DebugLevel.Excessive Then LogEvent(SDL.ErrType.System, "DAL", ProcID, "Entering proceedure", "")
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", ProcID, "Entering proceedure", "")
         Try
             clsSQLCommand1.CommandText = "Delete from Syrotor_ProGrp_Job where JobIdNum = " & IDNum.ToString.Trim
             clsSQLCommand1.ExecuteNonQuery()
@@ -309,12 +309,12 @@ Partial Public Class DAL
 
         Catch ex As Exception
 
-            LogEvent(SDL.ErrType.System, "DAL", ProcID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
+            LogEvent(0, "DAL", ProcID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
             RaiseEvent ErrorHasHappened("Error deleting Job object ID:" & ProcID.ToString, ex.Message, ex.StackTrace.ToString, False)
 
             Return False
         Finally
-            If clsCurrentSoftwareSettings.DebugLevel >= SDL.DebugLevel.Excessive Then LogEvent(SDL.ErrType.System, "DAL", ProcID, "Exiting proceedure", "")
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", ProcID, "Exiting proceedure", "")
         End Try
     End Function
 
@@ -326,7 +326,7 @@ Partial Public Class DAL
     Public Function GetCollectionOfJobs(ByVal ProGrpIDNum As Short) As SDL.JobDetail()
         Const ProcID As Short = 2406
         Dim clsSQLDR As SqlDataReader = Nothing
-        If clsCurrentSoftwareSettings.DebugLevel >= SDL.DebugLevel.Excessive Then LogEvent(SDL.ErrType.System, "DAL", ProcID, "Entering proceedure", "")
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", ProcID, "Entering proceedure", "")
         Try
             Dim MyCollection() As SDL.JobDetail = Nothing
             Dim DataTransFerArray() As Short = Nothing
@@ -357,12 +357,12 @@ Partial Public Class DAL
 
                 Next
             End If
-            If clsCurrentSoftwareSettings.DebugLevel >= SDL.DebugLevel.Excessive Then LogEvent(SDL.ErrType.System, "DAL", ProcID, "Exiting proceedure", "")
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", ProcID, "Exiting proceedure", "")
             Return MyCollection
 
         Catch ex As Exception
             If clsSQLDR IsNot Nothing AndAlso clsSQLDR.IsClosed = False Then clsSQLDR.Close()
-            LogEvent(SDL.ErrType.System, "DAL", ProcID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
+            LogEvent(0, "DAL", ProcID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
             RaiseEvent ErrorHasHappened("Error retrieving collection of jobs ID:" & ProcID.ToString, ex.Message, ex.StackTrace.ToString, False)
 
             Return Nothing
@@ -374,7 +374,7 @@ Partial Public Class DAL
     ''' </summary>
     Public Function CopyJob(ByVal JobID As Integer) As Boolean
         Const ProcID As Short = 2408
-        If clsCurrentSoftwareSettings.DebugLevel >= SDL.DebugLevel.Excessive Then LogEvent(SDL.ErrType.System, "DAL", ProcID, "Entering proceedure", "")
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", ProcID, "Entering proceedure", "")
         Try
             ' Converting JobID to Short throws for values above 32767, which the Catch below
             ' reports.
@@ -407,12 +407,12 @@ Partial Public Class DAL
             Return True
         Catch ex As Exception
 
-            LogEvent(SDL.ErrType.System, "DAL", ProcID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
+            LogEvent(0, "DAL", ProcID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
             RaiseEvent ErrorHasHappened("Error copying job. ID:" & ProcID.ToString, ex.Message, ex.StackTrace.ToString, False)
 
             Return False
         Finally
-            If clsCurrentSoftwareSettings.DebugLevel >= SDL.DebugLevel.Excessive Then LogEvent(SDL.ErrType.System, "DAL", ProcID, "Exiting proceedure", "")
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", ProcID, "Exiting proceedure", "")
         End Try
     End Function
 

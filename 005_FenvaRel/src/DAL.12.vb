@@ -21,7 +21,7 @@ Partial Public Class DAL
         ' The Entering and Exiting entries are logged only at the Intermediate debug level or
         ' above.
         Dim ID As Short = 2410
-        If clsCurrentSoftwareSettings.DebugLevel >= SDL.DebugLevels.Intermediate_Level_Debugging Then LogEvent(0, "DAL", ID, "Entering proceedure", "")
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.High Then LogEvent(0, "DAL", ID, "Entering proceedure", "")
 
         Try
 
@@ -48,7 +48,7 @@ Partial Public Class DAL
     ''' </summary>
     Private Function AddJobSeqNumbers(ByVal ProGrpIDNum As Single) As Boolean
         Dim ID As Short = 2410
-        If clsCurrentSoftwareSettings.DebugLevel >= SDL.DebugLevels.Intermediate_Level_Debugging Then LogEvent(0, "DAL", ID, "Entering proceedure", "")
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.High Then LogEvent(0, "DAL", ID, "Entering proceedure", "")
 
         Dim myReader As SqlClient.SqlDataReader = Nothing
         Dim MaxSeqNum As Single
@@ -129,7 +129,7 @@ Partial Public Class DAL
         ' job at 31 goes to 20. The order matters, because without the parking step both jobs
         ' would share 30 and the last update could not tell them apart.
         Dim ID As Short = 2416
-        If clsCurrentSoftwareSettings.DebugLevel >= SDL.DebugLevels.Intermediate_Level_Debugging Then LogEvent(0, "DAL", ID, "Entering proceedure", "")
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.High Then LogEvent(0, "DAL", ID, "Entering proceedure", "")
 
         ' The three updates run as separate statements. If a later one fails, the job stays parked
         ' at SeqNum + 1 and the method returns False.
@@ -158,7 +158,7 @@ Partial Public Class DAL
             RaiseEvent ErrorHasHappened("Error moving job SeqNum:" & ID.ToString, ex.Message, ex.StackTrace.ToString, False)
             Return False
         Finally
-            If clsCurrentSoftwareSettings.DebugLevel >= SDL.DebugLevels.Intermediate_Level_Debugging Then LogEvent(0, "DAL", ID, "Exiting proceedure", "")
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.High Then LogEvent(0, "DAL", ID, "Exiting proceedure", "")
         End Try
     End Function
     ''' <summary>
@@ -172,7 +172,7 @@ Partial Public Class DAL
         ' SeqNum + 1 parking slot. For example, with SeqNum 30: 30 goes to 31, 40 goes to 30, then
         ' 31 goes to 40.
         Dim ID As Short = 2417
-        If clsCurrentSoftwareSettings.DebugLevel >= SDL.DebugLevels.Intermediate_Level_Debugging Then LogEvent(0, "DAL", ID, "Entering proceedure", "")
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.High Then LogEvent(0, "DAL", ID, "Entering proceedure", "")
 
         Try
             'First Move Up the seqNum
@@ -196,7 +196,7 @@ Partial Public Class DAL
             RaiseEvent ErrorHasHappened("Error moving job SeqNum:" & ID.ToString, ex.Message, ex.StackTrace.ToString, False)
             Return False
         Finally
-            If clsCurrentSoftwareSettings.DebugLevel >= SDL.DebugLevels.Intermediate_Level_Debugging Then LogEvent(0, "DAL", ID, "Exiting proceedure", "")
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.High Then LogEvent(0, "DAL", ID, "Exiting proceedure", "")
         End Try
     End Function
 
@@ -213,7 +213,7 @@ Partial Public Class DAL
     ''' <remarks></remarks>
     Public Function PutMassDistribution(ByVal MassObject As SDL.MassDistributionOptions) As Boolean
         Dim ID As Short = 2420
-        If clsCurrentSoftwareSettings.DebugLevel >= SDL.DebugLevels.Intermediate_Level_Debugging Then LogEvent(0, "DAL", ID, "Entering proceedure", "")
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.High Then LogEvent(0, "DAL", ID, "Entering proceedure", "")
 
         Try
             'First delete old values
@@ -305,7 +305,7 @@ Partial Public Class DAL
             ' Parameters are cleared only after a successful insert. On failure they stay on the
             ' shared command until the next Clear.
             clsSQLCommand1.Parameters.Clear()
-            If clsCurrentSoftwareSettings.DebugLevel >= SDL.DebugLevels.Intermediate_Level_Debugging Then LogEvent(0, "DAL", ID, "Exiting proceedure", "")
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.High Then LogEvent(0, "DAL", ID, "Exiting proceedure", "")
             Return True
 
         Catch ex As Exception
@@ -323,7 +323,7 @@ Partial Public Class DAL
     ''' </summary>
     Public Function GetMassDistribution(ByVal IDNum As Short) As SDL.MassDistributionOptions
         Dim ID As Short = 2430
-        If clsCurrentSoftwareSettings.DebugLevel >= SDL.DebugLevels.Intermediate_Level_Debugging Then LogEvent(0, "DAL", ID, "Entering proceedure", "")
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.High Then LogEvent(0, "DAL", ID, "Entering proceedure", "")
 
         Dim myReader As SqlClient.SqlDataReader = Nothing
         Try
@@ -397,7 +397,7 @@ Partial Public Class DAL
                 MassObject.CompletionValue3 = CStr(myReader("CompletionValue3"))
 
                 myReader.Close()
-                If clsCurrentSoftwareSettings.DebugLevel >= SDL.DebugLevels.Intermediate_Level_Debugging Then LogEvent(0, "DAL", ID, "Exiting proceedure", "")
+                If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.High Then LogEvent(0, "DAL", ID, "Exiting proceedure", "")
                 Return MassObject
             Else
                 myReader.Close()

@@ -140,9 +140,9 @@ Partial Public Class DAL
                 ' Only the descriptions "Disabled" and "Enabled" set AllFiles. Any other text
                 ' leaves the field at its default.
                 If dtrJobInfo.Item("All Files") = "Disabled" Then
-                    JobViewObjects(UBound(JobViewObjects)).AllFiles = SDL.ScheduleEnabled.Disabled
+                    JobViewObjects(UBound(JobViewObjects)).AllFiles = SDL.EnabledDisabled.Disabled
                 ElseIf dtrJobInfo.Item("All Files") = "Enabled" Then
-                    JobViewObjects(UBound(JobViewObjects)).AllFiles = SDL.ScheduleEnabled.Enabled
+                    JobViewObjects(UBound(JobViewObjects)).AllFiles = SDL.EnabledDisabled.Enabled
                 End If
                 JobViewObjects(UBound(JobViewObjects)).IDNum = CShort(dtrJobInfo.Item("AddIDNum"))
             Loop

@@ -23,7 +23,7 @@ Partial Public Class DAL
         Dim ProcID As Int16 = 2458
         Dim ItemGrpSQLReader As SqlDataReader = Nothing
 
-        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(SyrotorLog, "DAL", ProcID, "Entering proceedure", "")
+        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", ProcID, "Entering proceedure", "")
 
         Try
             Dim SenderObjects() As SDL.DBParameterObject = Nothing
@@ -66,7 +66,7 @@ Partial Public Class DAL
 
             ItemGrpSQLReader.Close()
 
-            If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(SyrotorLog, "DAL", ProcID, "Exiting proceedure", "")
+            If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", ProcID, "Exiting proceedure", "")
 
             Return SenderObjects
 
@@ -75,7 +75,7 @@ Partial Public Class DAL
             ' The reader may already be closed or may never have opened, depending on where the
             ' failure happened.
             If ItemGrpSQLReader IsNot Nothing AndAlso ItemGrpSQLReader.IsClosed = False Then ItemGrpSQLReader.Close()
-            LogEvent(SyrotorLog, "DAL", ProcID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
+            LogEvent(0, "DAL", ProcID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
             RaiseEvent ErrorHasHappened("Error retrieving collection of parameters ID:" & ProcID.ToString, ex.Message, ex.StackTrace.ToString, False)
             Return Nothing
 
@@ -90,7 +90,7 @@ Partial Public Class DAL
 
         Dim ItemGrpSQLReader As SqlDataReader = Nothing
 
-        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(SyrotorLog, "DAL", ProcID, "Entering proceedure", "")
+        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", ProcID, "Entering proceedure", "")
 
         Try
 
@@ -114,7 +114,7 @@ Partial Public Class DAL
 
         Catch ex As Exception
 
-            LogEvent(SyrotorLog, "DAL", ProcID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
+            LogEvent(0, "DAL", ProcID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
             RaiseEvent ErrorHasHappened("Error storing parameter ID:" & ProcID.ToString, ex.Message, ex.StackTrace.ToString, False)
             Return False
 
@@ -136,7 +136,7 @@ Partial Public Class DAL
         Dim OrigItemIDnum As Int16
         Dim ProcID As Int16 = 2462
 
-        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(SyrotorLog, "DAL", ProcID, "Entering proceedure", "")
+        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", ProcID, "Entering proceedure", "")
 
         Try
             Dim AllItems() As SDL.ItemDetail = Me.GetCollectionOfItems(CShort(JobID))
@@ -191,12 +191,12 @@ Partial Public Class DAL
 
         Catch ex As Exception
 
-            LogEvent(SyrotorLog, "DAL", ProcID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
+            LogEvent(0, "DAL", ProcID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
             RaiseEvent ErrorHasHappened("Error copying item. ID:" & ProcID.ToString, ex.Message, ex.StackTrace.ToString, False)
             Return False
 
         Finally
-            If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(SyrotorLog, "DAL", ProcID, "Exiting proceedure", "")
+            If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", ProcID, "Exiting proceedure", "")
         End Try
 
     End Function
@@ -205,7 +205,7 @@ Partial Public Class DAL
     Public Function CopyItem(ByVal ItemIDNum As Int32) As Boolean
         Dim ProcID As Int16 = 2463
 
-        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(SyrotorLog, "DAL", ProcID, "Entering proceedure", "")
+        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", ProcID, "Entering proceedure", "")
 
         Try
             'Get the details of the existing item
@@ -246,12 +246,12 @@ Partial Public Class DAL
 
         Catch ex As Exception
 
-            LogEvent(SyrotorLog, "DAL", ProcID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
+            LogEvent(0, "DAL", ProcID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
             RaiseEvent ErrorHasHappened("Error copying item. ID:" & ProcID.ToString, ex.Message, ex.StackTrace.ToString, False)
             Return False
 
         Finally
-            If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(SyrotorLog, "DAL", ProcID, "Exiting proceedure", "")
+            If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", ProcID, "Exiting proceedure", "")
         End Try
 
     End Function
@@ -260,7 +260,7 @@ Partial Public Class DAL
     Public Function MoveItemDetail(ByVal ItemIDNum As Int16, ByVal NewJobIDNum As Int16) As Boolean
         Dim ProcID As Int16 = 2465
 
-        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(SyrotorLog, "DAL", ProcID, "Entering proceedure", "")
+        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", ProcID, "Entering proceedure", "")
 
         Try
             ' Only the item row changes. Parameters and exports are keyed by ItemIDNum, so they
@@ -272,7 +272,7 @@ Partial Public Class DAL
 
         Catch ex As Exception
 
-            LogEvent(SyrotorLog, "DAL", ProcID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
+            LogEvent(0, "DAL", ProcID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
             RaiseEvent ErrorHasHappened("Error moving item  ID:" & ProcID.ToString, ex.Message, ex.StackTrace.ToString, False)
             Return False
 
@@ -287,7 +287,7 @@ Partial Public Class DAL
     Public Function GetNextExportNumber() As Int16
         Dim ProcID As Int16 = 2470
 
-        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(SyrotorLog, "DAL", ProcID, "Entering proceedure", "")
+        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", ProcID, "Entering proceedure", "")
         Dim ClientSQLReader As SqlDataReader = Nothing
 
         ' Serializable isolation holds the locks from the first read until commit or rollback, so
@@ -331,14 +331,14 @@ Partial Public Class DAL
 
                 clsSQLTran.Commit()
 
-                If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(SyrotorLog, "DAL", ProcID, "Exiting proceedure", "")
+                If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", ProcID, "Exiting proceedure", "")
                 TempInt16 = CurrentExportNumber
             Else
 
                 clsSQLTran.Rollback()
 
                 If ClientSQLReader.IsClosed = False Then ClientSQLReader.Close()
-                LogEvent(SyrotorLog, "DAL", 2460, "Error in proceedure: Miss match number", "")
+                LogEvent(0, "DAL", 2460, "Error in proceedure: Miss match number", "")
                 RaiseEvent ErrorHasHappened("Error retrieving next export ID number ID:" & ProcID.ToString & ".1", "", "miss match number", False)
                 ' Nothing on an Int16 is 0, so a caller gets 0 when no number could be issued.
                 TempInt16 = Nothing
@@ -347,7 +347,7 @@ Partial Public Class DAL
 
             clsSQLTran.Rollback()
 
-            LogEvent(SyrotorLog, "DAL", 2460, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
+            LogEvent(0, "DAL", 2460, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
             RaiseEvent ErrorHasHappened("Error retrieving next export ID number ID:" & ProcID.ToString & ".2", ex.Message, ex.StackTrace.ToString, False)
             TempInt16 = Nothing
         End Try
@@ -361,7 +361,7 @@ Partial Public Class DAL
         Dim ProcID As Int16 = 2471
 
         Dim ClientSQLReader As SqlDataReader = Nothing
-        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(SyrotorLog, "DAL", ProcID, "Entering proceedure", "")
+        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", ProcID, "Entering proceedure", "")
         Try
             clsSQLCommand1.CommandText = "Select * from Syrotor_ProGrp_Item_Export where ExportIDNum = " & ExportObject.IDNum.ToString
 
@@ -506,14 +506,14 @@ Partial Public Class DAL
             clsSQLCommand1.CommandText &= " Where ExportIDNum =" & ExportObject.IDNum.ToString
             clsSQLCommand1.ExecuteNonQuery()
 
-            If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(SyrotorLog, "DAL", ProcID, "Exiting proceedure", "")
+            If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", ProcID, "Exiting proceedure", "")
 
             Return True
 
         Catch ex As Exception
 
             If ClientSQLReader IsNot Nothing AndAlso ClientSQLReader.IsClosed = False Then ClientSQLReader.Close()
-            LogEvent(SyrotorLog, "DAL", ProcID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
+            LogEvent(0, "DAL", ProcID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
             RaiseEvent ErrorHasHappened("Error updating export. ID:" & ProcID.ToString, ex.Message, ex.StackTrace.ToString, False)
             Return False
 

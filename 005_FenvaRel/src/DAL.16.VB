@@ -19,7 +19,7 @@ Partial Public Class DAL
         Dim TempReader As SqlDataReader = Nothing
 
         If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
-            LogEvent(ErrEventNumber.EventNum0, "DAL", CurProcedure, "Entering proceedure", "")
+            LogEvent(0, "DAL", CurProcedure, "Entering proceedure", "")
         End If
 
         Try
@@ -134,7 +134,7 @@ Partial Public Class DAL
             TempReader.Close()
 
             If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
-                LogEvent(ErrEventNumber.EventNum0, "DAL", CurProcedure, "Exiting proceedure", "")
+                LogEvent(0, "DAL", CurProcedure, "Exiting proceedure", "")
             End If
             Return MyTempExport
 
@@ -142,7 +142,7 @@ Partial Public Class DAL
             If TempReader.IsClosed = False Then
                 TempReader.Close()
             End If
-            LogEvent(ErrEventNumber.EventNum0, "DAL", CurProcedure, "Error in proceedure: " + ex.Message _
+            LogEvent(0, "DAL", CurProcedure, "Error in proceedure: " + ex.Message _
                                      , ex.StackTrace.ToString)
             RaiseEvent ErrorHasHappened("Error loading export object ID:" + CurProcedure.ToString, ex.Message, ex.StackTrace.ToString, False)
             Return Nothing
@@ -160,7 +160,7 @@ Partial Public Class DAL
 
         'Function to return a dataset of all export names. Used when populating list of exports on items with exports.
         If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
-            LogEvent(ErrEventNumber.EventNum0, "DAL", CurProcedure, "Entering proceedure", "")
+            LogEvent(0, "DAL", CurProcedure, "Entering proceedure", "")
         End If
 
         Try
@@ -173,7 +173,7 @@ Partial Public Class DAL
             'Return my dataset
 
             If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
-                LogEvent(ErrEventNumber.EventNum0, "DAL", CurProcedure, "Exiting proceedure", "")
+                LogEvent(0, "DAL", CurProcedure, "Exiting proceedure", "")
             End If
 
             Return ds
@@ -181,7 +181,7 @@ Partial Public Class DAL
         Catch ex As Exception
             Da.Dispose()
             ds.Dispose()
-            LogEvent(ErrEventNumber.EventNum0, "DAL", CurProcedure, "Error in proceedure: " + ex.Message _
+            LogEvent(0, "DAL", CurProcedure, "Error in proceedure: " + ex.Message _
                                     , ex.StackTrace.ToString)
             RaiseEvent ErrorHasHappened("Error retrieving exports ID:" + CurProcedure.ToString, ex.Message, ex.StackTrace.ToString, False)
             Return Nothing
@@ -198,7 +198,7 @@ Partial Public Class DAL
         'Function to remove an item from the Syrotor_ProGrp_Item_Export table. Only this procedure
         'should know the structure of that there is a Syrotor_ProGrp_Item_Export table.
         If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
-            LogEvent(ErrEventNumber.EventNum0, "DAL", CurProcedure, "Entering proceedure", "")
+            LogEvent(0, "DAL", CurProcedure, "Entering proceedure", "")
         End If
 
         Try
@@ -208,13 +208,13 @@ Partial Public Class DAL
             clsSQLCommand1.ExecuteNonQuery()
 
             If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
-                LogEvent(ErrEventNumber.EventNum0, "DAL", CurProcedure, "Exiting proceedure", "")
+                LogEvent(0, "DAL", CurProcedure, "Exiting proceedure", "")
             End If
 
             Return True
 
         Catch ex As Exception
-            LogEvent(ErrEventNumber.EventNum0, "DAL", CurProcedure, "Error in proceedure: " + ex.Message, ex.StackTrace.ToString)
+            LogEvent(0, "DAL", CurProcedure, "Error in proceedure: " + ex.Message, ex.StackTrace.ToString)
             RaiseEvent ErrorHasHappened("Error deleting export object ID:" + CurProcedure.ToString, ex.Message, ex.StackTrace.ToString, False)
             Return False
         End Try
@@ -233,7 +233,7 @@ Partial Public Class DAL
 
         'Function to return a collection of export objects. Is used when loading
         If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
-            LogEvent(ErrEventNumber.EventNum0, "DAL", CurProcedure, "Entering proceedure", "")
+            LogEvent(0, "DAL", CurProcedure, "Entering proceedure", "")
         End If
 
         Try
@@ -258,13 +258,13 @@ Partial Public Class DAL
                 Next
             Else
                 If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
-                    LogEvent(ErrEventNumber.EventNum0, "DAL", CurProcedure, "Exiting proceedure", "")
+                    LogEvent(0, "DAL", CurProcedure, "Exiting proceedure", "")
                 End If
                 Return Nothing
             End If
 
             If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
-                LogEvent(ErrEventNumber.EventNum0, "DAL", CurProcedure, "Exiting proceedure", "")
+                LogEvent(0, "DAL", CurProcedure, "Exiting proceedure", "")
             End If
 
             Return TempArray
@@ -273,7 +273,7 @@ Partial Public Class DAL
             If TempReader.IsClosed = False Then
                 TempReader.Close()
             End If
-            LogEvent(ErrEventNumber.EventNum0, "DAL", CurProcedure, "Error in proceedure: " + ex.Message, ex.StackTrace.ToString)
+            LogEvent(0, "DAL", CurProcedure, "Error in proceedure: " + ex.Message, ex.StackTrace.ToString)
             RaiseEvent ErrorHasHappened("Error retrieving collection of export object ID:" + CurProcedure.ToString, ex.Message, ex.StackTrace.ToString, False)
             Return Nothing
 
@@ -293,7 +293,7 @@ Partial Public Class DAL
 
         'Function to put into Syrotor_Config what we are doing with the batch. Just marks up the DB with what we are doing
         If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
-            LogEvent(ErrEventNumber.EventNum0, "DAL", CurProcedure, "Entering proceedure", "")
+            LogEvent(0, "DAL", CurProcedure, "Entering proceedure", "")
         End If
         'Check for proper length of msg
         If MSG.Length > 100 Then
@@ -305,11 +305,11 @@ Partial Public Class DAL
             clsSQLCommand1.ExecuteNonQuery()
 
             If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
-                LogEvent(ErrEventNumber.EventNum0, "DAL", CurProcedure, "Exiting proceedure", "")
+                LogEvent(0, "DAL", CurProcedure, "Exiting proceedure", "")
             End If
 
         Catch ex As Exception
-            LogEvent(ErrEventNumber.EventNum0, "DAL", CurProcedure, "Error in proceedure: " + ex.Message, ex.StackTrace.ToString)
+            LogEvent(0, "DAL", CurProcedure, "Error in proceedure: " + ex.Message, ex.StackTrace.ToString)
             RaiseEvent ErrorHasHappened("Error updating current activity ID:" + CurProcedure.ToString, ex.Message, ex.StackTrace.ToString, False)
         End Try
     End Sub
@@ -338,7 +338,7 @@ Partial Public Class DAL
                     TempReader.Close()
                 End If
             End If
-            LogEvent(ErrEventNumber.EventNum0, "DAL", CurProcedure, "Error in proceedure: " + ex.Message, ex.StackTrace.ToString)
+            LogEvent(0, "DAL", CurProcedure, "Error in proceedure: " + ex.Message, ex.StackTrace.ToString)
             RaiseEvent ErrorHasHappened("Error getting current activity ID:" + CurProcedure.ToString, ex.Message, ex.StackTrace.ToString, False)
             Return Nothing
         End Try
@@ -352,7 +352,7 @@ Partial Public Class DAL
         Dim TempReader As SqlDataReader = Nothing
 
         If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
-            LogEvent(ErrEventNumber.EventNum0, "DAL", CurProcedure, "Entering proceedure", "")
+            LogEvent(0, "DAL", CurProcedure, "Entering proceedure", "")
         End If
         Try
             'Check if adding or updating, if adding get a new seq no.
@@ -403,7 +403,7 @@ Partial Public Class DAL
                     TempReader.Close()
                 End If
             End If
-            LogEvent(ErrEventNumber.EventNum0, "DAL", CurProcedure, "Error in proceedure: " + ex.Message, ex.StackTrace.ToString)
+            LogEvent(0, "DAL", CurProcedure, "Error in proceedure: " + ex.Message, ex.StackTrace.ToString)
             RaiseEvent ErrorHasHappened("Error saving custom period. ID:" + CurProcedure.ToString, ex.Message, ex.StackTrace.ToString, False)
             Return False
         End Try
@@ -417,7 +417,7 @@ Partial Public Class DAL
 
         'Function to return a dataset of all custom periods. 
         If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
-            LogEvent(ErrEventNumber.EventNum0, "DAL", CurProcedure, "Entering proceedure", "")
+            LogEvent(0, "DAL", CurProcedure, "Entering proceedure", "")
         End If
 
         Try
@@ -437,7 +437,7 @@ Partial Public Class DAL
             'Return my dataset
 
             If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
-                LogEvent(ErrEventNumber.EventNum0, "DAL", CurProcedure, "Exiting proceedure", "")
+                LogEvent(0, "DAL", CurProcedure, "Exiting proceedure", "")
             End If
 
             Return ds
@@ -445,7 +445,7 @@ Partial Public Class DAL
         Catch ex As Exception
             Da.Dispose()
             ds.Dispose()
-            LogEvent(ErrEventNumber.EventNum0, "DAL", CurProcedure, "Error in proceedure: " + ex.Message _
+            LogEvent(0, "DAL", CurProcedure, "Error in proceedure: " + ex.Message _
                                     , ex.StackTrace.ToString)
             RaiseEvent ErrorHasHappened("Error retrieving exports ID:" + CurProcedure.ToString, ex.Message, ex.StackTrace.ToString, False)
             Return Nothing
@@ -458,7 +458,7 @@ Partial Public Class DAL
         Dim TempReader As SqlDataReader = Nothing
 
         If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
-            LogEvent(ErrEventNumber.EventNum0, "DAL", CurProcedure, "Entering proceedure", "")
+            LogEvent(0, "DAL", CurProcedure, "Entering proceedure", "")
         End If
 
         Try
@@ -488,13 +488,13 @@ Partial Public Class DAL
             If TempReader.IsClosed = False Then
                 TempReader.Close()
             End If
-            LogEvent(ErrEventNumber.EventNum0, "DAL", CurProcedure, "Error in proceedure: " + ex.Message _
+            LogEvent(0, "DAL", CurProcedure, "Error in proceedure: " + ex.Message _
                                      , ex.StackTrace.ToString)
             RaiseEvent ErrorHasHappened("Error loading custom period SeqNum:" + CurProcedure.ToString, ex.Message, ex.StackTrace.ToString, False)
 
         Finally
             If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
-                LogEvent(ErrEventNumber.EventNum0, "DAL", CurProcedure, "Exiting proceedure", "")
+                LogEvent(0, "DAL", CurProcedure, "Exiting proceedure", "")
             End If
 
         End Try
@@ -504,7 +504,7 @@ Partial Public Class DAL
     Public Function MoveCustomPeriodUp(ByVal SeqNum As Integer) As Boolean
         Dim CurProcedure As Short = 2640
         If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
-            LogEvent(ErrEventNumber.EventNum0, "DAL", CurProcedure, "Entering proceedure", "")
+            LogEvent(0, "DAL", CurProcedure, "Entering proceedure", "")
         End If
 
         Try
@@ -522,7 +522,7 @@ Partial Public Class DAL
             Return True
 
         Catch ex As Exception
-            LogEvent(ErrEventNumber.EventNum0, "DAL", CurProcedure, "Error in proceedure: " + ex.Message _
+            LogEvent(0, "DAL", CurProcedure, "Error in proceedure: " + ex.Message _
                                      , ex.StackTrace.ToString)
             RaiseEvent ErrorHasHappened("Error loading custom period SeqNum:" + CurProcedure.ToString, ex.Message, ex.StackTrace.ToString, False)
 
@@ -530,7 +530,7 @@ Partial Public Class DAL
 
         Finally
             If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
-                LogEvent(ErrEventNumber.EventNum0, "DAL", CurProcedure, "Exiting proceedure", "")
+                LogEvent(0, "DAL", CurProcedure, "Exiting proceedure", "")
             End If
 
         End Try

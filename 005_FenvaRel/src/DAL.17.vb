@@ -11,7 +11,7 @@ Partial Public Class DAL
         Dim EventID As Short = 2650
 
         If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
-            LogEvent(MSEventLogEventType.Information, "DAL", EventID, "Entering proceedure", "")
+            LogEvent(0, "DAL", EventID, "Entering proceedure", "")
         End If
 
         Try
@@ -32,12 +32,12 @@ Partial Public Class DAL
             clsSQLCommand1.Parameters.Clear()
             Return True
         Catch ex As Exception
-            LogEvent(MSEventLogEventType.Information, "DAL", EventID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
+            LogEvent(0, "DAL", EventID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
             RaiseEvent ErrorHasHappened("Error loading custom period SeqNum:" & EventID.ToString, ex.Message, ex.StackTrace.ToString, False)
             Return False
         Finally
             If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
-                LogEvent(MSEventLogEventType.Information, "DAL", EventID, "Exiting proceedure", "")
+                LogEvent(0, "DAL", EventID, "Exiting proceedure", "")
             End If
         End Try
 
@@ -55,12 +55,12 @@ Partial Public Class DAL
             clsSQLCommand1.Parameters.Clear()
             Return True
         Catch ex As Exception
-            LogEvent(MSEventLogEventType.Information, "DAL", EventID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
+            LogEvent(0, "DAL", EventID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
             RaiseEvent ErrorHasHappened("Error calculating custom period ID:" & EventID.ToString, ex.Message, ex.StackTrace.ToString, False)
             Return False
         Finally
             If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
-                LogEvent(MSEventLogEventType.Information, "DAL", EventID, "Exiting proceedure", "")
+                LogEvent(0, "DAL", EventID, "Exiting proceedure", "")
             End If
         End Try
 
@@ -73,7 +73,7 @@ Partial Public Class DAL
         Dim clsReader As SqlDataReader = Nothing
         Dim temp As String = Nothing
         If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
-            LogEvent(MSEventLogEventType.Information, "DAL", EventID, "Entering proceedure", "")
+            LogEvent(0, "DAL", EventID, "Entering proceedure", "")
         End If
 
         Try
@@ -153,14 +153,14 @@ Partial Public Class DAL
                     clsReader.Close()
                 End If
             End If
-            LogEvent(MSEventLogEventType.Information, "DAL", EventID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
+            LogEvent(0, "DAL", EventID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
             RaiseEvent ErrorHasHappened("Error calculating custom period ID:" & EventID.ToString, ex.Message, ex.StackTrace.ToString, False)
             ' Nothing here looks the same as finding no matching period. Callers can only tell
             ' them apart through the ErrorHasHappened event.
             Return Nothing
         Finally
             If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
-                LogEvent(MSEventLogEventType.Information, "DAL", EventID, "Exiting proceedure", "")
+                LogEvent(0, "DAL", EventID, "Exiting proceedure", "")
             End If
         End Try
 

@@ -202,7 +202,7 @@ Partial Public Class DAL
                 L1Fields = L1Tic.Split("|")
                 If clsCurrentSoftwareState.InstallationCode = L1Fields(1) Then
                     clsCurrentSoftwareState.SerialNumber = L1Fields(2)
-                    clsCurrentSoftwareState.MaintenanceDate = CDate(L1Fields(3))
+                    If L1Fields(3) <> "" Then clsCurrentSoftwareState.MaintenanceDate = CDate(L1Fields(3))
                     clsCurrentSoftwareState.CustomerName = L1Fields(4)
                     clsCurrentSoftwareState.EmailTag = L1Fields(5)
                     If L1Fields(6) = "" Then

@@ -118,7 +118,7 @@ Partial Public Class DAL
     ''' Swallows every error, so catch blocks can call it without raising again. If Description or
     ''' Stack is Nothing, the Length call throws and nothing is logged.
     ''' </summary>
-    Public Sub LogEvent(ByVal ProcessIDNum As Short, ByVal ModuleName As String, ByVal ModIDNum As Short, ByVal Description As String, ByVal Stack As String)
+    Public Sub LogEvent(ByVal ProcessIDNum As Short, ByVal ModuleName As String, ByVal ModIDNum As Short, ByVal Description As String, Optional ByVal Stack As String = "")
         Try
             'Verify that the descriptions, stack and history to avoid an error
             If Description.Length >= 199 Then Description = Description.Substring(0, 199)

@@ -11,9 +11,9 @@ Partial Public Class DAL
 #Region " FTP Servers Accounts "
     Public Function GetFTPServerDetails(ByVal IDNum As Short) As FTPServer
         Const cintActionID As Short = 2150
-        ' Entry and exit are logged only at DebugLevels.Basic or above. Errors are logged at every
+        ' Entry and exit are logged only at SystemLogLevel.OMG. Errors are logged at every
         ' level.
-        If clsCurrentSoftwareSettings.DebugLevel >= DebugLevels.Basic Then LogEvent(0, "DAL", cintActionID, "Entering proceedure", "")
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", cintActionID, "Entering proceedure", "")
         Dim myreader As SqlDataReader = Nothing
         Dim tempFTP As FTPServer
         Try
@@ -48,7 +48,7 @@ Partial Public Class DAL
     End Function
     Public Function DeleteFTPServer(ByVal IDNum As Short) As Boolean
         Const cintActionID As Short = 2152
-        If clsCurrentSoftwareSettings.DebugLevel >= DebugLevels.Basic Then LogEvent(0, "DAL", cintActionID, "Entering proceedure", "")
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", cintActionID, "Entering proceedure", "")
         Try
             clsSQLCommand1.CommandText = "DELETE FROM Syrotor_Config_FTP where FTPIDNum =" & IDNum
             ' Returns True even when no row has that ID, because the affected-row count is not
@@ -65,7 +65,7 @@ Partial Public Class DAL
         Const cintActionID As Short = 2153
         Dim myReader As SqlDataAdapter = Nothing
         Dim myDataSet As DataSet = Nothing
-        If clsCurrentSoftwareSettings.DebugLevel >= DebugLevels.Basic Then LogEvent(0, "DAL", cintActionID, "Entering proceedure", "")
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", cintActionID, "Entering proceedure", "")
         Try
             ' The password column is not selected, so the returned table never carries it. The
             ' aliases with spaces are the column names callers receive.
@@ -85,7 +85,7 @@ Partial Public Class DAL
     End Function
     Public Function AddUpdateFTPServer(ByVal FTPServerInfo As FTPServer) As Boolean
         Const cintActionID As Short = 2154
-        If clsCurrentSoftwareSettings.DebugLevel >= DebugLevels.Basic Then LogEvent(0, "DAL", cintActionID, "Entering proceedure", "")
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", cintActionID, "Entering proceedure", "")
         Try
             clsSQLCommand1.Parameters.Clear()
             ' An IDNum of 0 marks a new account. FTPIDNum is left out of the INSERT column list so
@@ -139,7 +139,7 @@ Partial Public Class DAL
     ''' </summary>
     Public Function FindLastFTPServerAdded() As Short
         Const cintActionID As Short = 2154
-        If clsCurrentSoftwareSettings.DebugLevel >= DebugLevels.Basic Then LogEvent(0, "DAL", cintActionID, "Entering proceedure", "")
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", cintActionID, "Entering proceedure", "")
         Dim myReader As SqlDataReader = Nothing
         Try
             clsSQLCommand1.CommandText = "SELECT Max(FTPIDNum)as lastID from Syrotor_Config_FTP"
@@ -152,7 +152,7 @@ Partial Public Class DAL
             Return Nothing
         Finally
             myReader.Close()
-            If clsCurrentSoftwareSettings.DebugLevel >= DebugLevels.Basic Then LogEvent(0, "DAL", cintActionID, "Exiting proceedure", "")
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", cintActionID, "Exiting proceedure", "")
         End Try
     End Function
 #End Region
@@ -162,7 +162,7 @@ Partial Public Class DAL
         Const cintActionID As Short = 2200
         Dim myReader As SqlDataAdapter = Nothing
         Dim myDataSet As DataSet = Nothing
-        If clsCurrentSoftwareSettings.DebugLevel >= DebugLevels.Basic Then LogEvent(0, "DAL", cintActionID, "Entering proceedure", "")
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", cintActionID, "Entering proceedure", "")
         Try
             ' The join in the WHERE clause drops reports whose group row is missing. The RptIDNum
             ' > 0 filter excludes ID 0 and negative IDs. Columns keep their table names here,
@@ -172,7 +172,7 @@ Partial Public Class DAL
                 & "where Syrotor_RPT_Group.RPTGrpIDNum = Syrotor_RPT.RPTGrpIDNum and Syrotor_RPT.RptIDNum >0", clsSQLConn1)
             myDataSet = New DataSet
             myReader.Fill(myDataSet, "Syrotor_RPT")
-            If clsCurrentSoftwareSettings.DebugLevel >= DebugLevels.Basic Then LogEvent(0, "DAL", cintActionID, "Exiting proceedure", "")
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", cintActionID, "Exiting proceedure", "")
 
             Return myDataSet
         Catch ex As Exception
@@ -185,7 +185,7 @@ Partial Public Class DAL
     End Function
     Public Function GetAllRPT(ByVal GrpIDNum As Short) As System.Data.DataSet
         Const cintActionID As Short = 2201
-        If clsCurrentSoftwareSettings.DebugLevel >= DebugLevels.Basic Then LogEvent(0, "DAL", cintActionID, "Entering proceedure", "")
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", cintActionID, "Entering proceedure", "")
         Dim myReader As SqlDataAdapter = Nothing
         Dim myDataSet As DataSet = Nothing
         Try
@@ -197,7 +197,7 @@ Partial Public Class DAL
                 & "where Syrotor_RPT_Group.RPTGrpIDNum = Syrotor_RPT.RPTGrpIDNum and Syrotor_RPT.RptIDNum >0 and Syrotor_RPT.RPTGrpIDNum =" & GrpIDNum.ToString, clsSQLConn1)
             myDataSet = New DataSet
             myReader.Fill(myDataSet, "Syrotor_RPT")
-            If clsCurrentSoftwareSettings.DebugLevel >= DebugLevels.Basic Then LogEvent(0, "DAL", cintActionID, "Exiting proceedure", "")
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", cintActionID, "Exiting proceedure", "")
 
             Return myDataSet
         Catch ex As Exception
@@ -216,7 +216,7 @@ Partial Public Class DAL
     Public Function PutRptMain(ByVal RPTInfo As Report) As Boolean
         Const cintActionID As Short = 2202
         Dim myReader As SqlDataReader = Nothing
-        If clsCurrentSoftwareSettings.DebugLevel >= DebugLevels.Basic Then LogEvent(0, "DAL", cintActionID, "Entering proceedure", "")
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", cintActionID, "Entering proceedure", "")
         Try
             clsSQLCommand1.CommandText = "Select * from Syrotor_RPT where RptIDNum =" & RPTInfo.IDNum.ToString
             myReader = clsSQLCommand1.ExecuteReader()
@@ -250,7 +250,7 @@ Partial Public Class DAL
             AddTextParameter("@Description", RPTInfo.Description)
 
             clsSQLCommand1.ExecuteNonQuery()
-            If clsCurrentSoftwareSettings.DebugLevel >= DebugLevels.Basic Then LogEvent(0, "DAL", cintActionID, "Exiting proceedure", "")
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", cintActionID, "Exiting proceedure", "")
             Return True
         Catch ex As Exception
             If myReader.IsClosed = False Then myReader.Close()
@@ -264,7 +264,7 @@ Partial Public Class DAL
     Public Function GetRptMain(ByVal RptIDNum As Short) As Report
         Const cintActionID As Short = 2203
         Dim myReader As SqlDataReader = Nothing
-        If clsCurrentSoftwareSettings.DebugLevel >= DebugLevels.Basic Then LogEvent(0, "DAL", cintActionID, "Entering proceedure", "")
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", cintActionID, "Entering proceedure", "")
         Try
             Dim tempRPT As New Report
             clsSQLCommand1.CommandText = "Select * from SYROTOR_RPT where RptIDNum =" & RptIDNum.ToString.Trim
@@ -283,7 +283,7 @@ Partial Public Class DAL
                 tempRPT.Description = myReader("Description")
             End While
             myReader.Close()
-            If clsCurrentSoftwareSettings.DebugLevel >= DebugLevels.Basic Then LogEvent(0, "DAL", cintActionID, "Exiting proceedure", "")
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", cintActionID, "Exiting proceedure", "")
             Return tempRPT
         Catch ex As Exception
             If Not myReader.IsClosed Then myReader.Close()
@@ -298,7 +298,7 @@ Partial Public Class DAL
     ''' </summary>
     Public Function PutAllConnectionData(ByVal RPTIDNum As Short, ByVal ConnInfo() As CRConnectionInfo) As Boolean
         Const cintActionID As Short = 2204
-        If clsCurrentSoftwareSettings.DebugLevel >= DebugLevels.Basic Then LogEvent(0, "DAL", cintActionID, "Entering proceedure", "")
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", cintActionID, "Entering proceedure", "")
         Try
             clsSQLCommand1.CommandText = "Delete from Syrotor_RPT_Conn where RPTIdNum = " & RPTIDNum.ToString.Trim
             clsSQLCommand1.ExecuteNonQuery()
@@ -335,7 +335,7 @@ Partial Public Class DAL
                 clsSQLCommand1.ExecuteNonQuery()
             Next
 
-            If clsCurrentSoftwareSettings.DebugLevel >= DebugLevels.Basic Then LogEvent(0, "DAL", cintActionID, "Exiting proceedure", "")
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", cintActionID, "Exiting proceedure", "")
             Return True
         Catch ex As Exception
             LogEvent(0, "DAL", cintActionID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
@@ -353,7 +353,7 @@ Partial Public Class DAL
     Public Function GetAllConnectionData(ByVal RptIDNum As Short) As CRConnectionInfo()
         Const cintActionID As Short = 2205
         Dim myReader As SqlDataReader = Nothing
-        If clsCurrentSoftwareSettings.DebugLevel >= DebugLevels.Basic Then LogEvent(0, "DAL", cintActionID, "Entering proceedure", "")
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", cintActionID, "Entering proceedure", "")
         Try
             Dim tempConnInfo() As CRConnectionInfo = Nothing
             ' K is a Short, so more than 32767 rows overflows. The method then goes to the error
@@ -375,7 +375,7 @@ Partial Public Class DAL
                 K += 1
             End While
             myReader.Close()
-            If clsCurrentSoftwareSettings.DebugLevel >= DebugLevels.Basic Then LogEvent(0, "DAL", cintActionID, "Exiting proceedure", "")
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", cintActionID, "Exiting proceedure", "")
             Return tempConnInfo
         Catch ex As Exception
             If myReader.IsClosed = False Then myReader.Close()
@@ -392,7 +392,7 @@ Partial Public Class DAL
     Public Function GetConnectionData(ByVal RPTIDNum As Short, ByVal Source As String, ByVal ConnName As String, ByVal ConnNum As Single) As CRConnectionInfo
         Const cintActionID As Short = 2206
         Dim myReader As SqlDataReader = Nothing
-        If clsCurrentSoftwareSettings.DebugLevel >= DebugLevels.Basic Then LogEvent(0, "DAL", cintActionID, "Entering proceedure", "")
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", cintActionID, "Entering proceedure", "")
         Try
             Dim tempConnInfo As New CRConnectionInfo
             clsSQLCommand1.CommandText = "Select * from Syrotor_RPT_Conn" _
@@ -416,7 +416,7 @@ Partial Public Class DAL
                 tempConnInfo.Password = DecryptData(myReader("Password"), clsCurrentSoftwareSettings.GlobalCypherKey)
             End While
             myReader.Close()
-            If clsCurrentSoftwareSettings.DebugLevel >= DebugLevels.Basic Then LogEvent(0, "DAL", cintActionID, "Exiting proceedure", "")
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", cintActionID, "Exiting proceedure", "")
             Return tempConnInfo
         Catch ex As Exception
             If myReader.IsClosed = False Then myReader.Close()

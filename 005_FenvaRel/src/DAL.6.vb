@@ -12,7 +12,7 @@ Partial Public Class DAL
         ' Entry and exit are logged only at debug level 3 or higher. Errors are logged at every
         ' level.
         If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
-            LogEvent(LogTo.LogFile, "DAL", CurrentProcessID, "Entering proceedure")
+            LogEvent(0, "DAL", CurrentProcessID, "Entering proceedure")
         End If
         Try
             If clsCurrentSoftwareSettings.TimeFrom = SDL.TimeAs.Database Then
@@ -61,13 +61,13 @@ Partial Public Class DAL
             clsSQLDataAdapter.Fill(clsDSDatabase, "Syrotor_Config_Users")
 
             If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
-                LogEvent(LogTo.LogFile, "DAL", CurrentProcessID, "Exiting proceedure")
+                LogEvent(0, "DAL", CurrentProcessID, "Exiting proceedure")
             End If
             Return clsDSDatabase
         Catch ex As System.Exception
             clsSQLDataAdapter.Dispose()
             clsDSDatabase.Dispose()
-            LogEvent(LogTo.LogFile, "DAL", CurrentProcessID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
+            LogEvent(0, "DAL", CurrentProcessID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
             RaiseEvent ErrorHasHappened("Error retrieving process groups ID:" & CurrentProcessID.ToString, ex.Message, ex.StackTrace.ToString, False)
             Return Nothing
         End Try
@@ -77,7 +77,7 @@ Partial Public Class DAL
         Dim clsSQLReader As SqlDataReader = Nothing
         Dim ReturnProcessGrp As New SDL.ProcessGroup
         If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
-            LogEvent(LogTo.LogFile, "DAL", CurrentProcessID, "Entering proceedure")
+            LogEvent(0, "DAL", CurrentProcessID, "Entering proceedure")
         End If
         Try
 
@@ -132,7 +132,7 @@ Partial Public Class DAL
             ' open reader.
             clsSQLReader.Close()
             If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
-                LogEvent(LogTo.LogFile, "DAL", CurrentProcessID, "Exiting proceedure")
+                LogEvent(0, "DAL", CurrentProcessID, "Exiting proceedure")
             End If
             Return ReturnProcessGrp
         Catch ex As System.Exception
@@ -141,7 +141,7 @@ Partial Public Class DAL
                     clsSQLReader.Close()
                 End If
             End If
-            LogEvent(LogTo.LogFile, "DAL", CurrentProcessID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
+            LogEvent(0, "DAL", CurrentProcessID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
             RaiseEvent ErrorHasHappened("Error loading process group object ID:" & CurrentProcessID.ToString, ex.Message, ex.StackTrace.ToString, False)
             Return Nothing
         End Try
@@ -149,7 +149,7 @@ Partial Public Class DAL
     Public Function DeleteProcessGrp(ByVal ProGrpIDNum As Int16) As Boolean
         Const CurrentProcessID As Int16 = 2304
         If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
-            LogEvent(LogTo.LogFile, "DAL", CurrentProcessID, "Entering proceedure")
+            LogEvent(0, "DAL", CurrentProcessID, "Entering proceedure")
         End If
         Dim clsSQLTrans As SqlTransaction
         ' Serializable holds range locks until commit or rollback, so no row with this ID can be
@@ -164,7 +164,7 @@ Partial Public Class DAL
             clsSQLCommand1.ExecuteNonQuery()
             clsSQLTrans.Commit()
             If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
-                LogEvent(LogTo.LogFile, "DAL", CurrentProcessID, "Exiting proceedure")
+                LogEvent(0, "DAL", CurrentProcessID, "Exiting proceedure")
             End If
             Return True
         Catch ex As System.Exception
@@ -172,7 +172,7 @@ Partial Public Class DAL
             ' failure from the result as well as from the event.
             clsSQLTrans.Rollback()
 
-            LogEvent(LogTo.LogFile, "DAL", CurrentProcessID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
+            LogEvent(0, "DAL", CurrentProcessID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
             RaiseEvent ErrorHasHappened("Error deleting process group object ID:" & CurrentProcessID.ToString, ex.Message, ex.StackTrace.ToString, False)
             Return False
         End Try
@@ -188,7 +188,7 @@ Partial Public Class DAL
         Dim clsSQLReader As SqlDataReader = Nothing
         Dim LocalNowTime As Date
         If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
-            LogEvent(LogTo.LogFile, "DAL", CurrentProcessID, "Entering proceedure")
+            LogEvent(0, "DAL", CurrentProcessID, "Entering proceedure")
         End If
         Dim ReturnData As New SDL.CurrentActivity
 
@@ -276,7 +276,7 @@ Partial Public Class DAL
                 UpdateDBActivity(ReturnData.TextData)
             End If
             If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
-                LogEvent(LogTo.LogFile, "DAL", CurrentProcessID, "Exiting proceedure")
+                LogEvent(0, "DAL", CurrentProcessID, "Exiting proceedure")
             End If
             Return ReturnData
         Catch ex As System.Exception
@@ -285,7 +285,7 @@ Partial Public Class DAL
                     clsSQLReader.Close()
                 End If
             End If
-            LogEvent(LogTo.LogFile, "DAL", CurrentProcessID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
+            LogEvent(0, "DAL", CurrentProcessID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
             RaiseEvent ErrorHasHappened("Error retrieving next process group to run. ID:" & CurrentProcessID.ToString, ex.Message, ex.StackTrace.ToString, False)
 
             ' On error a non-null object is still returned with FoundProGrp False, unlike the
@@ -301,7 +301,7 @@ Partial Public Class DAL
         Dim clsSQLDataAdapter As SqlDataAdapter = Nothing
         Dim clsDSDatabase As DataSet = Nothing
         If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
-            LogEvent(LogTo.LogFile, "DAL", CurrentProcessID, "Entering proceedure")
+            LogEvent(0, "DAL", CurrentProcessID, "Entering proceedure")
         End If
         Try
             ' A ClientID of 0 or less, the default, lists status 6 groups for all users.
@@ -318,13 +318,13 @@ Partial Public Class DAL
             clsDSDatabase = New DataSet
             clsSQLDataAdapter.Fill(clsDSDatabase, "Syrotor_Config_Users")
             If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
-                LogEvent(LogTo.LogFile, "DAL", CurrentProcessID, "Exiting proceedure")
+                LogEvent(0, "DAL", CurrentProcessID, "Exiting proceedure")
             End If
             Return clsDSDatabase
         Catch ex As System.Exception
             clsSQLDataAdapter.Dispose()
             clsDSDatabase.Dispose()
-            LogEvent(LogTo.LogFile, "DAL", CurrentProcessID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
+            LogEvent(0, "DAL", CurrentProcessID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
             RaiseEvent ErrorHasHappened("Error retrieving process groups ID:" & CurrentProcessID.ToString, ex.Message, ex.StackTrace.ToString, False)
             Return Nothing
         End Try
@@ -335,7 +335,7 @@ Partial Public Class DAL
         Dim clsDSDatabase As DataSet = Nothing
         Dim LocalNowTime As Date
         If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
-            LogEvent(LogTo.LogFile, "DAL", CurrentProcessID, "Entering proceedure")
+            LogEvent(0, "DAL", CurrentProcessID, "Entering proceedure")
         End If
         Try
             If clsCurrentSoftwareSettings.TimeFrom = SDL.TimeAs.Database Then
@@ -361,13 +361,13 @@ Partial Public Class DAL
             clsDSDatabase = New DataSet
             clsSQLDataAdapter.Fill(clsDSDatabase, "Syrotor_Config_Users")
             If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
-                LogEvent(LogTo.LogFile, "DAL", CurrentProcessID, "Exiting proceedure")
+                LogEvent(0, "DAL", CurrentProcessID, "Exiting proceedure")
             End If
             Return clsDSDatabase
         Catch ex As System.Exception
             clsSQLDataAdapter.Dispose()
             clsDSDatabase.Dispose()
-            LogEvent(LogTo.LogFile, "DAL", CurrentProcessID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
+            LogEvent(0, "DAL", CurrentProcessID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
             RaiseEvent ErrorHasHappened("Error retrieving process groups ID:" & CurrentProcessID.ToString, ex.Message, ex.StackTrace.ToString, False)
             Return Nothing
         End Try
@@ -375,7 +375,7 @@ Partial Public Class DAL
     Public Sub UpdateGrpStatus(ByVal GrpIDNum As Int16, ByVal Status As SDL.GroupStatus, Optional ByVal ForceUpdate As Boolean = False)
         Const CurrentProcessID As Int16 = 2310
         If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
-            LogEvent(LogTo.LogFile, "DAL", CurrentProcessID, "Entering proceedure")
+            LogEvent(0, "DAL", CurrentProcessID, "Entering proceedure")
         End If
         Try
             If ForceUpdate = False Then
@@ -390,10 +390,10 @@ Partial Public Class DAL
             ' elsewhere open and close the connection themselves when it is closed.
             clsSQLCommand1.ExecuteNonQuery()
             If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
-                LogEvent(LogTo.LogFile, "DAL", CurrentProcessID, "Exiting proceedure")
+                LogEvent(0, "DAL", CurrentProcessID, "Exiting proceedure")
             End If
         Catch ex As System.Exception
-            LogEvent(LogTo.LogFile, "DAL", CurrentProcessID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
+            LogEvent(0, "DAL", CurrentProcessID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
             RaiseEvent ErrorHasHappened("Error retrieving next process group to run. ID:" & CurrentProcessID.ToString, ex.Message, ex.StackTrace.ToString, False)
         End Try
     End Sub
@@ -407,7 +407,7 @@ Partial Public Class DAL
         Dim clsDSDatabase As DataSet = Nothing
 
         If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
-            LogEvent(LogTo.LogFile, "DAL", CurrentProcessID, "Entering proceedure")
+            LogEvent(0, "DAL", CurrentProcessID, "Entering proceedure")
         End If
         Try
             clsSQLDataAdapter = New SQLClient.SqlDataAdapter("Select Syrotor_ProGrp.ProGrpIDNum as [ID No], Syrotor_Lookup_Group_Status.Description as Status, Syrotor_ProGrp.Name, Syrotor_ProGrp.Description, Syrotor_ProGrp.NextRunDate, Syrotor_ProGrp.Priority " & _
@@ -417,13 +417,13 @@ Partial Public Class DAL
             clsDSDatabase = New DataSet
             clsSQLDataAdapter.Fill(clsDSDatabase, "Syrotor_Config_Users")
             If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
-                LogEvent(LogTo.LogFile, "DAL", CurrentProcessID, "Exiting proceedure")
+                LogEvent(0, "DAL", CurrentProcessID, "Exiting proceedure")
             End If
             Return clsDSDatabase
         Catch ex As System.Exception
             clsSQLDataAdapter.Dispose()
             clsDSDatabase.Dispose()
-            LogEvent(LogTo.LogFile, "DAL", CurrentProcessID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
+            LogEvent(0, "DAL", CurrentProcessID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
             RaiseEvent ErrorHasHappened("Error retrieving process groups ID:" & CurrentProcessID.ToString, ex.Message, ex.StackTrace.ToString, False)
             Return Nothing
         End Try

@@ -27,7 +27,7 @@ Partial Public Class DAL
         Dim clsDS As Data.DataSet = Nothing
         ' Entry and exit are logged only at the ProceedureTrace debug level or above. Errors are
         ' logged at every level.
-        If clsCurrentSoftwareSettings.DebugLevel >= DebugSettings.ProceedureTrace Then
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
             LogEvent(0, "DAL", clngThisProceedureID, "Entering proceedure", "")
         End If
 
@@ -41,7 +41,7 @@ Partial Public Class DAL
             ' The table is stored under this name, and callers must read it from the DataSet by
             ' it.
             clsSQLDA.Fill(clsDS, "Syrotor_Config_Users")
-            If clsCurrentSoftwareSettings.DebugLevel >= DebugSettings.ProceedureTrace Then
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
                 LogEvent(0, "DAL", clngThisProceedureID, "Exiting proceedure", "")
             End If
             Return clsDS
@@ -60,7 +60,7 @@ Partial Public Class DAL
         'PrgID = 2313
 
         Const clngThisProceedureID As Int16 = 2313
-        If clsCurrentSoftwareSettings.DebugLevel >= DebugSettings.ProceedureTrace Then
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
             LogEvent(0, "DAL", clngThisProceedureID, "Entering proceedure", "")
         End If
         Dim clsTran As SqlClient.SqlTransaction
@@ -73,7 +73,7 @@ Partial Public Class DAL
             clsSQLCommand1.CommandText = "Update Syrotor_ProGrp Set UserIdNum = " & NewIdNum.ToString & "  where UserIdNum = " & OldIdnum.ToString.Trim
             clsSQLCommand1.ExecuteNonQuery()
             clsTran.Commit()
-            If clsCurrentSoftwareSettings.DebugLevel >= DebugSettings.ProceedureTrace Then
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
                 LogEvent(0, "DAL", clngThisProceedureID, "Exiting proceedure", "")
             End If
             Return True
@@ -93,7 +93,7 @@ Partial Public Class DAL
 
         Dim clsSQLDA As System.Data.SqlClient.SqlDataAdapter = Nothing
         Dim clsDS As Data.DataSet = Nothing
-        If clsCurrentSoftwareSettings.DebugLevel >= DebugSettings.ProceedureTrace Then
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
             LogEvent(0, "DAL", clngThisProceedureID, "Entering proceedure", "")
         End If
 
@@ -106,7 +106,7 @@ Partial Public Class DAL
             clsSQLDA = New data.SqlClient.SqlDataAdapter("select Syrotor_ProGrp_Schedule.NextRunDate, Syrotor_ProGrp_Schedule.ProGrpIDNum, Syrotor_ProGrp_Schedule.SchedIDNum from Syrotor_ProGrp_Schedule inner join Syrotor_ProGrp on Syrotor_ProGrp_Schedule.ProGrpIDNum = Syrotor_ProGrp.ProGrpIDNum Where datediff(mi,'" & NextRunDate.ToString & "',Syrotor_ProGrp_Schedule.NextRunDate) = 0 and Syrotor_ProGrp_Schedule.enabled = 1 and Syrotor_ProGrp_Schedule.Status = 0 and Syrotor_ProGrp.Status <> 5  order by Syrotor_ProGrp_Schedule.NextRunDate, Syrotor_ProGrp.Priority desc", clsSQLConn1)
             clsDS = New DataSet
             clsSQLDA.Fill(clsDS, "Syrotor_ProGrp")
-            If clsCurrentSoftwareSettings.DebugLevel >= DebugSettings.ProceedureTrace Then
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
                 LogEvent(0, "DAL", clngThisProceedureID, "Exiting proceedure", "")
             End If
             Return clsDS
@@ -125,7 +125,7 @@ Partial Public Class DAL
         ' PrgID = 2323
 
         Const clngThisProceedureID As Int16 = 2323
-        If clsCurrentSoftwareSettings.DebugLevel >= DebugSettings.ProceedureTrace Then
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
             LogEvent(0, "DAL", clngThisProceedureID, "Entering proceedure", "")
         End If
 
@@ -134,7 +134,7 @@ Partial Public Class DAL
             clsSQLCommand1.CommandText = "Update Syrotor_ProGrp set RunNow =1 Where ProGrpIDNum =" & GrpIDNum.ToString
             clsSQLCommand1.ExecuteNonQuery()
 
-            If clsCurrentSoftwareSettings.DebugLevel >= DebugSettings.ProceedureTrace Then
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
                 LogEvent(0, "DAL", clngThisProceedureID, "Exiting proceedure", "")
             End If
             Return True
@@ -152,7 +152,7 @@ Partial Public Class DAL
 
         Dim clsSQLDR As SqlClient.SqlDataReader = Nothing
         Dim intGrpIDNum As Integer = 0
-        If clsCurrentSoftwareSettings.DebugLevel >= DebugSettings.ProceedureTrace Then
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
             LogEvent(0, "DAL", clngThisProceedureID, "Entering proceedure", "")
         End If
 
@@ -179,7 +179,7 @@ Partial Public Class DAL
             Return 0
 
         Finally
-            If clsCurrentSoftwareSettings.DebugLevel >= DebugSettings.ProceedureTrace Then
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
                 LogEvent(0, "DAL", clngThisProceedureID, "Exiting proceedure", "")
             End If
         End Try
@@ -190,7 +190,7 @@ Partial Public Class DAL
         ' PrgID = 2329
 
         Const clngThisProceedureID As Int16 = 2329
-        If clsCurrentSoftwareSettings.DebugLevel >= DebugSettings.ProceedureTrace Then
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
             LogEvent(0, "DAL", clngThisProceedureID, "Entering proceedure", "")
         End If
 
@@ -199,7 +199,7 @@ Partial Public Class DAL
             clsSQLCommand1.CommandText = "Update Syrotor_ProGrp set RunNow =0 Where ProGrpIDNum =" & GrpIDNum.ToString
             clsSQLCommand1.ExecuteNonQuery()
 
-            If clsCurrentSoftwareSettings.DebugLevel >= DebugSettings.ProceedureTrace Then
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
                 LogEvent(0, "DAL", clngThisProceedureID, "Exiting proceedure", "")
             End If
         Catch ex As Exception
@@ -214,7 +214,7 @@ Partial Public Class DAL
         'ID = 2350
 
         Const clngThisProceedureID As Int16 = 2350
-        If clsCurrentSoftwareSettings.DebugLevel >= DebugSettings.ProceedureTrace Then
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
             LogEvent(0, "DAL", clngThisProceedureID, "Entering proceedure", "")
         End If
         Dim intOldUserNum As Int16
@@ -252,7 +252,7 @@ Partial Public Class DAL
             ' rolled back and 0 is returned, so 0 means no number was issued.
             If intUserNum = intOldUserNum + 1 Then
                 clsTran.Commit()
-                If clsCurrentSoftwareSettings.DebugLevel >= DebugSettings.ProceedureTrace Then
+                If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
                     LogEvent(0, "DAL", clngThisProceedureID, "Exiting proceedure", "")
                 End If
                 Return intUserNum
@@ -281,7 +281,7 @@ Partial Public Class DAL
         ' ID = 2351
 
         Const clngThisProceedureID As Int16 = 2351
-        If clsCurrentSoftwareSettings.DebugLevel >= DebugSettings.ProceedureTrace Then
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
             LogEvent(0, "DAL", clngThisProceedureID, "Entering proceedure", "")
         End If
 
@@ -314,7 +314,7 @@ Partial Public Class DAL
                 End If
             End If
             clsSQLCommand1.ExecuteNonQuery()
-            If clsCurrentSoftwareSettings.DebugLevel >= DebugSettings.ProceedureTrace Then
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
                 LogEvent(0, "DAL", clngThisProceedureID, "Exiting proceedure", "")
             End If
             Return True
@@ -338,7 +338,7 @@ Partial Public Class DAL
 
         Dim clsSQLDA As System.Data.SqlClient.SqlDataAdapter = Nothing
         Dim clsDS As Data.DataSet = Nothing
-        If clsCurrentSoftwareSettings.DebugLevel >= DebugSettings.ProceedureTrace Then
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
             LogEvent(0, "DAL", clngThisProceedureID, "Entering proceedure", "")
         End If
 
@@ -350,7 +350,7 @@ Partial Public Class DAL
             clsSQLDA = New data.SqlClient.SqlDataAdapter("Select Syrotor_ProGrp_Schedule.SchedIDNum as [ID No], Syrotor_ProGrp_Schedule.Name, Syrotor_ProGrp_Schedule.NextRunDate as [Next Run Date], Syrotor_Lookup_ScheduleEnabled.Description as Status, Syrotor_Lookup_ScheduleType.Description as Type, Syrotor_Lookup_ScheduleFreq.Description as Frequency FROM Syrotor_ProGrp_Schedule LEFT OUTER JOIN Syrotor_Lookup_ScheduleFreq ON Syrotor_ProGrp_Schedule.Frequency = Syrotor_Lookup_ScheduleFreq.Value, Syrotor_Lookup_ScheduleType, Syrotor_Lookup_ScheduleEnabled   where Syrotor_Lookup_ScheduleType.value = Syrotor_ProGrp_Schedule.SchedType and Syrotor_Lookup_ScheduleEnabled.Value = Syrotor_ProGrp_Schedule.Enabled and  ProGrpIDNum =" & ProGrpIDNum.ToString, clsSQLConn1)
             clsDS = New DataSet
             clsSQLDA.Fill(clsDS, "Syrotor_ProGrp_Schedule")
-            If clsCurrentSoftwareSettings.DebugLevel >= DebugSettings.ProceedureTrace Then
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
                 LogEvent(0, "DAL", clngThisProceedureID, "Exiting proceedure", "")
             End If
             Return clsDS
@@ -368,7 +368,7 @@ Partial Public Class DAL
         ' PrgID = 2353
 
         Const clngThisProceedureID As Int16 = 2353
-        If clsCurrentSoftwareSettings.DebugLevel >= DebugSettings.ProceedureTrace Then
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
             LogEvent(0, "DAL", clngThisProceedureID, "Entering proceedure", "")
         End If
 
@@ -409,7 +409,7 @@ Partial Public Class DAL
             clsSQLCommand1.ExecuteNonQuery()
 
 
-            If clsCurrentSoftwareSettings.DebugLevel >= DebugSettings.ProceedureTrace Then
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
                 LogEvent(0, "DAL", clngThisProceedureID, "Exiting proceedure", "")
             End If
             Return True

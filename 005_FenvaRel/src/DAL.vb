@@ -36,8 +36,8 @@ Partial Public Class DAL
         Dim clsSQLAdapter1 As SqlDataAdapter = Nothing
         Dim clsSQLDataSet As DataSet = Nothing
 
-        If clsCurrentSoftwareSettings.DebugLevel >= SDL.DebugLevels.Medium Then
-            LogEvent(SDL.LogLevels.Software, "DAL", CallID, "Entering proceedure", "")
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.Medium Then
+            LogEvent(0, "DAL", CallID, "Entering proceedure", "")
         End If
 
         Try
@@ -53,14 +53,14 @@ Partial Public Class DAL
 
             clsSQLAdapter1.Dispose()
             clsSQLDataSet.Dispose()
-            LogEvent(SDL.LogLevels.Software, "DAL", CallID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
+            LogEvent(0, "DAL", CallID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
             RaiseEvent ErrorHasHappened("Error retrieving all users:" & CallID.ToString, ex.Message, ex.StackTrace.ToString, False)
             Return Nothing
 
         Finally
 
-            If clsCurrentSoftwareSettings.DebugLevel >= SDL.DebugLevels.Medium Then
-                LogEvent(SDL.LogLevels.Software, "DAL", CallID, "Exiting proceedure", "")
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.Medium Then
+                LogEvent(0, "DAL", CallID, "Exiting proceedure", "")
             End If
 
         End Try
@@ -86,8 +86,8 @@ Partial Public Class DAL
         Dim NewData3 As String
         Dim NewData4 As String
         Dim ClientUID As String
-        If clsCurrentSoftwareSettings.DebugLevel >= SDL.DebugLevels.Medium Then
-            LogEvent(SDL.LogLevels.Software, "DAL", CallID, "Entering proceedure", "")
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.Medium Then
+            LogEvent(0, "DAL", CallID, "Entering proceedure", "")
         End If
 
         Try
@@ -154,7 +154,7 @@ Partial Public Class DAL
                 End If
             End If
 
-            LogEvent(SDL.LogLevels.Software, "DAL", CallID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
+            LogEvent(0, "DAL", CallID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
             RaiseEvent ErrorHasHappened("Error updating client record ID:" & CallID.ToString, ex.Message, ex.StackTrace.ToString, False)
             Return False
 
@@ -169,8 +169,8 @@ Partial Public Class DAL
 
         Dim CallID As Int16 = 1060
 
-        If clsCurrentSoftwareSettings.DebugLevel >= SDL.DebugLevels.Medium Then
-            LogEvent(SDL.LogLevels.Software, "DAL", CallID, "Entering proceedure", "")
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.Medium Then
+            LogEvent(0, "DAL", CallID, "Entering proceedure", "")
         End If
 
         Try
@@ -181,7 +181,7 @@ Partial Public Class DAL
             Return True
         Catch ex As Exception
 
-            LogEvent(SDL.LogLevels.Software, "DAL", CallID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
+            LogEvent(0, "DAL", CallID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
             RaiseEvent ErrorHasHappened("Error deleting client record ID:" & CallID.ToString, ex.Message, ex.StackTrace.ToString, False)
             Return False
 
@@ -281,13 +281,13 @@ Partial Public Class DAL
 
         Catch ex As Exception
 
-            LogEvent(SDL.LogLevels.Software, "DAL", CallID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
+            LogEvent(0, "DAL", CallID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
             Return False
 
         Finally
 
-            If clsCurrentSoftwareSettings.DebugLevel >= SDL.DebugLevels.Medium Then
-                LogEvent(SDL.LogLevels.Software, "DAL", CallID, "Exiting proceedure", "")
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.Medium Then
+                LogEvent(0, "DAL", CallID, "Exiting proceedure", "")
             End If
 
         End Try
@@ -298,8 +298,8 @@ Partial Public Class DAL
 
         Dim CallID As Int16 = 1210
 
-        If clsCurrentSoftwareSettings.DebugLevel >= SDL.DebugLevels.Medium Then
-            LogEvent(SDL.LogLevels.Software, "DAL", CallID, "Entering proceedure", "")
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.Medium Then
+            LogEvent(0, "DAL", CallID, "Entering proceedure", "")
         End If
         Dim outString As String = Nothing
         Dim AuthStatus As String = Nothing
@@ -322,19 +322,81 @@ Partial Public Class DAL
 
         Catch ex As Exception
 
-            LogEvent(SDL.LogLevels.Software, "DAL", CallID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
+            LogEvent(0, "DAL", CallID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
             ' On failure this returns "" rather than Nothing, and the caller writes that empty
             ' string.
             Return ""
 
         Finally
 
-            If clsCurrentSoftwareSettings.DebugLevel >= SDL.DebugLevels.Medium Then
-                LogEvent(SDL.LogLevels.Software, "DAL", CallID, "Exiting proceedure", "")
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.Medium Then
+                LogEvent(0, "DAL", CallID, "Exiting proceedure", "")
             End If
 
         End Try
 
+    End Function
+
+    ''' <summary>
+    ''' salt|installation code|serial|maintenance date|customer|e-mail tag|clients|viewers|service
+    ''' slaves|splash screen, in the order LoadGlobalSettings and ImportAuthorizationFile read it back.
+    ''' </summary>
+    Private Function CreatePrivateDataChunk2(ByVal EncryptOutput As Boolean) As String
+
+        Dim CallID As Int16 = 1211
+
+        Dim outString As String = Nothing
+        Try
+            With clsCurrentSoftwareState
+                outString = GenerateSalt(15) & "|" & .InstallationCode & "|" & .SerialNumber & "|" & .MaintenanceDate.ToShortDateString & "|" & .CustomerName & "|" & .EmailTag & "|" & .AllowedClients & "|" & .AllowedVeiwers & "|" & .AllowedServiceSlaves & "|" & clsCurrentSoftwareSettings.SplashScreenAddress & "||||||"
+            End With
+            If EncryptOutput = True Then
+                outString = EncryptData(outString, clsPrivatePassWD)
+            End If
+            Return outString
+        Catch ex As Exception
+            LogEvent(0, "DAL", CallID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
+            Return ""
+        End Try
+
+    End Function
+
+    ''' <summary>
+    ''' salt|installation code|advanced|enterprise|mass|bulk|encryption|viewer only, each "A" when
+    ''' activated on an authorized installation, else "T:trial end date:counter".
+    ''' </summary>
+    Private Function CreatePrivateDataChunk3(ByVal EncryptOutput As Boolean) As String
+
+        Dim CallID As Int16 = 1212
+
+        Dim outString As String = Nothing
+        Try
+            With clsCurrentSoftwareState
+                outString = GenerateSalt(15) & "|" & .InstallationCode & "|" & _
+                    ModuleFlag(.Level = SDL.SoftwareLevels.Advanced Or .Level = SDL.SoftwareLevels.Enterprise, .TrialDate, 0) & "|" & _
+                    ModuleFlag(.Level = SDL.SoftwareLevels.Enterprise, .HasServiceTrialDate, .HasServiceTrialCounter) & "|" & _
+                    ModuleFlag(.HasMassEnabled, .HasMassTrialDate, .HasMassTrialCounter) & "|" & _
+                    ModuleFlag(.HasBulkEnabled, .HasBulkTrialDate, .HasBulkTrialCounter) & "|" & _
+                    ModuleFlag(.HasEncryptionEnabled, .HasEncryptionTrialDate, .HasEncryptionTrialCounter) & "|" & _
+                    ModuleFlag(.HasViewerOnlyMode, .HasViewerTrialDate, .HasViewerTrialCounter)
+            End With
+            If EncryptOutput = True Then
+                outString = EncryptData(outString, clsPrivatePassWD)
+            End If
+            Return outString
+        Catch ex As Exception
+            LogEvent(0, "DAL", CallID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
+            Return ""
+        End Try
+
+    End Function
+
+    ''' <summary>
+    ''' A module counts as activated only on an authorized installation; a trial keeps its date.
+    ''' </summary>
+    Private Function ModuleFlag(ByVal Enabled As Boolean, ByVal TrialDate As Date, ByVal Counter As Short) As String
+        If Enabled AndAlso clsCurrentSoftwareState.Authorized Then Return "A"
+        Return "T:" & TrialDate.ToShortDateString & ":" & Counter
     End Function
 
     ''' <summary>
@@ -347,8 +409,8 @@ Partial Public Class DAL
         Dim InstallFileName As String
         Dim TrialEndDate As Date
         Dim Created As String
-        If clsCurrentSoftwareSettings.DebugLevel >= SDL.DebugLevels.Medium Then
-            LogEvent(SDL.LogLevels.Software, "DAL", CallID, "Entering proceedure", "")
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.Medium Then
+            LogEvent(0, "DAL", CallID, "Entering proceedure", "")
         End If
 
         Try
@@ -455,14 +517,14 @@ Partial Public Class DAL
 
         Catch ex As Exception
 
-            LogEvent(SDL.LogLevels.Software, "DAL", CallID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
+            LogEvent(0, "DAL", CallID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
             RaiseEvent ErrorHasHappened("Error loading system information ID:" & CallID.ToString, ex.Message, ex.StackTrace.ToString, False)
             Return False
 
         Finally
 
-            If clsCurrentSoftwareSettings.DebugLevel >= SDL.DebugLevels.Medium Then
-                LogEvent(SDL.LogLevels.Software, "DAL", CallID, "Exiting proceedure", "")
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.Medium Then
+                LogEvent(0, "DAL", CallID, "Exiting proceedure", "")
             End If
 
         End Try
@@ -477,8 +539,8 @@ Partial Public Class DAL
 
         Dim CallID As Int16 = 1220
 
-        If clsCurrentSoftwareSettings.DebugLevel >= SDL.DebugLevels.Medium Then
-            LogEvent(SDL.LogLevels.Software, "DAL", CallID, "Entering proceedure", "")
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.Medium Then
+            LogEvent(0, "DAL", CallID, "Entering proceedure", "")
         End If
 
         Try
@@ -525,12 +587,12 @@ Partial Public Class DAL
 
         Catch ex As Exception
 
-            LogEvent(SDL.LogLevels.Software, "DAL", CallID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
+            LogEvent(0, "DAL", CallID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
             Return False
 
         Finally
-            If clsCurrentSoftwareSettings.DebugLevel >= SDL.DebugLevels.Medium Then
-                LogEvent(SDL.LogLevels.Software, "DAL", CallID, "Exiting proceedure", "")
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.Medium Then
+                LogEvent(0, "DAL", CallID, "Exiting proceedure", "")
             End If
         End Try
 
@@ -545,8 +607,8 @@ Partial Public Class DAL
         Dim CallID As Int16 = 1225
         Dim clsSQLReader1 As SqlDataReader = Nothing
         Dim TempLines As String()
-        If clsCurrentSoftwareSettings.DebugLevel >= SDL.DebugLevels.Medium Then
-            LogEvent(SDL.LogLevels.Software, "DAL", CallID, "Entering proceedure", "")
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.Medium Then
+            LogEvent(0, "DAL", CallID, "Entering proceedure", "")
         End If
         Try
 
@@ -574,13 +636,13 @@ Partial Public Class DAL
 
         Catch ex As Exception
 
-            LogEvent(SDL.LogLevels.Software, "DAL", CallID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
+            LogEvent(0, "DAL", CallID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
             Return False
 
         Finally
 
-            If clsCurrentSoftwareSettings.DebugLevel >= SDL.DebugLevels.Medium Then
-                LogEvent(SDL.LogLevels.Software, "DAL", CallID, "Exiting proceedure", "")
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.Medium Then
+                LogEvent(0, "DAL", CallID, "Exiting proceedure", "")
             End If
             ' The reader is closed in Finally so it is released on both the success and the error
             ' path.
@@ -599,8 +661,8 @@ Partial Public Class DAL
 
         Dim CallID As Int16 = 1230
 
-        If clsCurrentSoftwareSettings.DebugLevel >= SDL.DebugLevels.Medium Then
-            LogEvent(SDL.LogLevels.Software, "DAL", CallID, "Entering proceedure", "")
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.Medium Then
+            LogEvent(0, "DAL", CallID, "Entering proceedure", "")
         End If
 
         Try
@@ -618,14 +680,14 @@ Partial Public Class DAL
 
         Catch ex As Exception
 
-            LogEvent(SDL.LogLevels.Software, "DAL", CallID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
+            LogEvent(0, "DAL", CallID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
             RaiseEvent ErrorHasHappened("Error loading system information ID:" & CallID.ToString, ex.Message, ex.StackTrace.ToString, False)
             Return False
 
         Finally
 
-            If clsCurrentSoftwareSettings.DebugLevel >= SDL.DebugLevels.Medium Then
-                LogEvent(SDL.LogLevels.Software, "DAL", CallID, "Exiting proceedure", "")
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.Medium Then
+                LogEvent(0, "DAL", CallID, "Exiting proceedure", "")
             End If
         End Try
 
@@ -647,8 +709,8 @@ Partial Public Class DAL
         Dim SR1 As StreamReader = Nothing
         Dim CallID As Int16 = 1235
 
-        If clsCurrentSoftwareSettings.DebugLevel >= SDL.DebugLevels.Medium Then
-            LogEvent(SDL.LogLevels.Software, "DAL", CallID, "Entering proceedure", "")
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.Medium Then
+            LogEvent(0, "DAL", CallID, "Entering proceedure", "")
         End If
 
         Try
@@ -692,14 +754,14 @@ Partial Public Class DAL
 
         Catch ex As Exception
 
-            LogEvent(SDL.LogLevels.Software, "DAL", CallID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
+            LogEvent(0, "DAL", CallID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
             RaiseEvent ErrorHasHappened("Error loading system information ID:" & CallID.ToString, ex.Message, ex.StackTrace.ToString, False)
             Return False
 
         Finally
 
-            If clsCurrentSoftwareSettings.DebugLevel >= SDL.DebugLevels.Medium Then
-                LogEvent(SDL.LogLevels.Software, "DAL", CallID, "Exiting proceedure", "")
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.Medium Then
+                LogEvent(0, "DAL", CallID, "Exiting proceedure", "")
             End If
 
         End Try
@@ -713,8 +775,8 @@ Partial Public Class DAL
 
         Dim SW1 As System.IO.StreamWriter = Nothing
         Dim CallID As Int16 = 1240
-        If clsCurrentSoftwareSettings.DebugLevel >= SDL.DebugLevels.Medium Then
-            LogEvent(SDL.LogLevels.Software, "DAL", CallID, "Entering proceedure", "")
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.Medium Then
+            LogEvent(0, "DAL", CallID, "Entering proceedure", "")
         End If
 
         Try
@@ -751,14 +813,14 @@ Partial Public Class DAL
 
         Catch ex As Exception
 
-            LogEvent(SDL.LogLevels.Software, "DAL", CallID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
+            LogEvent(0, "DAL", CallID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
             RaiseEvent ErrorHasHappened("Error loading system information ID:" & CallID.ToString, ex.Message, ex.StackTrace.ToString, False)
             Return False
 
         Finally
 
-            If clsCurrentSoftwareSettings.DebugLevel >= SDL.DebugLevels.Medium Then
-                LogEvent(SDL.LogLevels.Software, "DAL", CallID, "Exiting proceedure", "")
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.Medium Then
+                LogEvent(0, "DAL", CallID, "Exiting proceedure", "")
             End If
 
         End Try
@@ -771,8 +833,8 @@ Partial Public Class DAL
     Public Function PutUserData() As Boolean
 
         Dim CallID As Int16 = 1245
-        If clsCurrentSoftwareSettings.DebugLevel >= SDL.DebugLevels.Medium Then
-            LogEvent(SDL.LogLevels.Software, "DAL", CallID, "Entering proceedure", "")
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.Medium Then
+            LogEvent(0, "DAL", CallID, "Entering proceedure", "")
         End If
 
         Try
@@ -817,13 +879,13 @@ Partial Public Class DAL
 
         Catch ex As Exception
 
-            LogEvent(SDL.LogLevels.Software, "DAL", CallID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
+            LogEvent(0, "DAL", CallID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
             Return False
 
         Finally
 
-            If clsCurrentSoftwareSettings.DebugLevel >= SDL.DebugLevels.Medium Then
-                LogEvent(SDL.LogLevels.Software, "DAL", CallID, "Exiting proceedure", "")
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.Medium Then
+                LogEvent(0, "DAL", CallID, "Exiting proceedure", "")
             End If
 
         End Try

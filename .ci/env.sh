@@ -1,0 +1,13 @@
+# Environment for running the programs and tests here (source it: . .ci/env.sh).
+# The code builds its settings paths from these Windows variables with backslashes; MONO_IOMAP=all
+# lets Mono find them. Everything lands under .run/ in the checkout.
+ROOT=$(cd "$(dirname "${BASH_SOURCE[0]}")/.." && pwd)
+export RUN_DIR=${RUN_DIR:-$ROOT/.run}
+export COMMONPROGRAMFILES=$RUN_DIR/CommonFiles
+export APPDATA=$RUN_DIR/AppData
+export ALLUSERSPROFILE=$RUN_DIR/AllUsers
+export TEMP=$RUN_DIR/Temp
+export MONO_IOMAP=all
+export MONO_EVENTLOG_TYPE=local:$RUN_DIR/EventLog
+export DISPLAY=${DISPLAY:-:99}
+mkdir -p "$COMMONPROGRAMFILES" "$APPDATA" "$ALLUSERSPROFILE" "$TEMP" "$RUN_DIR/EventLog" "$RUN_DIR/sql"
