@@ -17,7 +17,7 @@ Namespace CrystalDecisions.Windows.Forms
         Inherits UserControl
 
         Private ReadOnly View As New TextBox With {.Multiline = True, .ReadOnly = True, .ScrollBars = ScrollBars.Both,
-                                                   .WordWrap = False, .Dock = DockStyle.Fill, .Font = New Font(FontFamily.GenericMonospace, 9)}
+                                                   .WordWrap = False, .TabStop = False, .Dock = DockStyle.Fill, .Font = New Font(FontFamily.GenericMonospace, 9)}
         Private Source As Object
 
         Public Property ActiveViewIndex As Integer = -1

@@ -311,8 +311,14 @@ Namespace CrystalDecisions.CrystalReports.Engine
             Dim Lines As New Queue(Of String)(ReportText().Split({vbCrLf}, StringSplitOptions.None))
             Using Document As New PrintDocument()
                 Document.DocumentName = Name
-                If PrintOptions.PrinterName <> "" Then Document.PrinterSettings.PrinterName = PrintOptions.PrinterName
-                If Not Document.PrinterSettings.IsValid Then Throw New InvalidPrinterException(Document.PrinterSettings)
+                ' The name is checked against the installed printers first: Mono fails on an unknown one.
+                If PrintOptions.PrinterName <> "" Then
+                    If Not PrinterSettings.InstalledPrinters.Cast(Of String)().Contains(PrintOptions.PrinterName) Then
+                        Throw New InvalidOperationException("Invalid printer specified: " & PrintOptions.PrinterName)
+                    End If
+                    Document.PrinterSettings.PrinterName = PrintOptions.PrinterName
+                End If
+                If Not Document.PrinterSettings.IsValid Then Throw New InvalidOperationException("Invalid printer specified: " & Document.PrinterSettings.PrinterName)
                 Document.PrinterSettings.Copies = CShort(Math.Max(1, nCopies))
                 Document.PrinterSettings.Collate = collated
                 If startPageN > 0 Then
