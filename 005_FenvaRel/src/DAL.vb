@@ -11,10 +11,10 @@ Partial Public Class DAL
     Public Event ErrorHasHappened As ErrorHasHappenedEventHandler
 
     ''' <summary>
-    ''' The connection and command are shared by every method. No method here opens the connection,
-    ''' so it must be open before the database methods run.
+    ''' The connection and command are shared by every method. Connect opens the connection, so
+    ''' it must have run before the database methods run.
     ''' </summary>
-    Private clsSQLConn1 As SqlConnection
+    Private clsSQLConn1 As New SqlConnection
     Private clsSQLCommand1 As SqlCommand
 
     ''' <summary>
@@ -469,8 +469,7 @@ Partial Public Class DAL
                 End If
             End If
 
-            ' The database copy is written only when the connection is already open. No method
-            ' here opens it.
+            ' The database copy is written only when Connect has already opened the connection.
             If clsSQLConn1.State = ConnectionState.Open Then
 
                 ' These updates have no WHERE clause, so every row of Syrotor_Config is set.
