@@ -13,7 +13,7 @@ Public Class Export
 
     ''' <summary>
     ''' Windows edit-control message that returns the character nearest a client point;
-    ''' TextBoxCursorPos uses it to place the caret while dragging.
+    ''' TextBoxCursorPos asks the text box for it through GetCharIndexFromPosition.
     ''' </summary>
     Private Const EM_CHARFROMPOS = &HD7
     Private Declare Function SendMessageLong Lib "user32" Alias "SendMessageA" (ByVal hWnd As IntPtr, ByVal wMsg As Int32, ByVal wParam As Int32, ByVal lParam As Int32) As Long
@@ -134,10 +134,8 @@ Public Class Export
         Dim pt As Point
 
         pt = txtFileName.PointToClient(New System.Drawing.Point(X, Y))
-        ' lParam packs the client point with x in the low word and y in the high word. For
-        ' example, (10, 5) gives 10 + 5 * 65536 = 327690. The result's low word is the character
-        ' index, so it is masked with &HFFFF.
-        Return SendMessageLong(txt.Handle, EM_CHARFROMPOS, 0, pt.X + (pt.Y * 65536)) And &HFFFF&
+        ' The text box answers EM_CHARFROMPOS itself: user32's SendMessageA exists only on Windows.
+        Return txt.GetCharIndexFromPosition(pt)
 
     End Function
 
@@ -508,9 +506,9 @@ Public Class Export
         ElseIf optAttachDOXLS.Checked Then
             CLS_ExportObject.AttachmentType = AttachType.DOXLS
         ElseIf optAttachHTML32.Checked Then
-            CLS_ExportObject.AttachmentType = AttachType.HTML32
+            CLS_ExportObject.AttachmentType = AttachType.HTML3
         ElseIf optAttachHTML.Checked Then
-            CLS_ExportObject.AttachmentType = AttachType.HTML40
+            CLS_ExportObject.AttachmentType = AttachType.HTML4
         ElseIf optAttachPDF.Checked Then
             CLS_ExportObject.AttachmentType = AttachType.PDF
         ElseIf optAttachRPT.Checked Then
@@ -520,7 +518,7 @@ Public Class Export
         ElseIf optAttachXLS.Checked Then
             CLS_ExportObject.AttachmentType = AttachType.XLS
         ElseIf optAttachSecurePDF.Checked Then
-            CLS_ExportObject.AttachmentType = AttachType.SecurePDF
+            CLS_ExportObject.AttachmentType = AttachType.SPDF
         End If
 
         'Save Check for all XLS Types Masters
@@ -572,9 +570,9 @@ Public Class Export
             If cmbExcelHeaderFooter.SelectedIndex = 0 Then
                 CLS_ExportObject.HeaderFooter = PageHeaderFooter.None
             ElseIf cmbExcelHeaderFooter.SelectedIndex = 1 Then
-                CLS_ExportObject.HeaderFooter = PageHeaderFooter.OnePerReport
+                CLS_ExportObject.HeaderFooter = PageHeaderFooter.Once
             ElseIf cmbExcelHeaderFooter.SelectedIndex = 2 Then
-                CLS_ExportObject.HeaderFooter = PageHeaderFooter.OnEachPage
+                CLS_ExportObject.HeaderFooter = PageHeaderFooter.EachPage
             End If
 
             CLS_ExportObject.PageBreak = chkCreatePageBreaks.Checked
@@ -613,22 +611,22 @@ Public Class Export
                         CLS_ExportObject.ReportSectionsOption = ExportSections.Export
 
                     Else
-                        CLS_ExportObject.ReportSectionsOption = ExportSections.ExportWithIsolatePageBreak
+                        CLS_ExportObject.ReportSectionsOption = ExportSections.ExportIsolated
 
                     End If
 
                 ElseIf optReportSectionsNoExport.Checked Then
-                    CLS_ExportObject.ReportSectionsOption = ExportSections.NoExport
+                    CLS_ExportObject.ReportSectionsOption = ExportSections.DoNotExport
                 End If
 
                 If optGroupSectionsExport.Checked Then
                     If chkGroupIsolate.Checked = False Then
                         CLS_ExportObject.GroupSectionsOption = ExportSections.Export
                     Else
-                        CLS_ExportObject.GroupSectionsOption = ExportSections.ExportWithIsolatePageBreak
+                        CLS_ExportObject.GroupSectionsOption = ExportSections.ExportIsolated
                     End If
                 ElseIf optGroupSectionsNoExport.Checked Then
-                    CLS_ExportObject.GroupSectionsOption = ExportSections.NoExport
+                    CLS_ExportObject.GroupSectionsOption = ExportSections.DoNotExport
                 End If
 
 
@@ -730,9 +728,9 @@ Public Class Export
             optAttachDOC.Checked = True
         ElseIf CLS_ExportObject.AttachmentType = AttachType.DOXLS Then
             optAttachDOXLS.Checked = True
-        ElseIf CLS_ExportObject.AttachmentType = AttachType.HTML32 Then
+        ElseIf CLS_ExportObject.AttachmentType = AttachType.HTML3 Then
             optAttachHTML32.Checked = True
-        ElseIf CLS_ExportObject.AttachmentType = AttachType.HTML40 Then
+        ElseIf CLS_ExportObject.AttachmentType = AttachType.HTML4 Then
             optAttachHTML.Checked = True
         ElseIf CLS_ExportObject.AttachmentType = AttachType.PDF Then
             optAttachPDF.Checked = True
@@ -742,7 +740,7 @@ Public Class Export
             optAttachTXT.Checked = True
         ElseIf CLS_ExportObject.AttachmentType = AttachType.XLS Then
             optAttachXLS.Checked = True
-        ElseIf CLS_ExportObject.AttachmentType = AttachType.SecurePDF Then
+        ElseIf CLS_ExportObject.AttachmentType = AttachType.SPDF Then
             optAttachSecurePDF.Checked = True
         End If
 
@@ -817,7 +815,7 @@ Public Class Export
             If CLS_ExportObject.ExportMode = CsvExportMode.Standard Then
 
                 cmbCSVExportMode.SelectedIndex = 0
-                If CLS_ExportObject.ReportSectionsOption = ExportSections.NoExport Then
+                If CLS_ExportObject.ReportSectionsOption = ExportSections.DoNotExport Then
                     optReportSectionsNoExport.Checked = True
                     chkReportIsolate.Checked = False
 
@@ -825,12 +823,12 @@ Public Class Export
                     optReportSectionsExport.Checked = True
                     chkReportIsolate.Checked = False
 
-                ElseIf CLS_ExportObject.ReportSectionsOption = ExportSections.ExportWithIsolatePageBreak Then
+                ElseIf CLS_ExportObject.ReportSectionsOption = ExportSections.ExportIsolated Then
                     optReportSectionsExport.Checked = True
                     chkReportIsolate.Checked = True
                 End If
 
-                If CLS_ExportObject.GroupSectionsOption = ExportSections.NoExport Then
+                If CLS_ExportObject.GroupSectionsOption = ExportSections.DoNotExport Then
                     optGroupSectionsNoExport.Checked = True
                     chkGroupIsolate.Checked = False
 
@@ -838,7 +836,7 @@ Public Class Export
                     optGroupSectionsExport.Checked = True
                     chkGroupIsolate.Checked = False
 
-                ElseIf CLS_ExportObject.GroupSectionsOption = ExportSections.ExportWithIsolatePageBreak Then
+                ElseIf CLS_ExportObject.GroupSectionsOption = ExportSections.ExportIsolated Then
                     optGroupSectionsExport.Checked = True
                     chkGroupIsolate.Checked = True
                 End If
@@ -852,7 +850,7 @@ Public Class Export
         End If
 
         'load hidden options for secure PDF Export
-        If CLS_ExportObject.AttachmentType = AttachType.SecurePDF Then
+        If CLS_ExportObject.AttachmentType = AttachType.SPDF Then
 
             If CLS_ExportObject.MasterPasswordType = SecurePDFPassType.Auto Then
                 optSecureAutoMaster.Checked = True

@@ -12,7 +12,7 @@ Partial Public Class Items
     Private WithEvents SyrotorDataAccess As FenvaRel.DAL
 
     Private cls_ItemObject As New FenvaRel.SDL.ItemDetail
-    Private WithEvents MyReportsParameters As ReportParameters = Nothing
+    Private MyReportsParameters() As FenvaRel.SDL.ParameterObject = Nothing
     Private cls_DatabaseConnection As New OdbcConnection
     Private WithEvents cls_BackgroundWorker As System.ComponentModel.BackgroundWorker
 
@@ -124,23 +124,23 @@ Partial Public Class Items
             End If
             If Me.cls_ItemObject.Encrypt = FenvaRel.SDL.EncryptAttachments.Enabled Then
                 Me.chkEnableEncryption.Checked = True
-                If Me.cls_ItemObject.AttachmentType = FenvaRel.SDL.AttachmentType.Encrypted Then
+                If Me.cls_ItemObject.AttachmentType = FenvaRel.SDL.AttachmentType.AttachEXE Then
                     Me.optEncyptionEXE.Checked = True
-                ElseIf Me.cls_ItemObject.AttachmentType = FenvaRel.SDL.AttachmentType.Binary Then
+                ElseIf Me.cls_ItemObject.AttachmentType = FenvaRel.SDL.AttachmentType.AttachZip Then
                     Me.optEncyptionZip.Checked = True
                 End If
 
                 ' A password is shown only for the email and constant types. A random password is
                 ' never shown, so its boxes are cleared.
-                If Me.cls_ItemObject.PasswordType = FenvaRel.SDL.PasswordType.EmailPassword Then
+                If Me.cls_ItemObject.PasswordType = FenvaRel.SDL.PasswordType.SendPassword Then
                     Me.optEncyptionSendPassword.Checked = True
                     Me.txtConfirmPassword.Text = Me.cls_ItemObject.Password
                     Me.txtPassword.Text = Me.cls_ItemObject.Password
-                ElseIf Me.cls_ItemObject.PasswordType = FenvaRel.SDL.PasswordType.DontKnowPassword Then
+                ElseIf Me.cls_ItemObject.PasswordType = FenvaRel.SDL.PasswordType.SendRandam Then
                     Me.optEncyptionSendRandom.Checked = True
                     Me.txtConfirmPassword.Text = ""
                     Me.txtPassword.Text = ""
-                ElseIf Me.cls_ItemObject.PasswordType = FenvaRel.SDL.PasswordType.ConstantPassword Then
+                ElseIf Me.cls_ItemObject.PasswordType = FenvaRel.SDL.PasswordType.UsePassword Then
                     Me.optEncyptionUsePassword.Checked = True
                     Me.txtConfirmPassword.Text = Me.cls_ItemObject.Password
                     Me.txtPassword.Text = Me.cls_ItemObject.Password
@@ -149,7 +149,7 @@ Partial Public Class Items
                 Me.chkEnableEncryption.Checked = False
             End If
 
-            If Me.cls_ItemObject.ErrorMode.ErrorType = FenvaRel.SDL.ErrorType.[Continue] Then
+            If Me.cls_ItemObject.ErrorMode.ErrorType = FenvaRel.SDL.ErrorType.Proceed Then
                 Me.optErrorContinue.Checked = True
             ElseIf Me.cls_ItemObject.ErrorMode.ErrorType = FenvaRel.SDL.ErrorType.Fail Then
                 Me.optErrorFail.Checked = True
@@ -160,13 +160,13 @@ Partial Public Class Items
             Me.txtErrorPause.Text = CStr(cls_ItemObject.ErrorMode.ErrorPause)
             Me.txtErrorRetry.Text = CStr(cls_ItemObject.ErrorMode.ErrorRetry)
 
-            If Me.cls_ItemObject.ImportType = FenvaRel.SDL.ParmImportType.Disabled Then
+            If Me.cls_ItemObject.ImportType = FenvaRel.SDL.ParmImportType.ImportDisabled Then
                 Me.optImportTypeDisabled.Checked = True
             Else
 
-                If Me.cls_ItemObject.ImportType = FenvaRel.SDL.ParmImportType.Dynamic Then
+                If Me.cls_ItemObject.ImportType = FenvaRel.SDL.ParmImportType.ImportDynamic Then
                     Me.optImportTypeDynamic.Checked = True
-                ElseIf Me.cls_ItemObject.ImportType = FenvaRel.SDL.ParmImportType.[Static] Then
+                ElseIf Me.cls_ItemObject.ImportType = FenvaRel.SDL.ParmImportType.ImportStatic Then
                     Me.optImportTypeStatic.Checked = True
                 End If
 

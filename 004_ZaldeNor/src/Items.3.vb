@@ -24,7 +24,7 @@ Partial Public Class Items
         Dim mycounter As Integer
         Dim MyDSNRemove As Short
         Dim myCountTrue As Boolean
-        Dim ac As Integer
+        Dim ac As IntPtr
         Dim bc As Boolean
 
         Try
@@ -33,7 +33,7 @@ Partial Public Class Items
             SQLAllocEnv(ac)
             henv = ac
             'Check proceed            
-            myCountTrue = (henv) = 0
+            myCountTrue = (henv = IntPtr.Zero)
             If (myCountTrue = False) Then
 
                 'Initialize Variable
@@ -194,7 +194,7 @@ Partial Public Class Items
                 Me.Refresh()
                 Application.DoEvents()
 
-                myReport = New RaldeRo.TallaBexClass(, True)
+                myReport = New RaldeRo.TallaBexClass(False, True)
 
 
                 If (myReport.LoadRPTIDNum(cmbReportList.SelectedValue)) = True Then
@@ -413,13 +413,13 @@ Partial Public Class Items
         '0=no
         '1=yes
         If (chkEnableEncryption.Checked = True) Then
-            cls_ItemObject.Encrypt = EncryptAttachments.Yes
+            cls_ItemObject.Encrypt = EncryptAttachments.Enabled
 
             '--------Encryption Type-------------------
             If (optEncyptionEXE.Checked = True) Then
-                cls_ItemObject.AttachmentType = FenvaRel.SDL.AttachmentType.Self_Extracting
+                cls_ItemObject.AttachmentType = FenvaRel.SDL.AttachmentType.AttachEXE
             ElseIf (optEncyptionZip.Checked = True) Then
-                cls_ItemObject.AttachmentType = FenvaRel.SDL.AttachmentType.Zip
+                cls_ItemObject.AttachmentType = FenvaRel.SDL.AttachmentType.AttachZip
             End If
             '--------------------------------------------
 
@@ -431,7 +431,7 @@ Partial Public Class Items
                 ' whatever Password the item already held.
                 cls_ItemObject.Password = txtPassword.Text
             ElseIf (optEncyptionSendRandom.Checked = True) Then
-                cls_ItemObject.PasswordType = FenvaRel.SDL.PasswordType.SendRandom
+                cls_ItemObject.PasswordType = FenvaRel.SDL.PasswordType.SendRandam
             ElseIf (optEncyptionUsePassword.Checked = True) Then
                 cls_ItemObject.PasswordType = FenvaRel.SDL.PasswordType.UsePassword
                 cls_ItemObject.Password = txtPassword.Text
@@ -439,18 +439,18 @@ Partial Public Class Items
 
             '--------------------------------------------
         Else
-            cls_ItemObject.Encrypt = EncryptAttachments.No
+            cls_ItemObject.Encrypt = EncryptAttachments.Disabled
         End If
 
         'ImportType
         If (optImportTypeDisabled.Checked = True) Then
             ' Disabled and Static both store No. The import fields are written only for Dynamic,
             ' so other modes keep earlier values.
-            cls_ItemObject.ImportType = ParmImportType.No
+            cls_ItemObject.ImportType = ParmImportType.ImportDisabled
         ElseIf (optImportTypeStatic.Checked = True) Then
-            cls_ItemObject.ImportType = ParmImportType.No
+            cls_ItemObject.ImportType = ParmImportType.ImportDisabled
         ElseIf (optImportTypeDynamic.Checked = True) Then
-            cls_ItemObject.ImportType = ParmImportType.Yes
+            cls_ItemObject.ImportType = ParmImportType.ImportDynamic
             ' Reverses the "DSN    (Desc)" format built in GetAllDSN by taking the text before "("
             ' and trimming it. If the text has no "(", IndexOf gives -1 and Substring throws.
             cls_ItemObject.ImportDSNName = cmbDSNList.Text.Substring(0, cmbDSNList.Text.IndexOf("(") - 1).Trim
@@ -465,7 +465,7 @@ Partial Public Class Items
 
         'Error Mode
         If (optErrorContinue.Checked = True) Then
-            cls_ItemObject.ErrorMode.ErrorType = FenvaRel.SDL.ErrorType.Continue
+            cls_ItemObject.ErrorMode.ErrorType = FenvaRel.SDL.ErrorType.Proceed
         ElseIf (optErrorFail.Checked = True) Then
             cls_ItemObject.ErrorMode.ErrorType = FenvaRel.SDL.ErrorType.Fail
         ElseIf (optErrorPause.Checked = True) Then

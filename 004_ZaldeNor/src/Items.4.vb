@@ -216,9 +216,9 @@ Partial Public Class Items
             Next
 
             If cls_HtmlExport40 = True Then
-                Tmp_Attach_Obj.AttachmentType = SDL.AttachType.Html4_For_IE
+                Tmp_Attach_Obj.AttachmentType = SDL.AttachType.HTML4
             Else
-                Tmp_Attach_Obj.AttachmentType = SDL.AttachType.Image_GIF
+                Tmp_Attach_Obj.AttachmentType = SDL.AttachType.HTML3
             End If
 
             ' The file name is "Attachment.HTML" whichever attachment type was chosen above.
@@ -253,7 +253,7 @@ Partial Public Class Items
 
         Tmp = MessageBox.Show("Do you wish to rest all the statictics for this report item?", "Reset Statictics", MessageBoxButtons.YesNo)
 
-        If Tmp = Windows.Forms.DialogResult.Yes Then
+        If Tmp = System.Windows.Forms.DialogResult.Yes Then
 
             ' Only the displayed fields are zeroed here.
             Me.txtLastProcessingTime.Text = "0"
@@ -301,7 +301,7 @@ Partial Public Class Items
                 'Set the Apply
                 If MyReportsParameters(g).Apply = SDL.ParmApply.Before Then
                     Me.optApplyBefore.Checked = True
-                ElseIf MyReportsParameters(g).Apply = SDL.ParmApply.Default Then
+                ElseIf MyReportsParameters(g).Apply = SDL.ParmApply.Normal Then
                     Me.optApplyDefault.Checked = True
                 ElseIf MyReportsParameters(g).Apply = SDL.ParmApply.After Then
                     Me.optApplyAfter.Checked = True
@@ -350,7 +350,7 @@ Partial Public Class Items
                         Me.cmbCurrentValue1.Items.Add(MyReportsParameters(g).DefaultValues(h))
                     Next
 
-                ElseIf (MyReportsParameters(g).ParmKind = SDL.ParmKind.Ranged) Then
+                ElseIf (MyReportsParameters(g).ParmKind = SDL.ParmKind.Range) Then
 
                     grdParameters.Columns.Clear()
                     Me.grdParameters.Rows.Clear()
@@ -490,7 +490,7 @@ Partial Public Class Items
         If optApplyBefore.Checked = True Then
             optApplyBefore.Tag = SDL.ParmApply.Before
         ElseIf optApplyDefault.Checked = True Then
-            optApplyBefore.Tag = SDL.ParmApply.Default
+            optApplyBefore.Tag = SDL.ParmApply.Normal
         ElseIf optApplyAfter.Checked = True Then
             optApplyBefore.Tag = SDL.ParmApply.After
         End If
@@ -620,7 +620,7 @@ Partial Public Class Items
 
     End Sub
 
-    Private Sub mnuExportEdit_Click()
+    Private Sub mnuExportEdit_Click() Handles mnuExportEdit.Click
 
         Dim TmpAddWnd As Export
 
@@ -660,7 +660,7 @@ Partial Public Class Items
 
     Private Sub Items_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 
-        Dim tempResult As Windows.Forms.DialogResult
+        Dim tempResult As System.Windows.Forms.DialogResult
 
         ' Only an item not yet saved prompts. Yes goes through the normal Save button path,
         ' including the ItemSaved event.
@@ -668,15 +668,15 @@ Partial Public Class Items
 
             tempResult = MessageBox.Show("Do you want to save this Item?", "Save", MessageBoxButtons.YesNoCancel)
 
-            If tempResult = Windows.Forms.DialogResult.Yes Then
+            If tempResult = System.Windows.Forms.DialogResult.Yes Then
                 cmdSave.PerformClick()
 
-            ElseIf tempResult = Windows.Forms.DialogResult.No Then
+            ElseIf tempResult = System.Windows.Forms.DialogResult.No Then
                 ' remove the Item from the database 
                 ' because it was cancelled before being saved.
                 SyrotorDataAccess.DeleteItemObject(cls_ItemIDNum)
 
-            ElseIf tempResult = Windows.Forms.DialogResult.Cancel Then
+            ElseIf tempResult = System.Windows.Forms.DialogResult.Cancel Then
                 'cancel the form closing
                 e.Cancel = True
             End If

@@ -99,13 +99,13 @@ Partial Public Class Items
     ''' terminator, and the caller uses them to trim the padding. For example, a 256-character
     ''' buffer that comes back with NameLength1Ptr = 9 holds a 9-character name.
     ''' </summary>
-    Public Declare Ansi Function SQLDataSources Lib "odbc32.dll" (ByVal EnvironmentHandle As Integer, ByVal Direction As Short, ByVal ServerName As String, ByVal BufferLength1 As Short, ByRef NameLength1Ptr As Short, ByVal Description As String, ByVal BufferLength2 As Short, ByRef NameLength2Ptr As Short) As Short
+    Public Declare Ansi Function SQLDataSources Lib "odbc32.dll" (ByVal EnvironmentHandle As IntPtr, ByVal Direction As Short, ByVal ServerName As String, ByVal BufferLength1 As Short, ByRef NameLength1Ptr As Short, ByVal Description As String, ByVal BufferLength2 As Short, ByRef NameLength2Ptr As Short) As Short
     ''' <summary>
     ''' On success this returns 0 (SQL_SUCCESS) and writes the new environment handle into env. Any
     ''' other return leaves no usable handle. Every handle allocated here has to be released with
     ''' SQLFreeEnv once enumeration ends.
     ''' </summary>
-    Private Declare Ansi Function SQLAllocEnv Lib "ODBC32.DLL" (ByRef env As Integer) As Short
+    Private Declare Ansi Function SQLAllocEnv Lib "ODBC32.DLL" (ByRef env As IntPtr) As Short
     ''' <summary>
     ''' This frees the environment from SQLAllocEnv. After it runs, do not pass that handle to
     ''' SQLDataSources again.

@@ -10,11 +10,9 @@ Partial Public Class Job
 
     Public Function TextBoxCursorPos(ByVal txt As TextBox, ByVal X As Single, ByVal Y As Single) As Long
         Dim screenPoint As Point = New Point(CInt(X), CInt(Y))
-        Dim clientPoint As Point = txtEmailBody.PointToClient(screenPoint)
-        ' Packs the client point into the message argument with X in the low word and Y in the
-        ' high word, e.g. X=10, Y=3 gives 10 + 3*65536 = 196618. The result is masked to its low
-        ' word, the character index, so only values 0 to 65535 come back.
-        TextBoxCursorPos = SendMessageLong(txt.Handle, EM_CHARFROMPOS, 0, clientPoint.X + clientPoint.Y * 65536) And 65535
+        Dim clientPoint As Point = txt.PointToClient(screenPoint)
+        ' The text box answers EM_CHARFROMPOS itself: user32's SendMessageA exists only on Windows.
+        TextBoxCursorPos = txt.GetCharIndexFromPosition(clientPoint)
     End Function
 
 #Region "Events"

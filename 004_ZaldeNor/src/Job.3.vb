@@ -18,7 +18,7 @@ Partial Public Class Job
         Me.Text = "Job Description     " & JobDetailDetails.Name & " (" & JobDetailDetails.IDNum.ToString & ")"
 
         Select Case JobDetailDetails.JobType
-            Case SDL.JobType.Alternative
+            Case SDL.JobType.Alternate
                 optTypeAlt.Checked = True
                 txtAltCommand.Text = JobDetailDetails.AltAppLocation
 
@@ -42,7 +42,7 @@ Partial Public Class Job
 
         ' Alternative jobs load only the command line. Export, encryption, error handling and
         ' archive settings stay at the form's defaults.
-        If JobDetailDetails.JobType <> SDL.JobType.Alternative Then
+        If JobDetailDetails.JobType <> SDL.JobType.Alternate Then
             If JobDetailDetails.ExportType = SDL.ExportType.Printer Then
                 optPrinter.Checked = True
 
@@ -115,7 +115,7 @@ Partial Public Class Job
                 chkEmailHTML.Checked = True
             End If
 
-            If JobDetailDetails.ExportType = SDL.ExportType.Email Or JobDetailDetails.ExportType = SDL.ExportType.FileEmail Or JobDetailDetails.ExportType = SDL.ExportType.FTPEmail Or JobDetailDetails.ExportType = SDL.ExportType.EmailEmbedded Then
+            If JobDetailDetails.ExportType = SDL.ExportType.Email Or JobDetailDetails.ExportType = SDL.ExportType.FileEmail Or JobDetailDetails.ExportType = SDL.ExportType.FTPEmail Or JobDetailDetails.ExportType = SDL.ExportType.EmbeddedEmail Then
                 txtEmailTo.Text = JobDetailDetails.EmailAddress
                 txtEmailCC.Text = JobDetailDetails.EmailCC
                 txtEmailBCC.Text = JobDetailDetails.EmailBCC
@@ -149,7 +149,7 @@ Partial Public Class Job
 
             If JobDetailDetails.ExportType = SDL.ExportType.Email Then optEmail.Checked = True
 
-            If JobDetailDetails.ExportType = SDL.ExportType.EmailEmbedded Then
+            If JobDetailDetails.ExportType = SDL.ExportType.EmbeddedEmail Then
                 optEmbeddedEmail.Checked = True
 
                 ' An HtmlType other than these two leaves both HTML options as they were.
@@ -182,14 +182,14 @@ Partial Public Class Job
             Else
                 ' Encryption settings are loaded for every export type except embedded email,
                 ' including printer jobs, whose encryption group ExportVia hides.
-                If JobDetailDetails.Encrypt = SDL.EncryptAttachments.Yes Then
+                If JobDetailDetails.Encrypt = SDL.EncryptAttachments.Enabled Then
                     chkEnableEncryption.Checked = True
 
                     ' A PasswordType outside these three leaves the password options unchanged.
                     ' The password fields are filled only for UsePassword.
-                    If JobDetailDetails.PasswordType = SDL.PasswordType.GenerateRandom Then
+                    If JobDetailDetails.PasswordType = SDL.PasswordType.SendRandam Then
                         optEncyptionSendRandom.Checked = True
-                    ElseIf JobDetailDetails.PasswordType = SDL.PasswordType.EmailPassword Then
+                    ElseIf JobDetailDetails.PasswordType = SDL.PasswordType.SendPassword Then
                         optEncyptionSendPassword.Checked = True
                     ElseIf JobDetailDetails.PasswordType = SDL.PasswordType.UsePassword Then
                         optEncyptionUsePassword.Checked = True
@@ -197,9 +197,9 @@ Partial Public Class Job
                         txtConfirmPassword.Text = JobDetailDetails.Password
                     End If
 
-                    If JobDetailDetails.AttachmentType = SDL.AttachmentType.ZIP Then
+                    If JobDetailDetails.AttachmentType = SDL.AttachmentType.AttachZip Then
                         optEncyptionZip.Checked = True
-                    ElseIf JobDetailDetails.AttachmentType = SDL.AttachmentType.EXE Then
+                    ElseIf JobDetailDetails.AttachmentType = SDL.AttachmentType.AttachEXE Then
                         optEncyptionEXE.Checked = True
                     End If
                 End If
@@ -207,7 +207,7 @@ Partial Public Class Job
 
             ' An ErrorType outside these three leaves the error options unchanged. The pause and
             ' retry values below are loaded whatever the type is.
-            If JobDetailDetails.ErrorMode.ErrorType = SDL.ErrorType.ErrorContinue Then
+            If JobDetailDetails.ErrorMode.ErrorType = SDL.ErrorType.Proceed Then
                 optErrorContinue.Checked = True
             ElseIf JobDetailDetails.ErrorMode.ErrorType = SDL.ErrorType.Fail Then
                 optErrorFail.Checked = True
@@ -312,7 +312,7 @@ Partial Public Class Job
         mnuItemAdd.PerformClick()
     End Sub
 
-    Private Sub JobTypeChanged()
+    Private Sub JobTypeChanged() Handles optTypeAlt.Click, optTypeBulk.Click, optTypeMass.Click, optTypeNormal.Click
         Dim ExportExists As Boolean
         Dim MassExists As Boolean
         Dim ReportExists As Boolean
@@ -440,7 +440,7 @@ Partial Public Class Job
     ''' Each branch sets every panel's visibility, so switching from one export option to another
     ''' leaves no panel from the previous choice showing. If no option is checked, nothing changes.
     ''' </summary>
-    Private Sub ExportVia()
+    Private Sub ExportVia() Handles optEmail.CheckedChanged, optFTP.CheckedChanged, optFTPEmail.CheckedChanged, optFile.CheckedChanged, optFileEmail.CheckedChanged, optPrinter.CheckedChanged, optEmbeddedEmail.CheckedChanged
         If optPrinter.Checked = True Then
             grpPrinter.Visible = True
             grpEmail.Visible = False

@@ -56,7 +56,7 @@ Partial Public Class Job
         If optTypeAlt.Checked Then
             ' An alternative-program job stores only the command. Export, e-mail, encryption,
             ' error and archive settings are not set in this branch.
-            myJob.JobType = FenvaRel.SDL.JobType.AltProgram
+            myJob.JobType = FenvaRel.SDL.JobType.Alternate
             myJob.AltAppLocation = txtAltCommand.Text
         Else
             If optTypeNormal.Checked Then
@@ -64,7 +64,7 @@ Partial Public Class Job
             ElseIf optTypeBulk.Checked Then
                 myJob.JobType = FenvaRel.SDL.JobType.Bulk
             ElseIf optTypeMass.Checked Then
-                myJob.JobType = FenvaRel.SDL.JobType.MassDistribution
+                myJob.JobType = FenvaRel.SDL.JobType.Mass
             End If
 
             If optPrinter.Checked Then
@@ -75,7 +75,7 @@ Partial Public Class Job
             ElseIf optEmail.Checked Then
                 myJob.ExportType = FenvaRel.SDL.ExportType.Email
             ElseIf optEmbeddedEmail.Checked Then
-                myJob.ExportType = FenvaRel.SDL.ExportType.EmbeddedInfoEmail
+                myJob.ExportType = FenvaRel.SDL.ExportType.EmbeddedEmail
                 ' The header, image and strip-HTML flags are saved only for embedded e-mail, as 1
                 ' or 0 rather than Boolean.
                 If optHtml32.Checked Then
@@ -128,7 +128,7 @@ Partial Public Class Job
 
             ' E-mail fields are saved only for the four export types that send mail. Printer, File
             ' and FTP jobs leave them unset.
-            If myJob.ExportType = FenvaRel.SDL.ExportType.Email Or myJob.ExportType = FenvaRel.SDL.ExportType.FileEmail Or myJob.ExportType = FenvaRel.SDL.ExportType.FTPEmail Or myJob.ExportType = FenvaRel.SDL.ExportType.EmbeddedInfoEmail Then
+            If myJob.ExportType = FenvaRel.SDL.ExportType.Email Or myJob.ExportType = FenvaRel.SDL.ExportType.FileEmail Or myJob.ExportType = FenvaRel.SDL.ExportType.FTPEmail Or myJob.ExportType = FenvaRel.SDL.ExportType.EmbeddedEmail Then
                 myJob.EmailAddress = txtEmailTo.Text
                 myJob.EmailCC = txtEmailCC.Text
                 myJob.EmailBCC = txtEmailBCC.Text
@@ -148,9 +148,9 @@ Partial Public Class Job
                 If optEncyptionSendRandom.Checked Then
                     ' A random password needs no typed value, so none is stored. The password
                     ' boxes are disabled for this choice.
-                    myJob.PasswordType = FenvaRel.SDL.PasswordType.RandomPassword
+                    myJob.PasswordType = FenvaRel.SDL.PasswordType.SendRandam
                 ElseIf optEncyptionSendPassword.Checked Then
-                    myJob.PasswordType = FenvaRel.SDL.PasswordType.SendPasswordWithPassword
+                    myJob.PasswordType = FenvaRel.SDL.PasswordType.SendPassword
                     ' Reading the confirm box is the same as reading txtPassword, because the
                     ' match check above has already passed.
                     myJob.Password = txtConfirmPassword.Text
@@ -161,9 +161,9 @@ Partial Public Class Job
 
                 ' If neither EXE nor ZIP is checked, AttachmentType is left unset.
                 If optEncyptionEXE.Checked Then
-                    myJob.AttachmentType = FenvaRel.SDL.AttachmentType.EXE
+                    myJob.AttachmentType = FenvaRel.SDL.AttachmentType.AttachEXE
                 ElseIf optEncyptionZip.Checked Then
-                    myJob.AttachmentType = FenvaRel.SDL.AttachmentType.ZIP
+                    myJob.AttachmentType = FenvaRel.SDL.AttachmentType.AttachZip
                 End If
 
             Else
@@ -171,11 +171,11 @@ Partial Public Class Job
             End If
 
             If optErrorContinue.Checked Then
-                myJob.ErrorMode.ErrorType = FenvaRel.SDL.ErrorType.ContinueJob
+                myJob.ErrorMode.ErrorType = FenvaRel.SDL.ErrorType.Proceed
             ElseIf optErrorFail.Checked Then
-                myJob.ErrorMode.ErrorType = FenvaRel.SDL.ErrorType.FailJob
+                myJob.ErrorMode.ErrorType = FenvaRel.SDL.ErrorType.Fail
             ElseIf optErrorPause.Checked Then
-                myJob.ErrorMode.ErrorType = FenvaRel.SDL.ErrorType.PauseJob
+                myJob.ErrorMode.ErrorType = FenvaRel.SDL.ErrorType.Pause
             End If
             ' Pause and retry are saved whatever error mode is chosen, even though the boxes are
             ' enabled only for Pause.
@@ -203,8 +203,8 @@ Partial Public Class Job
             myMassOptions.Password = txtMDautoPassword.Text
             ' If the mode is neither Auto nor Manual, only the ID, DSN, user and password are
             ' written.
-            If cls_CurrentMassSQLMode = FenvaRel.SDL.SQLMode.Auto Then
-                myMassOptions.SQLmode = FenvaRel.SDL.SQLMode.Auto
+            If cls_CurrentMassSQLMode = FenvaRel.SDL.SQLMode.AutoSQL Then
+                myMassOptions.SQLmode = FenvaRel.SDL.SQLMode.AutoSQL
                 myMassOptions.SQLText = txtMDautoCurrentSQL.Text
 
                 ' A typed table name overrides the table chosen in the combo.
@@ -293,8 +293,8 @@ Partial Public Class Job
                 Else
                     myMassOptions.EnableMassLogging = FenvaRel.SDL.EnabledDisabled.Disabled
                 End If
-            ElseIf cls_CurrentMassSQLMode = FenvaRel.SDL.SQLMode.Manual Then
-                myMassOptions.SQLmode = FenvaRel.SDL.SQLMode.Manual
+            ElseIf cls_CurrentMassSQLMode = FenvaRel.SDL.SQLMode.ManualSQL Then
+                myMassOptions.SQLmode = FenvaRel.SDL.SQLMode.ManualSQL
                 myMassOptions.SQLText = txtMDCurrentSQL.Text
 
                 myMassOptions.Variable1 = cmbMDmanVarLink1.Text
@@ -495,7 +495,7 @@ Partial Public Class Job
         TotalItemsRefresh()
     End Sub
 
-    Private Sub grdItems_CellClick()
+    Private Sub grdItems_CellClick() Handles grdItems.CellClick
         RefreshExportGrid()
     End Sub
 

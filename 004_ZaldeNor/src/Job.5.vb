@@ -50,7 +50,7 @@ Partial Public Class Job
             'Allocate an environment handle'
             SQLAllocEnv(Env)
             'Fail on zero'
-            If Env.ToInt32 <> 0 Then
+            If Env <> IntPtr.Zero Then
                 NameLength2 = 0
                 DescLength = 0
                 Ret = 0
@@ -69,9 +69,9 @@ Partial Public Class Job
 
                 ' SQL_SUCCESS is 0, and Ret starts at 0 so the first call is made. Listing stops
                 ' at the first result that is not SQL_SUCCESS.
-                Do While (Ret = SQL_SUCCESS)
+                Do While (Ret = SQLVals.SQL_SUCCESS)
                     'Get info about a list of servers
-                    Ret = SQLDataSources(Env.ToInt32, Direction, ServerNameString, 64, NameLength2, DescriptionString, 64, DescLength)
+                    Ret = SQLDataSources(Env, Direction, ServerNameString, 64, NameLength2, DescriptionString, 64, DescLength)
                     'We need to remove all small to large data BEFORE reading the next value in.  
                     ServerName = ""
                     Description = ""
@@ -106,7 +106,7 @@ Partial Public Class Job
             End If
         Finally
             'free the list, regardless of error status
-            If Env.ToInt32 <> 0 Then
+            If Env <> IntPtr.Zero Then
                 ' The environment handle is freed even when listing throws, but only if allocation
                 ' returned a non-zero handle.
                 SQLFreeEnv(Env)
@@ -114,7 +114,7 @@ Partial Public Class Job
         End Try
     End Sub
 
-    Private Sub cmdMDautoConnect_Click()
+    Private Sub cmdMDautoConnect_Click() Handles cmdMDautoConnect.Click
         Dim Exp As System.Exception
         AcceptButton = cmdSave
         ' The button caption is the connection state. CheckForConnection reads "Connect" to block
@@ -195,11 +195,11 @@ Partial Public Class Job
     ''' <summary>
     ''' The mode follows the selected master tab; any other tab leaves it unchanged.
     ''' </summary>
-    Private Sub MDSqlModeChange()
+    Private Sub MDSqlModeChange() Handles tabMDMaster.SelectedIndexChanged
         If tabMDMaster.SelectedTab Is tabMDMasterAuto Then
-            cls_CurrentMassSQLMode = SDL.SQLMode.Auto
+            cls_CurrentMassSQLMode = SDL.SQLMode.AutoSQL
         ElseIf tabMDMaster.SelectedTab Is tabMDMasterManual Then
-            cls_CurrentMassSQLMode = SDL.SQLMode.Custom
+            cls_CurrentMassSQLMode = SDL.SQLMode.ManualSQL
         End If
     End Sub
 
@@ -260,8 +260,8 @@ Partial Public Class Job
             End If
 
 
-            If MassInfo.SQLmode = SDL.SQLMode.Auto Then
-                cls_CurrentMassSQLMode = SDL.SQLMode.Auto
+            If MassInfo.SQLmode = SDL.SQLMode.AutoSQL Then
+                cls_CurrentMassSQLMode = SDL.SQLMode.AutoSQL
                 If Not LoadTablesNames() Then
                     Return False
                 End If
@@ -347,8 +347,8 @@ Partial Public Class Job
                 tabMDMaster.SelectTab("tabMDMasterAuto")
                 tabMDauto.SelectTab("tabMDautoPreview")
 
-            ElseIf MassInfo.SQLmode = SDL.SQLMode.Custom Then
-                cls_CurrentMassSQLMode = SDL.SQLMode.Custom
+            ElseIf MassInfo.SQLmode = SDL.SQLMode.ManualSQL Then
+                cls_CurrentMassSQLMode = SDL.SQLMode.ManualSQL
                 ' The SQL text must be set before the execute handler runs, because that handler
                 ' builds the column list the manual variables are loaded into.
                 txtMDCurrentSQL.Text = MassInfo.SQLText

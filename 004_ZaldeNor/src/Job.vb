@@ -147,7 +147,7 @@ Partial Public Class Job
     ''' to be released through SQLFreeEnv once enumeration ends, including when it ends early on an
     ''' error.
     ''' </summary>
-    Private Declare Function SQLAllocEnv Lib "ODBC32.DLL" (ByRef env As Integer) As Short
+    Private Declare Function SQLAllocEnv Lib "ODBC32.DLL" (ByRef env As IntPtr) As Short
     ''' <summary>
     ''' SQLFreeEnv releases the environment that SQLAllocEnv produced. It must be called only once
     ''' per handle and only after the last SQLDataSources call that uses it. A handle freed twice,
@@ -166,7 +166,7 @@ Partial Public Class Job
     ''' stops only on SQL_NO_DATA still ends.
     ''' </summary>
     Declare Function SQLDataSources Lib "odbc32.dll" _
-       (ByVal EnvironmentHandle As Integer,
+       (ByVal EnvironmentHandle As IntPtr,
         ByVal Direction As Short,
         ByVal ServerName As String,
         ByVal BufferLength1 As Short,

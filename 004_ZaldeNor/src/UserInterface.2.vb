@@ -134,7 +134,7 @@ Partial Public Class UserInterface
         ' text unchanged.
         If SyrotorDataAccess.clsCurrentSoftwareState.Authorized = False Then
             Select Case SyrotorDataAccess.clsCurrentSoftwareState.Level
-                Case FenvaRel.SDL.SoftwareLevels.Trial
+                Case FenvaRel.SDL.SoftwareLevels.Basic
                     tssSoftwareLevel.Text = "  Software Level: Trial (BASIC) Expires: " & SyrotorDataAccess.clsCurrentSoftwareState.TrialDate.ToShortDateString & "  "
                 Case FenvaRel.SDL.SoftwareLevels.Advanced
                     tssSoftwareLevel.Text = "  Software Level: Trial (ADVANCED) Expires: " & SyrotorDataAccess.clsCurrentSoftwareState.TrialDate.ToShortDateString & "  "
@@ -147,7 +147,7 @@ Partial Public Class UserInterface
             ' An authorized install with the Trial level is shown as BASIC, as in the program
             ' level label.
             Select Case SyrotorDataAccess.clsCurrentSoftwareState.Level
-                Case FenvaRel.SDL.SoftwareLevels.Trial
+                Case FenvaRel.SDL.SoftwareLevels.Basic
                     tssSoftwareLevel.Text = "  Software Level: BASIC  "
                 Case FenvaRel.SDL.SoftwareLevels.Advanced
                     tssSoftwareLevel.Text = "  Software Level: ADVANCED  "
@@ -189,7 +189,7 @@ Partial Public Class UserInterface
         'Load Current Software Level
         Select Case SyrotorDataAccess.clsCurrentSoftwareState.Level
             ' Only Enterprise includes the service module. Trial is shown as BASIC.
-            Case FenvaRel.SDL.SoftwareLevels.Trial
+            Case FenvaRel.SDL.SoftwareLevels.Basic
                 lblProgramLevel.Text = "BASIC"
                 lblHasServiceModule.Text = "Disabled"
             Case FenvaRel.SDL.SoftwareLevels.Advanced
@@ -364,7 +364,7 @@ Partial Public Class UserInterface
             ' The Trial level has already been labelled BASIC in Load, but it cannot run. End
             ' stops the process at once: FormClosing and the open-window check are not raised, and
             ' nothing after this line runs.
-            If SyrotorDataAccess.clsCurrentSoftwareState.Level = FenvaRel.SDL.SoftwareLevels.Trial Then
+            If SyrotorDataAccess.clsCurrentSoftwareState.Level = FenvaRel.SDL.SoftwareLevels.Basic Then
                 MessageBox.Show("Sorry, this Software level is currently not supported!  I must close.")
                 End
             Else
@@ -377,21 +377,21 @@ Partial Public Class UserInterface
                     cmdOptions.Enabled = True
                     cmdUser.Enabled = True
                 Else
-                    If SyrotorDataAccess.clsCurrentSoftwareState.ClientLevel = FenvaRel.SDL.ClientLevels.Admin Then
+                    If SyrotorDataAccess.clsCurrentSoftwareState.ClientLevel = FenvaRel.SDL.ClientLevels.MasterClient Then
                         cmdStartMainTimer.Enabled = True
                         cmdSchedule.Enabled = True
                         cmdStorage.Enabled = True
                         cmdOptions.Enabled = True
                         cmdUser.Enabled = True
                     Else
-                        If SyrotorDataAccess.clsCurrentSoftwareState.ClientLevel = FenvaRel.SDL.ClientLevels.AdminConfig Then
+                        If SyrotorDataAccess.clsCurrentSoftwareState.ClientLevel = FenvaRel.SDL.ClientLevels.Client Then
                             cmdStartMainTimer.Enabled = False
                             cmdSchedule.Enabled = True
                             cmdStorage.Enabled = True
                             cmdOptions.Enabled = False
                             cmdUser.Enabled = False
                         Else
-                            If SyrotorDataAccess.clsCurrentSoftwareState.ClientLevel = FenvaRel.SDL.ClientLevels.ViewerOnly Then
+                            If SyrotorDataAccess.clsCurrentSoftwareState.ClientLevel = FenvaRel.SDL.ClientLevels.Viewer Then
                                 cmdStartMainTimer.Enabled = False
                                 cmdSchedule.Enabled = False
                                 cmdStorage.Enabled = False
@@ -412,7 +412,7 @@ Partial Public Class UserInterface
 
 
         'Set the program so that when the computer boots system it starts correctly
-        If SyrotorDataAccess.clsCurrentSoftwareSettings.ServerStartUpMode = FenvaRel.SDL.ServiceStart.DoNothing Then
+        If SyrotorDataAccess.clsCurrentSoftwareSettings.ServerStartUpMode = FenvaRel.SDL.ServiceStart.Normal Then
             ' An unrecognised ServerStartUpMode leaves all three options as the designer set them.
             optNothing.Checked = True
         Else

@@ -63,15 +63,16 @@ Partial Public Class UserInterface
             grpTransferTo.Visible = True
             lblUserGroups.Visible = True
             cmdChangeClientType.Enabled = True
-            If SelectedClientObj.Locked = SDL.ClientLocked.Unlocked Then
+            ' The DAL stores a locked row as 0 (Disabled) and an unlocked one as 1 (Enabled).
+            If SelectedClientObj.Locked = SDL.EnabledDisabled.Disabled Then
                 chkClientLocked.Checked = True
-            ElseIf SelectedClientObj.Locked = SDL.ClientLocked.Locked Then
+            ElseIf SelectedClientObj.Locked = SDL.EnabledDisabled.Enabled Then
                 chkClientLocked.Checked = False
             End If
 
             ' NORMAL, MASTER and ADMIN users show their process groups, VIEWER users show the
             ' report tree, and service modules show neither.
-            If SelectedClientObj.ClientType = SDL.ClientLevels.NORMAL Then
+            If SelectedClientObj.ClientType = SDL.ClientLevels.Client Then
                 optClientNormal.Checked = True
                 'populate the list
                 grdUserProcessGroups.DataSource = SyrotorDataAccess.GetUsersProcessGroups(SelectedClientObj.ID).Tables(0)
@@ -94,7 +95,7 @@ Partial Public Class UserInterface
                 grdUserProcessGroups.DataSource = SyrotorDataAccess.GetUsersProcessGroups(SelectedClientObj.ID).Tables(0)
                 Label58.Visible = False
                 trvReportList.Visible = False
-            ElseIf SelectedClientObj.ClientType = SDL.ClientLevels.PROXY_SERVICE Then
+            ElseIf SelectedClientObj.ClientType = SDL.ClientLevels.Service Then
                 'hide the list 
                 Label58.Visible = False
                 trvReportList.Visible = False
@@ -104,7 +105,7 @@ Partial Public Class UserInterface
                 grpTransferTo.Visible = False
                 lblUserGroups.Visible = False
 
-            ElseIf SelectedClientObj.ClientType = SDL.ClientLevels.ADMIN Then
+            ElseIf SelectedClientObj.ClientType = SDL.ClientLevels.MasterClient Then
 
                 'hide the list 
                 Label58.Visible = False
@@ -179,7 +180,7 @@ Partial Public Class UserInterface
             ' The decrypted type text is compared with the enum values. A row with any other type
             ' is added to neither the tree nor the combo.
             Select Case arrData3(1)
-                Case SDL.ClientLevels.NORMAL  '4
+                Case SDL.ClientLevels.Client  '4
                     trvClientList.Nodes("nodClients").Nodes.Add(TreeNode)
                     ' The "(ID) NAME" format is parsed back by cmdTransfer_Click; keep both in
                     ' step.
@@ -187,12 +188,12 @@ Partial Public Class UserInterface
                 Case SDL.ClientLevels.MASTER '5
                     trvClientList.Nodes("nodMaster").Nodes.Add(TreeNode)
                     cmbCurrentUsers.Items.Add("(" & TreeNode.Name & ") " & TreeNode.Text)
-                Case SDL.ClientLevels.PROXY_SERVICE '6
+                Case SDL.ClientLevels.Service '6
                     ' Service modules are listed by computer name and are never offered as
                     ' transfer targets in cmbCurrentUsers.
                     TreeNode.Text = arrData2(1).ToUpper
                     trvClientList.Nodes("nodService").Nodes.Add(TreeNode)
-                Case SDL.ClientLevels.ADMIN '8
+                Case SDL.ClientLevels.MasterClient '8
                     trvClientList.Nodes("nodAdminClients").Nodes.Add(TreeNode)
                     cmbCurrentUsers.Items.Add("(" & TreeNode.Name & ") " & TreeNode.Text)
                 Case SDL.ClientLevels.VIEWER '9
@@ -325,13 +326,13 @@ Partial Public Class UserInterface
         If optClientMaster.Checked = True Then
             optClientMaster.Tag = SDL.ClientLevels.MASTER
         ElseIf optClientAdmin.Checked = True Then
-            optClientMaster.Tag = SDL.ClientLevels.ADMIN
+            optClientMaster.Tag = SDL.ClientLevels.MasterClient
         ElseIf optClientNormal.Checked = True Then
-            optClientMaster.Tag = SDL.ClientLevels.NORMAL
+            optClientMaster.Tag = SDL.ClientLevels.Client
         ElseIf optClientViewer.Checked = True Then
             optClientMaster.Tag = SDL.ClientLevels.VIEWER
         ElseIf optClientService.Checked = True Then
-            optClientMaster.Tag = SDL.ClientLevels.PROXY_SERVICE
+            optClientMaster.Tag = SDL.ClientLevels.Service
         End If
     End Sub
 

@@ -303,19 +303,19 @@ Partial Public Class UserInterface
                     mFTPSite.PortNum = txtFTPPortNum.Text()
                     ' For anonymous login the user name and password are not set on the record.
                     If chkFTPAnonymous.Checked Then
-                        mFTPSite.AnonymousLogin = SDL.LoginType.AnonymousYes
+                        mFTPSite.AnonymousLogin = SDL.LoginType.Anonymous
                     Else
-                        mFTPSite.AnonymousLogin = SDL.LoginType.AnonymousNo
+                        mFTPSite.AnonymousLogin = SDL.LoginType.User
                         mFTPSite.UserName = txtFTPUserName.Text
                         mFTPSite.Password = txtFTPPassword.Text
                     End If
                     ' If no security option is checked, SecurityMode keeps its default value.
                     If optFTPSecNone.Checked Then
-                        mFTPSite.SecurityMode = SDL.ServerSecurity.NoSecurity
+                        mFTPSite.SecurityMode = SDL.ServerSecurity.None
                     ElseIf optFTPSecAuthTLS.Checked Then
-                        mFTPSite.SecurityMode = SDL.ServerSecurity.AuthTLS
+                        mFTPSite.SecurityMode = SDL.ServerSecurity.AuthSSLTSL
                     ElseIf optFTPSecSSL.Checked Then
-                        mFTPSite.SecurityMode = SDL.ServerSecurity.SSL
+                        mFTPSite.SecurityMode = SDL.ServerSecurity.ImplicitSSL
                     ElseIf optFTPSFTP.Checked Then
                         mFTPSite.SecurityMode = SDL.ServerSecurity.SFTP
                     End If
@@ -444,7 +444,7 @@ Partial Public Class UserInterface
 
         ' Branch-level clients get only their own client ID's groups; every other level passes 0.
         ' The late and held grids below use the same rule.
-        If SyrotorDataAccess.clsCurrentSoftwareState.ClientLevel = SDL.ClientLevels.Branch Then
+        If SyrotorDataAccess.clsCurrentSoftwareState.ClientLevel = SDL.ClientLevels.Client Then
             rptInfo = SyrotorDataAccess.GetOnTimeProcessGroups(SyrotorDataAccess.clsCurrentSoftwareState.ClientIDNum)
         Else
             rptInfo = SyrotorDataAccess.GetOnTimeProcessGroups(0)
@@ -485,7 +485,7 @@ Partial Public Class UserInterface
         End If
 
         'late group
-        If SyrotorDataAccess.clsCurrentSoftwareState.ClientLevel = SDL.ClientLevels.Branch Then
+        If SyrotorDataAccess.clsCurrentSoftwareState.ClientLevel = SDL.ClientLevels.Client Then
             rptInfo = SyrotorDataAccess.GetAllLateProcessGroups(SyrotorDataAccess.clsCurrentSoftwareState.ClientIDNum)
         Else
             rptInfo = SyrotorDataAccess.GetAllLateProcessGroups(0)
@@ -517,7 +517,7 @@ Partial Public Class UserInterface
             grdLateProcessGroup.Rows.Clear()
         End If
 
-        If SyrotorDataAccess.clsCurrentSoftwareState.ClientLevel = SDL.ClientLevels.Branch Then
+        If SyrotorDataAccess.clsCurrentSoftwareState.ClientLevel = SDL.ClientLevels.Client Then
             rptInfo = SyrotorDataAccess.FindHoldProcessGroup(SyrotorDataAccess.clsCurrentSoftwareState.ClientIDNum)
         Else
             rptInfo = SyrotorDataAccess.FindHoldProcessGroup(0)

@@ -89,7 +89,7 @@ Partial Public Class UserInterface
 
     End Sub
 
-    Private Sub grdRpt_CellDoubleClick()
+    Private Sub grdRpt_CellDoubleClick() Handles grdRpt.CellDoubleClick
         'Grid is set to full row selection, so just getting column 0 value.  Selected row will automatically be highlighted.
         Me.Cursor = Cursors.WaitCursor
         Dim frmEditReport As New ReportObject(SyrotorDataAccess, grdRpt.Item(0, grdRpt.CurrentCell.RowIndex).Value)
@@ -175,7 +175,7 @@ Partial Public Class UserInterface
         myobj.Show()
     End Sub
 
-    Private Sub cmdStartMainTimer_Click()
+    Private Sub cmdStartMainTimer_Click() Handles cmdStartMainTimer.Click
         ' Tag holds the schedule state: 0 stopped, 1 running, 2 stop pending. In state 2 the
         ' button is disabled so a second click cannot cancel again. wrkMainSearch_Completed
         ' returns it to 0.
@@ -232,7 +232,7 @@ Partial Public Class UserInterface
                 If DateDiff(DateInterval.Minute, CTFixed, NextRunTimeFixed) = 0 Then
                     ' The schedule is set to RunningQueued before the group is processed, so its
                     ' status reflects the run while ProcessEntireGroup blocks this loop.
-                    ChkDB.UpdateScheduleStatus(NextSchPrt.NextScheduleID, SDL.GroupStatus.RunningQueued)
+                    ChkDB.UpdateScheduleStatus(NextSchPrt.NextScheduleID, SDL.GroupStatus.InQueue)
                     'Everything ok to run.
                     'ProcessGroup count is completed by CR engine 
                     Dim RPTObj As New RaldeRo.TallaBexClass(False, True)
@@ -270,7 +270,7 @@ Partial Public Class UserInterface
     ''' Puts the start button back to state 0 so the next click starts the loop again. It is also
     ''' called directly when the service takes over.
     ''' </summary>
-    Private Sub wrkMainSearch_Completed()
+    Private Sub wrkMainSearch_Completed() Handles wrkMainSearch.RunWorkerCompleted
         cmdStartMainTimer.Text = "Start Schedule"
         cmdStartMainTimer.Tag = 0
         cmdStartMainTimer.Enabled = True
@@ -454,11 +454,11 @@ Partial Public Class UserInterface
         ' PutPublicData.
         If SyrotorDataAccess Is Nothing Then Exit Sub
         If optNothing.Checked Then
-            SyrotorDataAccess.clsCurrentSoftwareSettings.ServerStartUpMode = FenvaRel.SDL.ServiceStart.DoNothing
+            SyrotorDataAccess.clsCurrentSoftwareSettings.ServerStartUpMode = FenvaRel.SDL.ServiceStart.Normal
         ElseIf optReschedule.Checked Then
-            SyrotorDataAccess.clsCurrentSoftwareSettings.ServerStartUpMode = FenvaRel.SDL.ServiceStart.RescheduleLate
+            SyrotorDataAccess.clsCurrentSoftwareSettings.ServerStartUpMode = FenvaRel.SDL.ServiceStart.Reschedule
         ElseIf optRunReschedule.Checked Then
-            SyrotorDataAccess.clsCurrentSoftwareSettings.ServerStartUpMode = FenvaRel.SDL.ServiceStart.RunLate
+            SyrotorDataAccess.clsCurrentSoftwareSettings.ServerStartUpMode = FenvaRel.SDL.ServiceStart.RunReschedule
         End If
     End Sub
 
@@ -621,7 +621,7 @@ Partial Public Class UserInterface
             grpName = grdLateProcessGroup.SelectedRows(0).Cells(2).Value
         End If
         ' Resume sets the group Active with True, while Hold passes False.
-        SyrotorDataAccess.UpdateGrpStatus(grpid, FenvaRel.SDL.GroupStatus.Active, True)
+        SyrotorDataAccess.UpdateGrpStatus(grpid, FenvaRel.SDL.GroupStatus.Normal, True)
         RefreshProcessGroupGrid()
     End Sub
 

@@ -17,8 +17,6 @@ Imports Chilkat
 Partial Public Class UserInterface
     Inherits System.Windows.Forms.Form
 
-    Private Property SyrotorDataAccess As DAL
-
     Private Sub mnuProcessRunNow_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuProcessRunNow.Click
         Dim lngGroupID As Short = 0
         Dim strGroupName As String = Nothing

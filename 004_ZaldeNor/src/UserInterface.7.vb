@@ -462,17 +462,17 @@ Partial Public Class UserInterface
     Select Case CurrentPeriod.PreAddDigit
       Case SDL.AddDigits.None
         optPreAdd0.Checked = True
-      Case SDL.AddDigits.First
+      Case SDL.AddDigits.Two
         optPreAdd1.Checked = True
-      Case SDL.AddDigits.Second
+      Case SDL.AddDigits.Four
         optPreAdd2.Checked = True
     End Select
     Select Case CurrentPeriod.PreChangeDigit
-      Case SDL.ChangeDigit.Same
+      Case SDL.ChangeDigit.None
         optPreChange0.Checked = True
-      Case SDL.ChangeDigit.Down
+      Case SDL.ChangeDigit.Subtract
         optPreChange1.Checked = True
-      Case SDL.ChangeDigit.Up
+      Case SDL.ChangeDigit.Add
         optPreChange2.Checked = True
     End Select
     cmbStartMonth.SelectedIndex = CurrentPeriod.StartMonth - 1
@@ -488,17 +488,17 @@ Partial Public Class UserInterface
     Select Case CurrentPeriod.PostAddDigit
       Case SDL.AddDigits.None
         optPostAdd0.Checked = True
-      Case SDL.AddDigits.First
+      Case SDL.AddDigits.Two
         optPostAdd1.Checked = True
-      Case SDL.AddDigits.Second
+      Case SDL.AddDigits.Four
         optPostAdd2.Checked = True
     End Select
     Select Case CurrentPeriod.PostChangeDigit
-      Case SDL.ChangeDigit.Same
+      Case SDL.ChangeDigit.None
         optPostChange0.Checked = True
-      Case SDL.ChangeDigit.Down
+      Case SDL.ChangeDigit.Subtract
         optPostChange1.Checked = True
-      Case SDL.ChangeDigit.Up
+      Case SDL.ChangeDigit.Add
         optPostChange2.Checked = True
     End Select
 

@@ -52,7 +52,7 @@ Public Class frmProcessGroup
             txtTotalProcessingTime.Text = cls_Processgrp.TotalProcessTime
 
             ' If none of these match, the designer default (Pause) remains checked.
-            If cls_Processgrp.ErrorMode.ErrorType = SDL.ErrorType.Continue Then optErrorContinue.Checked = True
+            If cls_Processgrp.ErrorMode.ErrorType = SDL.ErrorType.Proceed Then optErrorContinue.Checked = True
             If cls_Processgrp.ErrorMode.ErrorType = SDL.ErrorType.Fail Then optErrorFail.Checked = True
             If cls_Processgrp.ErrorMode.ErrorType = SDL.ErrorType.Pause Then optErrorPause.Checked = True
             If cls_Processgrp.ErrorMode.ErrorType = SDL.ErrorType.Reschedule Then optErrorReschedule.Checked = True
@@ -97,7 +97,7 @@ Public Class frmProcessGroup
 
     Private Sub cmdAddSchedule_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdAddSchedule.Click
 
-        Dim CLS_NewSchedule As New Schedule(SyrotorDataAccess, GrpIDNum, 0)
+        Dim CLS_NewSchedule As New Form2(SyrotorDataAccess, GrpIDNum, 0)
 
         AddHandler CLS_NewSchedule.ScheduleSaved, AddressOf RefreshScheuleGrid
 
@@ -236,7 +236,7 @@ Public Class frmProcessGroup
 
     Private Sub mnuScheduleAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuScheduleAdd.Click
 
-        Dim CLS_NewSchedule As New Schedule(SyrotorDataAccess, GrpIDNum, 0)
+        Dim CLS_NewSchedule As New Form2(SyrotorDataAccess, GrpIDNum, 0)
 
         AddHandler CLS_NewSchedule.ScheduleSaved, AddressOf RefreshScheuleGrid
 
@@ -248,7 +248,7 @@ Public Class frmProcessGroup
         ' This is also reached by double-click, which can happen on an empty grid.
         If grdSchedules.RowCount = 0 Then Return
 
-        Dim CLS_NewSchedule As New Schedule(SyrotorDataAccess, GrpIDNum, CShort(grdSchedules.Item(0, grdSchedules.SelectedRows(0).Index).Value))
+        Dim CLS_NewSchedule As New Form2(SyrotorDataAccess, GrpIDNum, CShort(grdSchedules.Item(0, grdSchedules.SelectedRows(0).Index).Value))
 
         AddHandler CLS_NewSchedule.ScheduleSaved, AddressOf RefreshScheuleGrid
         CLS_NewSchedule.ShowDialog()
@@ -347,7 +347,7 @@ Public Class frmProcessGroup
         NewProcessGroup.TotalRuns = CType(txtTotalNumberofRuns.Text, Int32)
         NewProcessGroup.LastProcessTime = CType(txtLastProcessingTime.Text, Int32)
 
-        If optErrorContinue.Checked = True Then NewProcessGroup.ErrorMode.ErrorType = SDL.ErrorType.Continue
+        If optErrorContinue.Checked = True Then NewProcessGroup.ErrorMode.ErrorType = SDL.ErrorType.Proceed
         If optErrorFail.Checked = True Then NewProcessGroup.ErrorMode.ErrorType = SDL.ErrorType.Fail
         If optErrorPause.Checked = True Then NewProcessGroup.ErrorMode.ErrorType = SDL.ErrorType.Pause
         If optErrorReschedule.Checked = True Then NewProcessGroup.ErrorMode.ErrorType = SDL.ErrorType.Reschedule
@@ -360,7 +360,7 @@ Public Class frmProcessGroup
         ' Any status other than In_Process is saved as Green, so saving never overwrites a group
         ' that is currently running. A new group starts from the enum's default value, and the
         ' same rule applies to it.
-        If CLS_CurrentGrpStatus <> SDL.GroupStatus.In_Process Then CLS_CurrentGrpStatus = SDL.GroupStatus.Green
+        If CLS_CurrentGrpStatus <> SDL.GroupStatus.Processing Then CLS_CurrentGrpStatus = SDL.GroupStatus.Normal
 
         NewProcessGroup.Status = CLS_CurrentGrpStatus
 
@@ -558,8 +558,8 @@ Public Class frmProcessGroup
         Dim cls_Job As SDL.JobDetail = SyrotorDataAccess.GetJobDetailDetails(grdJobs.SelectedRows(0).Cells(0).Value)
 
         Dim AddPagination As Boolean
-        ' Text exports get no pagination option.
-        If cls_Job.ExportType = SDL.ExportType.Text Then
+        ' Printer jobs get no exports (the Items form's AllowExports).
+        If cls_Job.ExportType = SDL.ExportType.Printer Then
             AddPagination = False
         Else
             AddPagination = True
@@ -567,9 +567,9 @@ Public Class frmProcessGroup
 
         Dim Addexcel As Boolean
 
-        ' This check must come after the Text check because it overrides AddPagination. An Excel
-        ' export gets Excel options and no pagination.
-        If cls_Job.ExportType = SDL.ExportType.Excel Then
+        ' This check must come after the Printer check because it overrides AddPagination. An embedded
+        ' e-mail job is the Items form's JobIsEmbedded and gets no exports.
+        If cls_Job.ExportType = SDL.ExportType.EmbeddedEmail Then
             Addexcel = True
             AddPagination = False
         Else
@@ -577,7 +577,7 @@ Public Class frmProcessGroup
         End If
 
         Dim AddIndex As Boolean
-        If cls_Job.HtmlType = SDL.HtmlType.Index Then
+        If cls_Job.HtmlType = SDL.HtmlType.HTML40 Then
             AddIndex = True
         Else
             AddIndex = False
@@ -585,12 +585,12 @@ Public Class frmProcessGroup
 
         Dim AddShading As Boolean
 
-        ' Only csv, excel97 and excel97_dia exports get the shading option.
-        If cls_Job.ExportType = SDL.ExportType.csv Then
+        ' Only jobs that e-mail their attachments (Email, FileEmail, FTPEmail) pass True here.
+        If cls_Job.ExportType = SDL.ExportType.Email Then
             AddShading = True
-        ElseIf cls_Job.ExportType = SDL.ExportType.excel97 Then
+        ElseIf cls_Job.ExportType = SDL.ExportType.FileEmail Then
             AddShading = True
-        ElseIf cls_Job.ExportType = SDL.ExportType.excel97_dia Then
+        ElseIf cls_Job.ExportType = SDL.ExportType.FTPEmail Then
             AddShading = True
         Else
             AddShading = False
@@ -626,7 +626,7 @@ Public Class frmProcessGroup
         Dim cls_Job As SDL.JobDetail = SyrotorDataAccess.GetJobDetailDetails(grdJobs.SelectedRows(0).Cells(0).Value)
 
         Dim AddPagination As Boolean
-        If cls_Job.ExportType = SDL.ExportType.Text Then
+        If cls_Job.ExportType = SDL.ExportType.Printer Then
             AddPagination = False
         Else
             AddPagination = True
@@ -634,7 +634,7 @@ Public Class frmProcessGroup
 
         Dim Addexcel As Boolean
 
-        If cls_Job.ExportType = SDL.ExportType.Excel Then
+        If cls_Job.ExportType = SDL.ExportType.EmbeddedEmail Then
             Addexcel = True
             AddPagination = False
         Else
@@ -642,7 +642,7 @@ Public Class frmProcessGroup
         End If
 
         Dim AddIndex As Boolean
-        If cls_Job.HtmlType = SDL.HtmlType.Index Then
+        If cls_Job.HtmlType = SDL.HtmlType.HTML40 Then
             AddIndex = True
         Else
             AddIndex = False
@@ -650,11 +650,11 @@ Public Class frmProcessGroup
 
         Dim AddShading As Boolean
 
-        If cls_Job.ExportType = SDL.ExportType.csv Then
+        If cls_Job.ExportType = SDL.ExportType.Email Then
             AddShading = True
-        ElseIf cls_Job.ExportType = SDL.ExportType.excel97 Then
+        ElseIf cls_Job.ExportType = SDL.ExportType.FileEmail Then
             AddShading = True
-        ElseIf cls_Job.ExportType = SDL.ExportType.excel97_dia Then
+        ElseIf cls_Job.ExportType = SDL.ExportType.FTPEmail Then
             AddShading = True
         Else
             AddShading = False

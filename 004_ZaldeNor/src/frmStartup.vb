@@ -88,9 +88,9 @@ Public Class frmStartup
         ' A ClientMode flag of False means this machine starts as admin; otherwise it starts as
         ' remote.
         If SyrotorDataAccess.clsCurrentSoftwareState.ClientMode = False Then
-            ClientMode = FenvaRel.SDL.ClientLevels.ClientAdmin
+            ClientMode = FenvaRel.SDL.ClientLevels.Master
         Else
-            ClientMode = FenvaRel.SDL.ClientLevels.ClientRemote
+            ClientMode = FenvaRel.SDL.ClientLevels.MasterClient
         End If
         barLoadStatus.Value = 7
         Me.Refresh()
@@ -103,11 +103,11 @@ Public Class frmStartup
             Case FenvaRel.SDL.ClientStatus.Locked
                 ' Only a failed admin start offers a retry as remote. Answering No, or any failure
                 ' of the retry, ends the process.
-                If ClientMode = FenvaRel.SDL.ClientLevels.ClientAdmin Then
+                If ClientMode = FenvaRel.SDL.ClientLevels.Master Then
                     If MessageBox.Show("An error occured while trying to connect as the system master.  Do you want to try to connect as a Remote Admin?", "Connection Error", MessageBoxButtons.YesNo, MessageBoxIcon.Error) = Windows.Forms.DialogResult.Yes Then
-                        ClientMode = FenvaRel.SDL.ClientLevels.ClientRemote
+                        ClientMode = FenvaRel.SDL.ClientLevels.MasterClient
                         If SyrotorDataAccess.StartClient(ClientMode) = True Then
-                            If SyrotorDataAccess.clsCurrentSoftwareState.ClientLevel = FenvaRel.SDL.ClientLevels.ClientRemote Then
+                            If SyrotorDataAccess.clsCurrentSoftwareState.ClientLevel = FenvaRel.SDL.ClientLevels.MasterClient Then
                             Else
                                 MessageBox.Show("Error registering or connecting user into database.", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                                 End
@@ -122,17 +122,17 @@ Public Class frmStartup
                 Else
                     MessageBox.Show("Error registering or connecting user into database.", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error) : End
                 End If
-            Case FenvaRel.SDL.ClientStatus.IDLocked
+            Case FenvaRel.SDL.ClientLevels.Locked
                 MessageBox.Show("This client ID is locked." & vbLf & "Please see your system administrator.", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End
-            Case FenvaRel.SDL.ClientStatus.NewClient
+            Case FenvaRel.SDL.ClientLevels.CreatedNew
                 ' StartClient is called again here, and the welcome is shown only if the resulting
                 ' level equals the requested mode.
                 SyrotorDataAccess.StartClient(ClientMode)
                 If SyrotorDataAccess.clsCurrentSoftwareState.ClientLevel = ClientMode Then
                     MessageBox.Show("Welcome new user to Belrotro Report Manager!", "New User", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End If
-            Case FenvaRel.SDL.ClientStatus.NotRegistered
+            Case FenvaRel.SDL.ClientLevels.NotFound
                 If MessageBox.Show("Do you wish to connect to Belrotro Report Manager?", "New User", MessageBoxButtons.YesNo, MessageBoxIcon.Warning) = Windows.Forms.DialogResult.Yes Then
                     If SyrotorDataAccess.AddNewRegistration(ClientMode) = True Then
                         If SyrotorDataAccess.ClientRegistration(ClientMode) = False Then

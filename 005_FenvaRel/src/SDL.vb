@@ -12,6 +12,7 @@ Public Class SDL
         Advanced = 2
         Enterprise = 3
         ViewerOnly = 4
+        FreeWare = 5
     End Enum
 
     ''' <summary>
@@ -35,6 +36,24 @@ Public Class SDL
         ''' </summary>
         Slave = 3
         Engine = 7
+    End Enum
+
+    ''' <summary>
+    ''' The start-up outcomes that the program compares with ClientLevel. The first three are the
+    ''' ClientLevels values StartClient leaves; the others lie outside every ClientLevels value.
+    ''' </summary>
+    Public Enum ClientStatus
+        NotRegistered = ClientLevels.NotFound
+        NewClient = ClientLevels.CreatedNew
+        IDLocked = ClientLevels.Locked
+        Locked = 20
+        AdminPromoted = 21
+        Connected = 22
+        SuspectedCorruption = 23
+        SuspectedNetworkLatency = 24
+        SwitchClientAdminToRemote = 25
+        SwitchClientRemoteToAdmin = 26
+        SystemMaster = 27
     End Enum
 
     Public Enum ServiceStart
