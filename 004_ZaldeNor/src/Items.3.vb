@@ -194,7 +194,7 @@ Partial Public Class Items
                 Me.Refresh()
                 Application.DoEvents()
 
-                myReport = New RaldeRo.TallaBexClass(, True)
+                myReport = New RaldeRo.TallaBexClass(False, True)
 
 
                 If (myReport.LoadRPTIDNum(cmbReportList.SelectedValue)) = True Then

@@ -499,7 +499,7 @@ Public Class ReportObject
         ' Copies the visible edits into the stored array first so the preview uses them.
         SaveCurrentConnection()
 
-        Dim ReportView As New frmPreview
+        Dim ReportView As New RaldeRo.frmPreview
 
 
         ' Client mode previews the viewer path, otherwise the report location.
@@ -831,7 +831,7 @@ Public Class ReportObject
 
         ' Shows the document as currently modified, without reloading, so properties set through
         ' Apply Properties take effect.
-        Dim ReportView As New frmPreview
+        Dim ReportView As New RaldeRo.frmPreview
 
         ReportView.CrystalReportViewer1.ReportSource = cls_CrystalReport
 

@@ -17,11 +17,6 @@ Partial Public Class TallaBexClass
 #Region "Properties"
 
 
-    ''' <summary>
-    ''' Must be set whenever CLS_DisplayProgress is True, because the wait loops write to its
-    ''' countdown boxes without a check.
-    ''' </summary>
-    Private Property CLS_FormProgress As frmProgress
 
 #End Region
 
@@ -40,24 +35,24 @@ Partial Public Class TallaBexClass
 
         Dim ErrorNumber As Int16 = 3387
 
-        If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.Detailed Then
+        If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.High Then
             SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ErrorNumber, "Entering proceedure", "")
         End If
 
         Try
 
-            If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.Detailed Then
+            If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.High Then
                 SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ErrorNumber, "Found file:" & FileName.FullName & " - " & FileName.Name, "")
             End If
 
-            If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.Detailed Then
+            If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.High Then
                 SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ErrorNumber, "FTP Connection state:" & SFTP.IsConnected.ToString, "")
             End If
             If SFTP.IsConnected Then
 
                 ' The first argument is the remote path and the second is the local source.
                 If SFTP.UploadFileByName(FileName.Name, FileName.FullName) Then
-                    If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.Detailed Then
+                    If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.High Then
                         SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ErrorNumber, "File Transfered", "")
                     End If
                     Return True
@@ -77,7 +72,7 @@ Partial Public Class TallaBexClass
             Return False
 
         Finally
-            If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.Detailed Then
+            If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.High Then
                 SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ErrorNumber, "Exiting proceedure.", "")
             End If
 
@@ -99,7 +94,7 @@ Partial Public Class TallaBexClass
 
         Dim ErrorNumber As Int16 = 3395
 
-        If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.Detailed Then
+        If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.High Then
             SyrotorDataAccess.LogEvent(CLS_ProcessInfo.ItemID, "CR12", ErrorNumber, "Entering proceedure", "")
         End If
 
@@ -107,12 +102,12 @@ Partial Public Class TallaBexClass
 
             If CLS_CrystalReport.HasRecords Then
 
-                If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.Basic Then
+                If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.Low Then
                     SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ErrorNumber, "Found records", "")
                 End If
                 Return True
             Else
-                If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.Basic Then
+                If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.Low Then
                     SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ErrorNumber, "No records found", "")
                 End If
                 Return False
@@ -124,7 +119,7 @@ Partial Public Class TallaBexClass
             Return False
 
         Finally
-            If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.Detailed Then
+            If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.High Then
                 SyrotorDataAccess.LogEvent(CLS_ProcessInfo.ItemID, "CR12", ErrorNumber, "Exiting proceedure", "")
             End If
         End Try
@@ -140,20 +135,20 @@ Partial Public Class TallaBexClass
 
         Dim ErrorNumber As Int16 = 3400
 
-        If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.Detailed Then
+        If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.High Then
             SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ErrorNumber, "Entering proceedure", "")
         End If
         If OrginalText = "" Then Return ""
         Try
 
-            If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.Detailed Then
+            If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.High Then
                 SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ErrorNumber, "Text to replace:" & OrginalText, "")
             End If
 
             Dim FileName As String = OrginalText
 
             'Normal standard Replaces
-            If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.Detailed Then
+            If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.High Then
                 SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ErrorNumber, "Searching standard...", "")
             End If
             FileName = Replace(FileName, "%grpid%", CLS_ProcessInfo.ProGrpID.ToString)
@@ -176,11 +171,11 @@ Partial Public Class TallaBexClass
             FileName = Replace(FileName, "%year%", Now.Year.ToString)
 
 
-            If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.Detailed Then
+            If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.High Then
                 SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ErrorNumber, "Searching file....", "")
             End If
             FileName = Replace(FileName, "%rptname%", CLS_ProcessInfo.CurrentRPTName)
-            If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.Detailed Then
+            If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.High Then
                 SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ErrorNumber, "Searching email....", "")
             End If
             ' If Reports is Nothing the token is left in the text as it is. Each entry is preceded
@@ -197,7 +192,7 @@ Partial Public Class TallaBexClass
                 FileName = Replace(FileName, "%rptnames%", NewList)
             End If
 
-            If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.Detailed Then
+            If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.High Then
                 SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ErrorNumber, "Searching job exports....", "")
             End If
             If FileName.Contains("%filenames%") = True And Not CLS_ProcessInfo.FileNames Is Nothing Then
@@ -212,7 +207,7 @@ Partial Public Class TallaBexClass
                 FileName = Replace(FileName, "%filenames%", NewList)
             End If
 
-            If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.Detailed Then
+            If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.High Then
                 SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ErrorNumber, "Searching export location....", "")
             End If
             If FileName.Contains("%exportlocs%") = True And Not CLS_ProcessInfo.ExportsLoc Is Nothing Then
@@ -228,7 +223,7 @@ Partial Public Class TallaBexClass
             End If
 
 
-            If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.Detailed Then
+            If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.High Then
                 SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ErrorNumber, "Searching file names....", "")
             End If
             ' The form is %filepos%, then a 1-based position in digits, then "*". "%filepos%2*"
@@ -270,7 +265,7 @@ Partial Public Class TallaBexClass
 
             End If
 
-            If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.Detailed Then
+            If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.High Then
                 SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ErrorNumber, "Searching export location....", "")
             End If
             ' Same form as %filepos%, but it indexes the "|"-separated ExportsLoc. The token is 11
@@ -305,7 +300,7 @@ Partial Public Class TallaBexClass
             End If
 
 
-            If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.Detailed Then
+            If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.High Then
                 SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ErrorNumber, "Searching report names....", "")
             End If
             ' Same form as %filepos%, but it indexes the "|"-separated Reports. The token is 13
@@ -340,7 +335,7 @@ Partial Public Class TallaBexClass
             End If
 
             '%linkstart%
-            If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.Detailed Then
+            If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.High Then
                 SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ErrorNumber, "Searching link....", "")
             End If
 
@@ -350,7 +345,7 @@ Partial Public Class TallaBexClass
             FileName = FileName.Replace("%linkstart%", "<A href= """)
             FileName = FileName.Replace("%linkend%", """ >(CLICK HERE FOR FILE)</A>")
 
-            If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.Detailed Then
+            If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.High Then
                 SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ErrorNumber, "Searching mass....", "")
             End If
             ' %md1% does not match inside %md10%, because the "%" must come right after the "1".
@@ -366,7 +361,7 @@ Partial Public Class TallaBexClass
             FileName = Replace(FileName, "%md9%", CLS_MassCurrentVariableLinks(8))
             FileName = Replace(FileName, "%md10%", CLS_MassCurrentVariableLinks(9))
 
-            If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.Detailed Then
+            If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.High Then
                 SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ErrorNumber, "Exiting proceedure", "")
             End If
             Return FileName
@@ -396,7 +391,7 @@ Partial Public Class TallaBexClass
 
         Dim ErrorNumber As Int16 = 3410
 
-        If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.Detailed Then
+        If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.High Then
             SyrotorDataAccess.LogEvent(CLS_ProcessInfo.ProGrpID, "CR12", ErrorNumber, "Entering proceedure", "")
         End If
 
@@ -422,7 +417,7 @@ Partial Public Class TallaBexClass
             ' Not reached if the loop throws, so the box may keep its last count.
             If CLS_DisplayProgress = True Then CLS_FormProgress.txtPause.Text = "Done"
 
-            If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.Detailed Then
+            If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.High Then
                 SyrotorDataAccess.LogEvent(CLS_ProcessInfo.ProGrpID, "CR12", ErrorNumber, "Exiting proceedure", "")
             End If
 
@@ -438,7 +433,7 @@ Partial Public Class TallaBexClass
 
         Dim ErrorNumber As Int16 = 3412
 
-        If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.Detailed Then
+        If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.High Then
             SyrotorDataAccess.LogEvent(CLS_ProcessInfo.ProGrpID, "CR12", ErrorNumber, "Entering proceedure", "")
         End If
 
@@ -457,7 +452,7 @@ Partial Public Class TallaBexClass
 
             If CLS_DisplayProgress = True Then CLS_FormProgress.txtPause2.Text = "Done"
 
-            If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.Detailed Then
+            If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.High Then
                 SyrotorDataAccess.LogEvent(CLS_ProcessInfo.ProGrpID, "CR12", ErrorNumber, "Exiting proceedure", "")
             End If
 
@@ -479,7 +474,7 @@ Partial Public Class TallaBexClass
 
         Dim ErrorNumber As Int16 = 3420
 
-        If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.Detailed Then
+        If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.High Then
             SyrotorDataAccess.LogEvent(CLS_ProcessInfo.ProGrpID, "CR12", ErrorNumber, "Entering proceedure", "")
         End If
 
@@ -505,13 +500,13 @@ Partial Public Class TallaBexClass
 
             ' An ErrorType not listed here leaves the body as Nothing.
             Select Case ErrorType
-                Case Is = FenvaRel.SDL.ErrorType.Retry
+                Case Is = FenvaRel.SDL.ErrorType.Pause
                     emailmessage = "An error occurred in " & tag & vbCrLf & "The system has paused and will try again."
-                Case Is = FenvaRel.SDL.ErrorType.Warning
+                Case Is = FenvaRel.SDL.ErrorType.Proceed
                     emailmessage = "An error occurred in " & tag & vbCrLf & "Prceeding to next step."
-                Case Is = FenvaRel.SDL.ErrorType.FatalRetry
+                Case Is = FenvaRel.SDL.ErrorType.Reschedule
                     emailmessage = "A fatal error occurred in " & tag & vbCrLf & "The process group has failed to complete but has been rescheduled to try again."
-                Case Is = FenvaRel.SDL.ErrorType.FatalNoRetry
+                Case Is = FenvaRel.SDL.ErrorType.Fail
                     emailmessage = "A fatal error occurred in " & tag & vbCrLf & "The process group has failed to complete."
             End Select
 
@@ -547,13 +542,13 @@ Partial Public Class TallaBexClass
 
             If MailMan.SendEmail(email) <> True Then
 
-                If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.Detailed Then
+                If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.High Then
                     SyrotorDataAccess.LogEvent(CLS_ProcessInfo.ProGrpID, "CR12", ErrorNumber, "Error sending error notification", "")
                 End If
 
             End If
 
-            If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.Detailed Then
+            If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.High Then
                 SyrotorDataAccess.LogEvent(CLS_ProcessInfo.ProGrpID, "CR12", ErrorNumber, "Exiting proceedure", "")
             End If
 

@@ -201,17 +201,17 @@ Partial Public Class TallaBexClass
 
                 ' If PasswordType matches none of the three cases, the password stays Nothing.
                 Dim tmpPass As String = Nothing
-                If JobInfo.PasswordType = FenvaRel.SDL.PasswordType.UserSpecified Then
+                If JobInfo.PasswordType = FenvaRel.SDL.PasswordType.SendPassword Then
                     tmpPass = JobInfo.Password
-                ElseIf JobInfo.PasswordType = FenvaRel.SDL.PasswordType.Random Then
+                ElseIf JobInfo.PasswordType = FenvaRel.SDL.PasswordType.SendRandam Then
                     tmpPass = SyrotorDataAccess.GenerateSalt(10)
-                ElseIf JobInfo.PasswordType = FenvaRel.SDL.PasswordType.MailMergeField Then
+                ElseIf JobInfo.PasswordType = FenvaRel.SDL.PasswordType.UsePassword Then
                     tmpPass = JobInfo.Password
                 End If
                 objZip.EncryptPassword = tmpPass
                 If CLS_SystemLogLevel >= 3 Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", errorLocation, "password set.", "")
 
-                If JobInfo.AttachmentType = FenvaRel.SDL.AttachmentType.ExecutableFile Then
+                If JobInfo.AttachmentType = FenvaRel.SDL.AttachmentType.AttachEXE Then
                     objZip.SetExeConfigParam("MainTitle", "Fabrikam Zip Self-Extractor")
                     ' The originals are deleted only after the archive has been written.
                     If objZip.WriteExe(tmpPath & "\Attachment.exe") Then
@@ -340,17 +340,17 @@ Partial Public Class TallaBexClass
                 ' If the item's PasswordType matches none of the three cases, the password stays
                 ' Nothing.
                 Dim tmpPass As String = Nothing
-                If obj_ItemDetail.PasswordType = FenvaRel.SDL.PasswordType.UserSpecified Then
+                If obj_ItemDetail.PasswordType = FenvaRel.SDL.PasswordType.SendPassword Then
                     tmpPass = obj_ItemDetail.Password
-                ElseIf obj_ItemDetail.PasswordType = FenvaRel.SDL.PasswordType.Random Then
+                ElseIf obj_ItemDetail.PasswordType = FenvaRel.SDL.PasswordType.SendRandam Then
                     tmpPass = SyrotorDataAccess.GenerateSalt(10)
-                ElseIf obj_ItemDetail.PasswordType = FenvaRel.SDL.PasswordType.MailMergeField Then
+                ElseIf obj_ItemDetail.PasswordType = FenvaRel.SDL.PasswordType.UsePassword Then
                     tmpPass = obj_ItemDetail.Password
                 End If
                 objZip.EncryptPassword = tmpPass
                 If CLS_SystemLogLevel >= 3 Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", errorLocation, "password set.", "")
 
-                If obj_ItemDetail.AttachmentType = FenvaRel.SDL.AttachmentType.ExecutableFile Then
+                If obj_ItemDetail.AttachmentType = FenvaRel.SDL.AttachmentType.AttachEXE Then
                     objZip.SetExeConfigParam("MainTitle", "Fabrikam Zip Self-Extractor")
                     ' The originals are deleted only after the archive has been written. A failed
                     ' delete leaves earlier files already removed.

@@ -36,7 +36,7 @@ Partial Public Class TallaBexClass
             Return True
         End If
         Dim ProcessID As Int16 = 3610
-        If SystemLogLevel.levelHigh <= CLS_SystemLogLevel Then SyrotorDataAccess.LogEvent(JobInfo.IDNum, "CR12", ProcessID, "Entering proceedure", "")
+        If SystemLogLevel.High <= CLS_SystemLogLevel Then SyrotorDataAccess.LogEvent(JobInfo.IDNum, "CR12", ProcessID, "Entering proceedure", "")
         Dim DBConfig As DBConfig
         DBConfig = SyrotorDataAccess.GetDBConfig
         Dim DefaultEmailAcctID As Int32 = DBConfig.DefaultEmailAccount
@@ -47,7 +47,7 @@ Partial Public Class TallaBexClass
             SyrotorDataAccess.LogEvent(JobInfo.IDNum, "CR12", 0, "Error in proceedure: No default email account selected so I can't email HE password.", Nothing)
             Return Nothing
         End If
-        If SystemLogLevel.levelNormal <= CLS_SystemLogLevel Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ProcessID, "Sending to email", "")
+        If SystemLogLevel.Medium <= CLS_SystemLogLevel Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ProcessID, "Sending to email", "")
         Try
             Dim PoweredBy As String
             If SyrotorDataAccess.clsCurrentSoftwareState.Authorized = True Then
@@ -129,8 +129,8 @@ Partial Public Class TallaBexClass
             End If
 
             PauseMe(10)
-            If SystemLogLevel.levelHigh <= CLS_SystemLogLevel Then SyrotorDataAccess.LogEvent(JobInfo.IDNum, "CR12", ProcessID, "Exiting proceedure", "")
-            If SystemLogLevel.levelNormal <= CLS_SystemLogLevel Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ProcessID, "Sending to email completed", "")
+            If SystemLogLevel.High <= CLS_SystemLogLevel Then SyrotorDataAccess.LogEvent(JobInfo.IDNum, "CR12", ProcessID, "Exiting proceedure", "")
+            If SystemLogLevel.Medium <= CLS_SystemLogLevel Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ProcessID, "Sending to email completed", "")
             Return True
         Catch ex As Exception
             SyrotorDataAccess.LogEvent(JobInfo.IDNum, "CR12", 3350, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)

@@ -13,23 +13,23 @@ Partial Public Class TallaBexClass
         ' The other procedures use 3210 and 3220.
         Dim UpdateID As Int16 = 3208
         ' Trace entries are written only at log_debug_trace level or above.
-        If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.log_debug_trace Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.CurrentRptIdNum, "CR12", UpdateID, "Entering proceedure", "")
+        If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.CurrentRptIdNum, "CR12", UpdateID, "Entering proceedure", "")
         Try
             For Each ReportParm As ParameterField In CLS_CrystalReport.ParameterFields
-                If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.log_debug_trace Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.CurrentRptIdNum, "CR12", UpdateID, "Found parm in report:" & ReportParm.Name, "")
+                If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.CurrentRptIdNum, "CR12", UpdateID, "Found parm in report:" & ReportParm.Name, "")
 
                 ' An empty ReportName marks a parameter of the main report. Parameters that belong
                 ' to a subreport are only logged.
                 If ReportParm.ReportName = "" Then
-                    If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.log_debug_trace Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.CurrentRptIdNum, "CR12", UpdateID, "Parm has no report name", "")
+                    If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.CurrentRptIdNum, "CR12", UpdateID, "Parm has no report name", "")
                     If Not ReportParm.ParameterFieldUsage2 = ParameterFieldUsage2.NotInUse Then
-                        If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.log_debug_trace Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.CurrentRptIdNum, "CR12", UpdateID, "Parm in use", "")
+                        If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.CurrentRptIdNum, "CR12", UpdateID, "Parm in use", "")
                         ' The check ignores case, so "PM-" and "Pm-" names are skipped too. Left
                         ' returns the whole name when it is shorter than three characters.
                         If Not Left(ReportParm.Name, 3).ToLower = "pm-" Then
-                            If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.log_debug_trace Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.CurrentRptIdNum, "CR12", UpdateID, "Parm is not pm-", "")
+                            If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.CurrentRptIdNum, "CR12", UpdateID, "Parm is not pm-", "")
                             If ReportParm.DiscreteOrRangeKind = DiscreteOrRangeKind.DiscreteValue Then
-                                If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.log_debug_trace Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.CurrentRptIdNum, "CR12", UpdateID, "Found discrete parm", "")
+                                If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.CurrentRptIdNum, "CR12", UpdateID, "Found discrete parm", "")
                                 ' Each stored row can add one value, or many when it imports, so a
                                 ' discrete parameter may end up with several values.
                                 Dim ThisParameterData() As FenvaRel.SDL.DBParameterObject = SyrotorDataAccess.GetParameterData(ItemIDNum, ReportParm.Name, FenvaRel.SDL.ParmKind.Discrete)
@@ -131,7 +131,7 @@ Partial Public Class TallaBexClass
                                 ReportParm.CurrentValues = CRParmNewValue
                             Else
                                 If ReportParm.DiscreteOrRangeKind = DiscreteOrRangeKind.RangeValue Then
-                                    If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.log_debug_trace Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.CurrentRptIdNum, "CR12", UpdateID, "Found range parm", "")
+                                    If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.CurrentRptIdNum, "CR12", UpdateID, "Found range parm", "")
                                     Dim ThisParameterData() As FenvaRel.SDL.DBParameterObject = SyrotorDataAccess.GetParameterData(ItemIDNum, ReportParm.Name, FenvaRel.SDL.ParmKind.Range)
                                     Dim CRParmNewValue As New ParameterValues
                                     For Each ParmValueResult As FenvaRel.SDL.DBParameterObject In ThisParameterData
@@ -173,13 +173,13 @@ Partial Public Class TallaBexClass
                                 End If
                             End If
                         Else
-                            If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.log_debug_trace Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.CurrentRptIdNum, "CR12", UpdateID, "Parm has PM-", "")
+                            If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.CurrentRptIdNum, "CR12", UpdateID, "Parm has PM-", "")
                         End If
                     Else
-                        If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.log_debug_trace Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.CurrentRptIdNum, "CR12", UpdateID, "Parm not in use", "")
+                        If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.CurrentRptIdNum, "CR12", UpdateID, "Parm not in use", "")
                     End If
                 Else
-                    If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.log_debug_trace Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.CurrentRptIdNum, "CR12", UpdateID, "Parm belongs to report:" & ReportParm.ReportName, "")
+                    If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.CurrentRptIdNum, "CR12", UpdateID, "Parm belongs to report:" & ReportParm.ReportName, "")
                 End If
             Next
             ' The Finally block logs the exit on both the success and the error path.
@@ -190,23 +190,23 @@ Partial Public Class TallaBexClass
             RaiseEvent ErrorHasHappened("Error CRXI Engine ID:" & UpdateID.ToString, ex.Message, ex.StackTrace.ToString, True)
             Return False
         Finally
-            If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.log_debug_trace Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.CurrentRptIdNum, "CR12", UpdateID, "Exiting proceedure", "")
+            If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.CurrentRptIdNum, "CR12", UpdateID, "Exiting proceedure", "")
         End Try
     End Function
 
     Public Function ShowPreview() As Boolean
         If CLS_UserStopped = True Then Return True
         Dim UpdateID As Int16 = 3210
-        If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.log_debug_trace Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.CurrentRptIdNum, "CR12", UpdateID, "Entering proceedure", "")
+        If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.CurrentRptIdNum, "CR12", UpdateID, "Entering proceedure", "")
         Try
-            Dim F1 As New Display
+            Dim F1 As New frmPreview
             F1.CrystalReportViewer1.ReportSource = CLS_CrystalReport
             ' Show does not block, so this returns while the window is still open. The viewer uses
             ' the same ReportDocument, so later changes to it show in the preview.
             F1.Show()
 
             ' The exit entry is written only on success.
-            If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.log_debug_trace Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.CurrentRptIdNum, "CR12", UpdateID, "Exiting proceedure", "")
+            If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.CurrentRptIdNum, "CR12", UpdateID, "Exiting proceedure", "")
             Return True
         Catch ex As Exception
             SyrotorDataAccess.LogEvent(CLS_ProcessInfo.CurrentRptIdNum, "CR12", UpdateID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString())
@@ -218,14 +218,14 @@ Partial Public Class TallaBexClass
     Public Function RefreshReport() As Boolean
         If CLS_UserStopped = True Then Return True
         Dim UpdateID As Int16 = 3220
-        If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.log_debug_trace Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.CurrentRptIdNum, "CR12", UpdateID, "Entering proceedure", "")
+        If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.CurrentRptIdNum, "CR12", UpdateID, "Entering proceedure", "")
         Try
             ' Reports without saved data are not refreshed, and the method still returns True.
             If CLS_CrystalReport.HasSavedData = True Then
                 CLS_CrystalReport.Refresh()
             End If
 
-            If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.log_debug_trace Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.CurrentRptIdNum, "CR12", UpdateID, "Exiting proceedure", "")
+            If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.CurrentRptIdNum, "CR12", UpdateID, "Exiting proceedure", "")
             Return True
         Catch ex As Exception
             SyrotorDataAccess.LogEvent(CLS_ProcessInfo.CurrentRptIdNum, "CR12", UpdateID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString())

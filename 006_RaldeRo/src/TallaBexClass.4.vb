@@ -23,7 +23,7 @@ Partial Public Class TallaBexClass
         End If
 
         Const ProcID As Short = 3300
-        If CLS_SystemLogLevel >= SystemLogLevel.SystemLogLevelDebug Then
+        If CLS_SystemLogLevel >= SystemLogLevel.OMG Then
             SyrotorDataAccess.LogEvent(CLS_ProcessInfo.ProGrpID, "CR12", ProcID, "Entering proceedure (ProcessEntireGroup)", "")
         End If
 
@@ -54,7 +54,7 @@ Partial Public Class TallaBexClass
             SyrotorDataAccess.UpdateDBActivity("Processing group: " & ProGrp.IDNum.ToString & " " & ProGrp.Description)
             ' The group goes back to Awaiting only after every job passes. Failure, stop and
             ' exception exits leave this Processing status in place.
-            SyrotorDataAccess.UpdateGrpStatus(ProGrp.IDNum, GroupStatus.GroupStatusProcessing, False)
+            SyrotorDataAccess.UpdateGrpStatus(ProGrp.IDNum, GroupStatus.Processing, False)
 
             arr_Jobs = SyrotorDataAccess.GetCollectionOfJobs(CLS_ProcessInfo.ProGrpID)
 
@@ -106,13 +106,13 @@ Partial Public Class TallaBexClass
                     Else
                         ' The on-screen status takes the place of the e-mail when progress is
                         ' displayed.
-                        NotifyErrorByEmail(ErrorType.ErrorTypeFail, True, False, False)
+                        NotifyErrorByEmail(ErrorType.Fail, True, False, False)
                     End If
 
                     SyrotorDataAccess.LogEvent(CLS_ProcessInfo.ProGrpID, "CR12", ProcID, "Process group failed ", "")
 
 
-                    If CLS_SystemLogLevel >= SystemLogLevel.SystemLogLevelDebug Then
+                    If CLS_SystemLogLevel >= SystemLogLevel.OMG Then
                         SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ProcID, "Exiting proceedure", "")
                     End If
 
@@ -133,7 +133,7 @@ Partial Public Class TallaBexClass
             SyrotorDataAccess.PutProcessGrpMain(ProGrp)
 
             SyrotorDataAccess.UpdateDBActivity("Processing group: " & ProGrp.IDNum.ToString & " " & ProGrp.Description & " completed.")
-            SyrotorDataAccess.UpdateGrpStatus(ProGrp.IDNum, GroupStatus.GroupStatusAwaiting, False)
+            SyrotorDataAccess.UpdateGrpStatus(ProGrp.IDNum, GroupStatus.Normal, False)
 
             ' Schedules are recalculated only after a successful run.
             If CLS_RescheduleGroup = True Then
@@ -175,18 +175,18 @@ Partial Public Class TallaBexClass
 
                     PauseMe(3)
 
-                    If CLS_SystemLogLevel >= SystemLogLevel.SystemLogLevelDebug Then
+                    If CLS_SystemLogLevel >= SystemLogLevel.OMG Then
                         SyrotorDataAccess.LogEvent(CLS_ProcessInfo.ProGrpID, "CR12", ProcID, "Removing master export directory. (" & CLS_MasterExportPath & ")", "")
                     End If
 
                     Directory.Delete(CLS_MasterExportPath, True)
-                    If CLS_SystemLogLevel >= SystemLogLevel.SystemLogLevelDebug Then
+                    If CLS_SystemLogLevel >= SystemLogLevel.OMG Then
                         SyrotorDataAccess.LogEvent(CLS_ProcessInfo.ProGrpID, "CR12", ProcID, "Removing master export directory completed.", "")
                     End If
                 End If
             Catch ex As Exception
 
-                If CLS_SystemLogLevel >= SystemLogLevel.SystemLogLevelDebug Then
+                If CLS_SystemLogLevel >= SystemLogLevel.OMG Then
                     SyrotorDataAccess.LogEvent(CLS_ProcessInfo.ProGrpID, "CR12", ProcID, "Error removing master export directory. I will wait and try again. : " & ex.Message, ex.StackTrace.ToString)
                 End If
 
@@ -195,17 +195,17 @@ Partial Public Class TallaBexClass
 
                         PauseMe(3)
 
-                        If CLS_SystemLogLevel >= SystemLogLevel.SystemLogLevelDebug Then
+                        If CLS_SystemLogLevel >= SystemLogLevel.OMG Then
                             SyrotorDataAccess.LogEvent(CLS_ProcessInfo.ProGrpID, "CR12", ProcID, "Removing master export directory. (" & CLS_MasterExportPath & ")", "")
                         End If
 
                         Directory.Delete(CLS_MasterExportPath, True)
-                        If CLS_SystemLogLevel >= SystemLogLevel.SystemLogLevelDebug Then
+                        If CLS_SystemLogLevel >= SystemLogLevel.OMG Then
                             SyrotorDataAccess.LogEvent(CLS_ProcessInfo.ProGrpID, "CR12", ProcID, "Removing master export directory completed.", "")
                         End If
                     End If
                 Catch Ex2 As Exception
-                    If CLS_SystemLogLevel >= SystemLogLevel.SystemLogLevelDebug Then
+                    If CLS_SystemLogLevel >= SystemLogLevel.OMG Then
                         SyrotorDataAccess.LogEvent(CLS_ProcessInfo.ProGrpID, "CR12", ProcID, "Failed to remove master export directory. : " & Ex2.Message, Ex2.StackTrace.ToString)
                     End If
                 End Try
@@ -214,12 +214,12 @@ Partial Public Class TallaBexClass
 
 
             'clean up
-            If CLS_SystemLogLevel >= SystemLogLevel.SystemLogLevelVerbose Then
+            If CLS_SystemLogLevel >= SystemLogLevel.High Then
                 SyrotorDataAccess.LogEvent(CLS_ProcessInfo.ProGrpID, "CR12", ProcID, "Directory clean up complete.", Nothing)
             End If
 
 
-            If CLS_SystemLogLevel >= SystemLogLevel.SystemLogLevelDebug Then
+            If CLS_SystemLogLevel >= SystemLogLevel.OMG Then
                 SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ProcID, "Exiting proceedure", "")
             End If
 
@@ -245,11 +245,11 @@ Partial Public Class TallaBexClass
         Dim ProcID As Short = 3303
         ErrCount = 0
 
-        If CLS_SystemLogLevel >= SystemLogLevel.SystemLogLevelDebug Then
+        If CLS_SystemLogLevel >= SystemLogLevel.OMG Then
             SyrotorDataAccess.LogEvent(obj_JobDetail.IDNum, "CR12", ProcID, "Entering proceedure (ProcessErrorJob)", "")
         End If
 
-        If CLS_SystemLogLevel >= SystemLogLevel.SystemLogLevelNormal Then
+        If CLS_SystemLogLevel >= SystemLogLevel.Medium Then
             SyrotorDataAccess.LogEvent(obj_JobDetail.IDNum, "CR12", ProcID, "Processing job ID: " & obj_JobDetail.IDNum.ToString, "")
         End If
 
@@ -309,7 +309,7 @@ Partial Public Class TallaBexClass
                     'update job
                     SyrotorDataAccess.PutJobObject(obj_JobDetail)
 
-                    If CLS_SystemLogLevel >= SystemLogLevel.SystemLogLevelNormal Then
+                    If CLS_SystemLogLevel >= SystemLogLevel.Medium Then
                         SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ProcID, "Job complete ID:" & obj_JobDetail.IDNum.ToString, "")
                     End If
 
@@ -330,9 +330,9 @@ Partial Public Class TallaBexClass
                     End If
 
                     'Job Fail... Wait according the error settings
-                    If obj_GroupInfo.ErrorMode.ErrorType = ErrorType.ErrorTypeFail Then
+                    If obj_GroupInfo.ErrorMode.ErrorType = ErrorType.Fail Then
                         'Fail! Exit!
-                        If CLS_SystemLogLevel >= SystemLogLevel.SystemLogLevelNormal Then
+                        If CLS_SystemLogLevel >= SystemLogLevel.Medium Then
                             SyrotorDataAccess.LogEvent(obj_JobDetail.IDNum, "CR12", ProcID, "Processing job ID: " & obj_JobDetail.IDNum.ToString & " failed!", "")
                         End If
                         If CLS_DisplayProgress = True Then
@@ -343,44 +343,44 @@ Partial Public Class TallaBexClass
                         Else
                             ' With no progress form, a failed job sends an e-mail here and the
                             ' group sends another from ProcessEntireGroup.
-                            NotifyErrorByEmail(ErrorType.ErrorTypeFail, False, True, False)
+                            NotifyErrorByEmail(ErrorType.Fail, False, True, False)
                         End If
                         Return False
-                    ElseIf obj_GroupInfo.ErrorMode.ErrorType = ErrorType.ErrorTypeProceed Then
+                    ElseIf obj_GroupInfo.ErrorMode.ErrorType = ErrorType.Proceed Then
                         'Fail, proceed
-                        If CLS_SystemLogLevel >= SystemLogLevel.SystemLogLevelNormal Then
+                        If CLS_SystemLogLevel >= SystemLogLevel.Medium Then
                             SyrotorDataAccess.LogEvent(obj_JobDetail.IDNum, "CR12", ProcID, "Processing job ID: " & obj_JobDetail.IDNum.ToString & " failed but proceeding", "")
                         End If
                         If CLS_DisplayProgress = True Then
                             CLS_FormProgress.txtJobStatus.Text = "Failed/Proceeding"
                             CLS_FormProgress.Refresh()
                         Else
-                            NotifyErrorByEmail(ErrorType.ErrorTypeProceed, False, True, False)
+                            NotifyErrorByEmail(ErrorType.Proceed, False, True, False)
                         End If
 
                         ' Returning True lets the group continue to the next job, and the caller
                         ' then shows this job as Completed.
                         Return True
-                    ElseIf obj_GroupInfo.ErrorMode.ErrorType = ErrorType.ErrorTypeRetry Then
+                    ElseIf obj_GroupInfo.ErrorMode.ErrorType = ErrorType.Pause Then
 
                         ' ErrCount already counts the current attempt, so ErrorRetry is the total
                         ' number of attempts, not extra retries. With ErrorRetry = 3, attempts 1
                         ' and 2 each pause and attempt 3 fails the job; a value of 0 or 1 fails on
                         ' the first failure with no pause.
                         If ErrCount >= obj_GroupInfo.ErrorMode.ErrorRetry Then
-                            If CLS_SystemLogLevel >= SystemLogLevel.SystemLogLevelNormal Then
+                            If CLS_SystemLogLevel >= SystemLogLevel.Medium Then
                                 SyrotorDataAccess.LogEvent(obj_JobDetail.IDNum, "CR12", ProcID, "Processing job ID: " & obj_JobDetail.IDNum.ToString & " failed!", "")
                             End If
                             If CLS_DisplayProgress = True Then
                                 CLS_FormProgress.txtJobStatus.Text = "Failed"
                                 CLS_FormProgress.Refresh()
                             Else
-                                NotifyErrorByEmail(ErrorType.ErrorTypeFail, False, True, False)
+                                NotifyErrorByEmail(ErrorType.Fail, False, True, False)
                             End If
                             Return False
                         Else
 
-                            If CLS_SystemLogLevel >= SystemLogLevel.SystemLogLevelNormal Then
+                            If CLS_SystemLogLevel >= SystemLogLevel.Medium Then
                                 SyrotorDataAccess.LogEvent(obj_JobDetail.IDNum, "CR12", ProcID, "Processing job ID: " & obj_JobDetail.IDNum.ToString & " failed but pausing", "")
                             End If
 
@@ -388,16 +388,16 @@ Partial Public Class TallaBexClass
                                 CLS_FormProgress.txtJobStatus.Text = "Paused"
                                 CLS_FormProgress.Refresh()
                             Else
-                                NotifyErrorByEmail(ErrorType.ErrorTypeRetry, False, True, False)
+                                NotifyErrorByEmail(ErrorType.Pause, False, True, False)
                             End If
 
                             'Pause Group
-                            SyrotorDataAccess.UpdateGrpStatus(CLS_ProcessInfo.ProGrpID, GroupStatus.GroupStatusPaused, False)
+                            SyrotorDataAccess.UpdateGrpStatus(CLS_ProcessInfo.ProGrpID, GroupStatus.Paused, False)
 
                             Delay(obj_GroupInfo.ErrorMode.ErrorPause * CLS_TimerMultipler)
 
                             'UnPause Group
-                            SyrotorDataAccess.UpdateGrpStatus(CLS_ProcessInfo.ProGrpID, GroupStatus.GroupStatusProcessing, False)
+                            SyrotorDataAccess.UpdateGrpStatus(CLS_ProcessInfo.ProGrpID, GroupStatus.Processing, False)
 
                             ' A stop during the pause ends the job with no further attempt.
                             If CLS_UserStopped = True Then
@@ -431,7 +431,7 @@ Partial Public Class TallaBexClass
 
         Finally
 
-            If CLS_SystemLogLevel >= SystemLogLevel.SystemLogLevelDebug Then
+            If CLS_SystemLogLevel >= SystemLogLevel.OMG Then
                 SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ProcID, "Exiting proceedure", "")
             End If
 

@@ -537,12 +537,12 @@ Partial Public Class TallaBexClass
                                 NotifyErrorByEmail(2, False, True, False)
                             End If
 
-                            SyrotorDataAccess.UpdateGrpStatus(CLS_ProcessInfo.ProGrpID, GroupStatus.StopPause, False)
+                            SyrotorDataAccess.UpdateGrpStatus(CLS_ProcessInfo.ProGrpID, GroupStatus.Paused, False)
                             ' Example: ErrorPause 5 with CLS_TimerMultipler 60 gives Delay(300).
                             ' While it waits, the group shows StopPause, and it is set back to
                             ' Running before the next attempt.
                             Delay(obj_GroupInfo.ErrorMode.ErrorPause * CLS_TimerMultipler)
-                            SyrotorDataAccess.UpdateGrpStatus(CLS_ProcessInfo.ProGrpID, GroupStatus.Running, False)
+                            SyrotorDataAccess.UpdateGrpStatus(CLS_ProcessInfo.ProGrpID, GroupStatus.Processing, False)
                         End If
                     End If
                 End If
@@ -595,7 +595,7 @@ Partial Public Class TallaBexClass
             Dim SingleEmailAccount4 As FenvaRel.SDL.EmailAccount
 
             Select Case JobDetail.ExportType
-                Case ExportType.AttPrinter
+                Case ExportType.Printer
                     If CLS_DisplayProgress = True Then
                         CLS_FormProgress.optPrint.Checked = True
                         CLS_FormProgress.Refresh()
@@ -605,7 +605,7 @@ Partial Public Class TallaBexClass
                         Return True
                     End If
 
-                Case ExportType.AttEmail
+                Case ExportType.Email
                     If CLS_DisplayProgress = True Then
                         CLS_FormProgress.optEmail.Checked = True
                         CLS_FormProgress.Refresh()
@@ -616,7 +616,7 @@ Partial Public Class TallaBexClass
                         Return True
                     End If
 
-                Case ExportType.AttDir
+                Case ExportType.File
                     If CLS_DisplayProgress = True Then
                         CLS_FormProgress.optDirectory.Checked = True
                         CLS_FormProgress.Refresh()
@@ -626,7 +626,7 @@ Partial Public Class TallaBexClass
                         Return True
                     End If
 
-                Case ExportType.DirLink
+                Case ExportType.FileEmail
                     If CLS_DisplayProgress = True Then
                         CLS_FormProgress.optDirectoryLink.Checked = True
                         CLS_FormProgress.Refresh()
@@ -639,7 +639,7 @@ Partial Public Class TallaBexClass
                         End If
                     End If
 
-                Case ExportType.AttFTP
+                Case ExportType.FTP
                     If CLS_DisplayProgress = True Then
                         CLS_FormProgress.optFTP.Checked = True
                         CLS_FormProgress.Refresh()
@@ -649,7 +649,7 @@ Partial Public Class TallaBexClass
                         Return True
                     End If
 
-                Case ExportType.FTPLink
+                Case ExportType.FTPEmail
                     If CLS_DisplayProgress = True Then
                         CLS_FormProgress.optFtpLink.Checked = True
                         CLS_FormProgress.Refresh()
@@ -662,7 +662,7 @@ Partial Public Class TallaBexClass
                         End If
                     End If
 
-                Case ExportType.AttBody
+                Case ExportType.EmbeddedEmail
                     If CLS_DisplayProgress = True Then
                         CLS_FormProgress.optEmbeddedEmail.Checked = True
                         CLS_FormProgress.Refresh()

@@ -35,7 +35,7 @@ Partial Public Class TallaBexClass
         ErrorCount = 0
         StartError = Nothing
 
-        If CLS_SystemLogLevel >= SystemLogLevel.TooMuch Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", At, "Entering proceedure (ProcessErrorItems)", "")
+        If CLS_SystemLogLevel >= SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", At, "Entering proceedure (ProcessErrorItems)", "")
 
         Try
             'Get Collection
@@ -66,7 +66,7 @@ Partial Public Class TallaBexClass
                     End If
                 End If
 
-                If CLS_SystemLogLevel >= SystemLogLevel.Verbose Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", At, "Processing item: " & obj_ItemDetail.IDNum.ToString, "")
+                If CLS_SystemLogLevel >= SystemLogLevel.High Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", At, "Processing item: " & obj_ItemDetail.IDNum.ToString, "")
                 If CLS_DisplayProgress Then
                     CLS_FormProgress.txtItemDetail.Text = obj_ItemDetail.IDNum.ToString & " " & obj_ItemDetail.Description
                     CLS_FormProgress.txtItemCurrent.Text = ItemCount
@@ -85,7 +85,7 @@ Partial Public Class TallaBexClass
                     ' succeeded, not the failed tries or pauses before it.
                     StartError = Now
                     If ProcessReportItem(obj_ItemDetail, Obj_GroupDetail, obj_JobInfo) Then
-                        If CLS_SystemLogLevel >= SystemLogLevel.Verbose Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", At, "Item: " & obj_ItemDetail.IDNum.ToString & " Completed", "")
+                        If CLS_SystemLogLevel >= SystemLogLevel.High Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", At, "Item: " & obj_ItemDetail.IDNum.ToString & " Completed", "")
                         If CLS_DisplayProgress Then CLS_FormProgress.txtItemStatus.Text = "Completed"
                         ' DateDiff in seconds counts second boundaries crossed, so a 0.4 s run
                         ' that crosses one boundary still records 1.
@@ -104,7 +104,7 @@ Partial Public Class TallaBexClass
 
                         'Check to see what type off error are we handling
                         If obj_JobInfo.ErrorMode.ErrorType = FenvaRel.SDL.ErrorType.Fail Then
-                            If CLS_SystemLogLevel >= SystemLogLevel.Verbose Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", At, "Item: " & obj_ItemDetail.IDNum.ToString & " Failed!", "")
+                            If CLS_SystemLogLevel >= SystemLogLevel.High Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", At, "Item: " & obj_ItemDetail.IDNum.ToString & " Failed!", "")
                             If CLS_DisplayProgress Then
                                 CLS_FormProgress.txtItemStatus.Text = "Failed"
                                 CLS_FormProgress.txtItemErrCount.Text = ErrorCount
@@ -118,7 +118,7 @@ Partial Public Class TallaBexClass
 
                             Return False 'Hard error no retries
                         ElseIf obj_JobInfo.ErrorMode.ErrorType = FenvaRel.SDL.ErrorType.Proceed Then
-                            If CLS_SystemLogLevel >= SystemLogLevel.Verbose Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", At, "Item: " & obj_ItemDetail.IDNum.ToString & " Failed but proceeding!", "")
+                            If CLS_SystemLogLevel >= SystemLogLevel.High Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", At, "Item: " & obj_ItemDetail.IDNum.ToString & " Failed but proceeding!", "")
                             If CLS_DisplayProgress Then
                                 CLS_FormProgress.txtItemStatus.Text = "Failed/Proceeding"
                                 CLS_FormProgress.Refresh()
@@ -131,7 +131,7 @@ Partial Public Class TallaBexClass
                             'Check retries
                             If ErrorCount >= obj_JobInfo.ErrorMode.ErrorRetry Then
                                 'Log Error
-                                If CLS_SystemLogLevel >= SystemLogLevel.Verbose Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", At, "Item: " & obj_ItemDetail.IDNum.ToString & " Failed!", "")
+                                If CLS_SystemLogLevel >= SystemLogLevel.High Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", At, "Item: " & obj_ItemDetail.IDNum.ToString & " Failed!", "")
                                 If CLS_DisplayProgress Then
                                     CLS_FormProgress.txtItemStatus.Text = "Failed"
                                     CLS_FormProgress.Refresh()
@@ -141,7 +141,7 @@ Partial Public Class TallaBexClass
                                 Return False 'Hard error no further retries
                             Else
                                 'Log Error
-                                If CLS_SystemLogLevel >= SystemLogLevel.Verbose Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", At, "Item: " & obj_ItemDetail.IDNum.ToString & " Failed but pausing", "")
+                                If CLS_SystemLogLevel >= SystemLogLevel.High Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", At, "Item: " & obj_ItemDetail.IDNum.ToString & " Failed but pausing", "")
                                 If CLS_DisplayProgress Then
                                     CLS_FormProgress.txtItemStatus.Text = "Paused"
                                     CLS_FormProgress.Refresh()
@@ -149,7 +149,7 @@ Partial Public Class TallaBexClass
                                     NotifyErrorByEmail(FenvaRel.SDL.ErrorType.Pause, False, False, True)
                                 End If
                                 'Update status to delay
-                                SyrotorDataAccess.UpdateGrpStatus(CLS_ProcessInfo.ProGrpID, GroupStatus.Delay, False)
+                                SyrotorDataAccess.UpdateGrpStatus(CLS_ProcessInfo.ProGrpID, GroupStatus.Paused, False)
                                 ' The pause length is the configured ErrorPause scaled by
                                 ' CLS_TimerMultipler. For example, ErrorPause 5 with multiplier 60
                                 ' passes 300 to Delay.
@@ -176,7 +176,7 @@ Partial Public Class TallaBexClass
             End If
             Return False
         Finally
-            If (CLS_SystemLogLevel >= SystemLogLevel.TooMuch) Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", At, "Exiting proceedure", "")
+            If (CLS_SystemLogLevel >= SystemLogLevel.OMG) Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", At, "Exiting proceedure", "")
         End Try
     End Function
     ''' <summary>
@@ -190,7 +190,7 @@ Partial Public Class TallaBexClass
         If CLS_UserStopped Then Return True
 
         At = 3330
-        If CLS_SystemLogLevel >= SystemLogLevel.TooMuch Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", At, "Entering proceedure (ProcessReportItem)", "")
+        If CLS_SystemLogLevel >= SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", At, "Entering proceedure (ProcessReportItem)", "")
         Try
             'Step 1: Open and Validate the report
             'Retrieve report information
@@ -219,7 +219,7 @@ Partial Public Class TallaBexClass
                 ' the retry rules are never triggered for it.
                 If obj_ItemDetail.NoRecordsExport = 0 Then
                     If Not HasRecords() Then
-                        If CLS_SystemLogLevel >= SystemLogLevel.TooMuch Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.ItemID, "CR12", At, "No records were found.", "")
+                        If CLS_SystemLogLevel >= SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.ItemID, "CR12", At, "No records were found.", "")
                         If CLS_DisplayProgress Then
                             CLS_FormProgress.txtItemStatus.Text = "No records found"
                             CLS_FormProgress.Refresh()
@@ -230,7 +230,7 @@ Partial Public Class TallaBexClass
 
                 'Step 3: Export to printer
                 If obj_JobDetail.ExportType = ExportType.Printer Then
-                    If CLS_SystemLogLevel >= SystemLogLevel.TooMuch Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", At, "Bypassing exports due to printer export type.", "")
+                    If CLS_SystemLogLevel >= SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", At, "Bypassing exports due to printer export type.", "")
                     If ProcessErrorDestination(obj_GroupInfo, obj_JobDetail) Then
                         If CLS_UserStopped Then
                             Return True
@@ -257,19 +257,19 @@ Partial Public Class TallaBexClass
                 If ProcessErrorExport(obj_ItemDetail, ItemObjectPath) Then
                     ' Encrypts only when both the job and the item ask for it. Otherwise the
                     ' exports stay as written and the item still succeeds.
-                    If obj_JobDetail.Encrypt = EncryptAttachments.Yes Then
-                        If obj_ItemDetail.Encrypt = EncryptAttachments.Yes Then
+                    If obj_JobDetail.Encrypt = EncryptAttachments.Enabled Then
+                        If obj_ItemDetail.Encrypt = EncryptAttachments.Enabled Then
                             If EncryptItem(obj_JobDetail, obj_ItemDetail, ItemObjectPath) Then
                                 Return True
                             Else
                                 Return False
                             End If
                         Else
-                            If CLS_SystemLogLevel >= SystemLogLevel.TooMuch Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", At, "Encryption module not enabled", "")
+                            If CLS_SystemLogLevel >= SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", At, "Encryption module not enabled", "")
                         End If
 
                     Else
-                        If CLS_SystemLogLevel >= SystemLogLevel.TooMuch Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", At, "Encryption module not enabled", "")
+                        If CLS_SystemLogLevel >= SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", At, "Encryption module not enabled", "")
                     End If
                     Return True
                 Else
@@ -287,7 +287,7 @@ Partial Public Class TallaBexClass
             RaiseEvent ErrorHasHappened("Error CRXI Engine ID:" & At.ToString, ex.Message, ex.StackTrace.ToString, True)
             Return False
         Finally
-            If (CLS_SystemLogLevel >= SystemLogLevel.TooMuch) Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", At, "Exiting proceedure", "")
+            If (CLS_SystemLogLevel >= SystemLogLevel.OMG) Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", At, "Exiting proceedure", "")
             ' Runs on every exit from the Try, including the no-records and printer returns, so
             ' CLS_CrystalReport never stays open into the next item.
             CLS_CrystalReport.Close()
@@ -303,7 +303,7 @@ Partial Public Class TallaBexClass
         If CLS_UserStopped Then Return True
 
         At = 3335
-        If CLS_SystemLogLevel >= SystemLogLevel.TooMuch Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", At, "Entering proceedure", "")
+        If CLS_SystemLogLevel >= SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", At, "Entering proceedure", "")
         ReportSource = Nothing
         ' In client mode the report is loaded from its public path. The name recorded in
         ' ProcessReportItem always comes from Path.
@@ -326,7 +326,7 @@ Partial Public Class TallaBexClass
             End If
             'Step 2 Open report and confirm that it is good have crystal xi do validations.
             If Not OpenReport(ReportSource) Then
-                If CLS_SystemLogLevel >= SystemLogLevel.TooMuch Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", At, "Exiting proceedure", "")
+                If CLS_SystemLogLevel >= SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", At, "Exiting proceedure", "")
                 Return False
             Else
                 If CLS_DisplayProgress Then
@@ -337,7 +337,7 @@ Partial Public Class TallaBexClass
 
             'We should have a validated report Now apply connection properties
             If Not ApplyConnectionProperties(obj_ItemDetail.RptIDNum) Then
-                If CLS_SystemLogLevel >= SystemLogLevel.TooMuch Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", At, "Exiting proceedure", "")
+                If CLS_SystemLogLevel >= SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", At, "Exiting proceedure", "")
                 Return False
             Else
                 If CLS_DisplayProgress Then
@@ -350,7 +350,7 @@ Partial Public Class TallaBexClass
 
             'Add Parameters
             If Not ApplyParameters(obj_ItemDetail.IDNum) Then
-                If CLS_SystemLogLevel >= SystemLogLevel.TooMuch Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", At, "Exiting proceedure", "")
+                If CLS_SystemLogLevel >= SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", At, "Exiting proceedure", "")
                 Return False
             Else
                 If CLS_DisplayProgress Then
@@ -358,7 +358,7 @@ Partial Public Class TallaBexClass
                     CLS_FormProgress.Refresh()
                 End If
             End If
-            If CLS_SystemLogLevel >= SystemLogLevel.TooMuch Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", At, "Exiting proceedure", "")
+            If CLS_SystemLogLevel >= SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", At, "Exiting proceedure", "")
             Return True
 
         Catch ex As System.Threading.ThreadAbortException
@@ -386,7 +386,7 @@ Partial Public Class TallaBexClass
 
         Dim Collection() As ExportObject, obj_ExportDetail As ExportObject
 
-        If CLS_SystemLogLevel >= SystemLogLevel.TooMuch Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.ProGrpID, "CR12", At, "Entering proceedure (ProcessExport)", "")
+        If CLS_SystemLogLevel >= SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.ProGrpID, "CR12", At, "Entering proceedure (ProcessExport)", "")
         Try
             Collection = SyrotorDataAccess.GetCollectionofExports(obj_ItemDetail.IDNum)
             If CLS_DisplayProgress Then
@@ -404,7 +404,7 @@ Partial Public Class TallaBexClass
                 ErrorCount = 0
                 ExportCount += 1
                 CLS_ProcessInfo.ExportID = obj_ExportDetail.IDNum
-                If CLS_SystemLogLevel >= SystemLogLevel.Verbose Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", At, "Processing Export : " & obj_ExportDetail.IDNum.ToString, "")
+                If CLS_SystemLogLevel >= SystemLogLevel.High Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", At, "Processing Export : " & obj_ExportDetail.IDNum.ToString, "")
                 If CLS_DisplayProgress Then CLS_FormProgress.txtExportCurrent.Text = ExportCount
                 Do While True
                     ErrorCount += 1
@@ -416,7 +416,7 @@ Partial Public Class TallaBexClass
                     ' Set again on each attempt so the process info names the export being tried.
                     CLS_ProcessInfo.ExportID = obj_ExportDetail.IDNum
                     If DoExport(obj_ExportDetail, ItemObjectPath) Then
-                        If CLS_SystemLogLevel >= SystemLogLevel.Verbose Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", At, "Export : " & obj_ExportDetail.IDNum.ToString & " completed", "")
+                        If CLS_SystemLogLevel >= SystemLogLevel.High Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", At, "Export : " & obj_ExportDetail.IDNum.ToString & " completed", "")
                         If CLS_DisplayProgress Then
                             CLS_FormProgress.txtExportStatus.Text = "Completed"
                             CLS_FormProgress.Refresh()
@@ -430,7 +430,7 @@ Partial Public Class TallaBexClass
                         End If
                         'Check to see if we are in the catch all condition
                         If obj_ItemDetail.ErrorMode.ErrorType = ErrorType.Proceed Then
-                            If CLS_SystemLogLevel >= SystemLogLevel.Verbose Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", At, "Export : " & obj_ExportDetail.IDNum.ToString & " Failed but proceeding", "")
+                            If CLS_SystemLogLevel >= SystemLogLevel.High Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", At, "Export : " & obj_ExportDetail.IDNum.ToString & " Failed but proceeding", "")
                             If CLS_DisplayProgress Then
                                 CLS_FormProgress.txtExportStatus.Text = "Failed/Proceeding"
                                 CLS_FormProgress.Refresh()
@@ -441,7 +441,7 @@ Partial Public Class TallaBexClass
                         ' A hard failure skips the remaining exports of the item. No email is sent
                         ' at this level, and the item-level rules decide what happens next.
                         If obj_ItemDetail.ErrorMode.ErrorType = ErrorType.Fail Then
-                            If CLS_SystemLogLevel >= SystemLogLevel.Verbose Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", At, "Export : " & obj_ExportDetail.IDNum.ToString & " Failed!", "")
+                            If CLS_SystemLogLevel >= SystemLogLevel.High Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", At, "Export : " & obj_ExportDetail.IDNum.ToString & " Failed!", "")
                             If CLS_DisplayProgress Then
                                 CLS_FormProgress.txtExportStatus.Text = "Failed"
                                 CLS_FormProgress.Refresh()
@@ -452,7 +452,7 @@ Partial Public Class TallaBexClass
                             'Check retries
                             If ErrorCount >= obj_ItemDetail.ErrorMode.ErrorRetry Then
                                 'Log Error
-                                If CLS_SystemLogLevel >= SystemLogLevel.Verbose Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", At, "Export : " & obj_ExportDetail.IDNum.ToString & " Failed!", "")
+                                If CLS_SystemLogLevel >= SystemLogLevel.High Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", At, "Export : " & obj_ExportDetail.IDNum.ToString & " Failed!", "")
                                 If CLS_DisplayProgress Then
                                     CLS_FormProgress.txtExportStatus.Text = "Failed"
                                     CLS_FormProgress.Refresh()
@@ -460,13 +460,13 @@ Partial Public Class TallaBexClass
                                 Return False 'Hard error no further retries
                             Else
                                 'Log Error
-                                If CLS_SystemLogLevel >= SystemLogLevel.Verbose Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", At, "Export : " & obj_ExportDetail.IDNum.ToString & " Failed but pausing", "")
+                                If CLS_SystemLogLevel >= SystemLogLevel.High Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", At, "Export : " & obj_ExportDetail.IDNum.ToString & " Failed but pausing", "")
                                 If CLS_DisplayProgress Then
                                     CLS_FormProgress.txtExportStatus.Text = "Paused"
                                     CLS_FormProgress.Refresh()
                                 End If
                                 'Update status to delay
-                                SyrotorDataAccess.UpdateGrpStatus(CLS_ProcessInfo.ProGrpID, GroupStatus.Delay, False)
+                                SyrotorDataAccess.UpdateGrpStatus(CLS_ProcessInfo.ProGrpID, GroupStatus.Paused, False)
                                 ' The pause is ErrorPause scaled by CLS_TimerMultipler, with the
                                 ' group shown as Delay during the wait.
                                 Delay(obj_ItemDetail.ErrorMode.ErrorPause * CLS_TimerMultipler)
@@ -486,7 +486,7 @@ Partial Public Class TallaBexClass
             End If
             Return False
         Finally
-            If (CLS_SystemLogLevel >= SystemLogLevel.TooMuch) Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", At, "Exiting proceedure", "")
+            If (CLS_SystemLogLevel >= SystemLogLevel.OMG) Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", At, "Exiting proceedure", "")
         End Try
     End Function
 

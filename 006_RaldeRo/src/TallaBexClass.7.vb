@@ -53,7 +53,7 @@ Partial Public Class TallaBexClass
             TempExportFileLocation = String.Concat(ExportSubLoc, "\temp_", ReplaceWithDynamic(ExportObject.FileName))
 
             Select Case ExportObject.AttachmentType
-                Case FenvaRel.SDL.AttachType.PDF, FenvaRel.SDL.AttachType.PDF_Pass
+                Case FenvaRel.SDL.AttachType.PDF, FenvaRel.SDL.AttachType.SPDF
                     Dim crExportOptions As ExportOptions
                     Dim crPDFFormatOpts As New PdfFormatOptions
                     Dim crDiskFileDestinationOptions As New DiskFileDestinationOptions
@@ -71,7 +71,7 @@ Partial Public Class TallaBexClass
                     crPDFFormatOpts.UsePageRange = False
                     crPDFFormatOpts.CreateBookmarksFromGroupTree = True
 
-                    If ExportObject.AttachmentType = FenvaRel.SDL.AttachType.PDF_Pass Then
+                    If ExportObject.AttachmentType = FenvaRel.SDL.AttachType.SPDF Then
                         crDiskFileDestinationOptions.DiskFileName = TempExportFileLocation
                     Else
                         crDiskFileDestinationOptions.DiskFileName = ExportSubLoc2
@@ -82,14 +82,14 @@ Partial Public Class TallaBexClass
 
                     CLS_CrystalReport.Export()
 
-                    If ExportObject.AttachmentType = FenvaRel.SDL.AttachType.PDF_Pass Then
+                    If ExportObject.AttachmentType = FenvaRel.SDL.AttachType.SPDF Then
                         Dim PDFCreateOptions As New PDFCreationOptions
                         Dim MPInt As String
                         Dim UPInt As String
                         ' A generated owner password is 15 characters from GenerateSalt. When
                         ' pre-send is set, it is mailed before the encrypted file is written. A
                         ' failed send returns False at once, and the PDF is never finished.
-                        If ExportObject.MasterPasswordType = FenvaRel.SDL.SecurePDFPassType.Custom Then
+                        If ExportObject.MasterPasswordType = FenvaRel.SDL.SecurePDFPassType.User Then
                             PDFCreateOptions.OwnerPassword = SyrotorDataAccess.DecryptData(ExportObject.MasterPassword, SyrotorDataAccess.clsCurrentSoftwareSettings.GlobalCypherKey)
                         Else
                             MPInt = SyrotorDataAccess.GenerateSalt(15)
@@ -104,7 +104,7 @@ Partial Public Class TallaBexClass
                         ' The user password follows the same rules as the owner password: a custom
                         ' value is decrypted with the global cypher key, otherwise a 15-character
                         ' one is generated.
-                        If ExportObject.UserPasswordType = FenvaRel.SDL.SecurePDFPassType.Custom Then
+                        If ExportObject.UserPasswordType = FenvaRel.SDL.SecurePDFPassType.User Then
                             PDFCreateOptions.UserPassword = SyrotorDataAccess.DecryptData(ExportObject.UserPassword, SyrotorDataAccess.clsCurrentSoftwareSettings.GlobalCypherKey)
                         Else
                             UPInt = SyrotorDataAccess.GenerateSalt(15)
@@ -129,7 +129,7 @@ Partial Public Class TallaBexClass
                         objPDFDoc = Nothing
                         File.Delete(TempExportFileLocation)
                     End If
-                Case FenvaRel.SDL.AttachType.HTML_Single, FenvaRel.SDL.AttachType.HTML_Multiset
+                Case FenvaRel.SDL.AttachType.HTML4, FenvaRel.SDL.AttachType.HTML3
                     Dim crExportOptions As ExportOptions
                     Dim crHTMLFormatOptions As New HTMLFormatOptions
                     Dim crDiskFileDestinationOptions As New DiskFileDestinationOptions
@@ -138,9 +138,9 @@ Partial Public Class TallaBexClass
                     With crExportOptions
                         .FormatOptions = Nothing
                         .ExportDestinationType = ExportDestinationType.DiskFile
-                        If ExportObject.AttachmentType = FenvaRel.SDL.AttachType.HTML_Single Then
+                        If ExportObject.AttachmentType = FenvaRel.SDL.AttachType.HTML4 Then
                             .ExportFormatType = ExportFormatType.HTML40
-                        ElseIf ExportObject.AttachmentType = FenvaRel.SDL.AttachType.HTML_Multiset Then
+                        ElseIf ExportObject.AttachmentType = FenvaRel.SDL.AttachType.HTML3 Then
                             .ExportFormatType = ExportFormatType.HTML32
                         End If
                     End With
@@ -155,7 +155,7 @@ Partial Public Class TallaBexClass
                     crExportOptions.FormatOptions = crHTMLFormatOptions
 
                     CLS_CrystalReport.Export()
-                Case FenvaRel.SDL.AttachType.TIFF
+                Case FenvaRel.SDL.AttachType.RPT
                     Dim crExportOptions As ExportOptions
                     Dim crDiskFileDestinationOptions As New DiskFileDestinationOptions
 
@@ -213,20 +213,20 @@ Partial Public Class TallaBexClass
                     ' the three cases leaves the Crystal option unchanged.
                     If ExportObject.ExportMode = -1 Then
                         crFormatTypeOptions.ExportMode = CType(-1, CsvExportMode)
-                    ElseIf ExportObject.ExportMode = FenvaRel.SDL.CsvExportMode.Custom Then
+                    ElseIf ExportObject.ExportMode = FenvaRel.SDL.CsvExportMode.Standard Then
                         crFormatTypeOptions.ExportMode = CType(0, CsvExportMode)
-                        If ExportObject.ReportSectionsOption = FenvaRel.SDL.ExportSections.AllSections Then
+                        If ExportObject.ReportSectionsOption = FenvaRel.SDL.ExportSections.DoNotExport Then
                             crFormatTypeOptions.ReportSectionsOption = CType(2, CsvExportSectionsOption)
-                        ElseIf ExportObject.ReportSectionsOption = FenvaRel.SDL.ExportSections.SelectedSection Then
+                        ElseIf ExportObject.ReportSectionsOption = FenvaRel.SDL.ExportSections.Export Then
                             crFormatTypeOptions.ReportSectionsOption = CType(0, CsvExportSectionsOption)
-                        ElseIf ExportObject.ReportSectionsOption = FenvaRel.SDL.ExportSections.SelSectionPlus Then
+                        ElseIf ExportObject.ReportSectionsOption = FenvaRel.SDL.ExportSections.ExportIsolated Then
                             crFormatTypeOptions.ReportSectionsOption = CType(1, CsvExportSectionsOption)
                         End If
-                        If ExportObject.GroupSectionsOption = FenvaRel.SDL.ExportSections.AllSections Then
+                        If ExportObject.GroupSectionsOption = FenvaRel.SDL.ExportSections.DoNotExport Then
                             crFormatTypeOptions.GroupSectionsOption = CType(2, CsvExportSectionsOption)
-                        ElseIf ExportObject.GroupSectionsOption = FenvaRel.SDL.ExportSections.SelectedSection Then
+                        ElseIf ExportObject.GroupSectionsOption = FenvaRel.SDL.ExportSections.Export Then
                             crFormatTypeOptions.GroupSectionsOption = CType(0, CsvExportSectionsOption)
-                        ElseIf ExportObject.GroupSectionsOption = FenvaRel.SDL.ExportSections.SelSectionPlus Then
+                        ElseIf ExportObject.GroupSectionsOption = FenvaRel.SDL.ExportSections.ExportIsolated Then
                             crFormatTypeOptions.GroupSectionsOption = CType(1, CsvExportSectionsOption)
                         End If
                     End If
@@ -235,7 +235,7 @@ Partial Public Class TallaBexClass
                     crExportOptions.FormatOptions = crFormatTypeOptions
 
                     CLS_CrystalReport.Export()
-                Case FenvaRel.SDL.AttachType.RTF
+                Case FenvaRel.SDL.AttachType.DOC
                     Dim crExportOptions As ExportOptions
                     Dim crDiskFileDestinationOptions As New DiskFileDestinationOptions
 
@@ -281,7 +281,7 @@ Partial Public Class TallaBexClass
                     crExportOptions.FormatOptions = crFormatTypeOptions
 
                     CLS_CrystalReport.Export()
-                Case FenvaRel.SDL.AttachType.XLS_DataOnly
+                Case FenvaRel.SDL.AttachType.DOXLS
                     Dim crExportOptions As ExportOptions
                     Dim crFormatTypeOptions = New ExcelDataOnlyFormatOptions
                     Dim crDiskFileDestinationOptions As New DiskFileDestinationOptions

@@ -37,13 +37,13 @@ Partial Public Class TallaBexClass
 
         x = 3351
 
-        If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.ProcessMessages Then SyrotorDataAccess.LogEvent(ExportObject.IDNum, "CR12", x, "Entering proceedure")
+        If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.High Then SyrotorDataAccess.LogEvent(ExportObject.IDNum, "CR12", x, "Entering proceedure")
 
         ' This call runs before the Try, so an exception from it reaches the caller instead of
         ' being logged here.
         tParameters = SyrotorDataAccess.GetEmailAccountDetails(ExportObject.PreSendEmailIDNum)
 
-        If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.JobMessages Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", x, "Sending email notification")
+        If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.Medium Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", x, "Sending email notification")
 
         Try
             If SyrotorDataAccess.clsCurrentSoftwareState.Authorized = True Then
@@ -66,7 +66,7 @@ Partial Public Class TallaBexClass
             End If
 
             ' Any value other than TrueValue leaves the session without STARTTLS.
-            If tParameters.UseSSLTSL = FenvaRel.SDL.BooleanIntegers.TrueValue Then
+            If tParameters.UseSSLTSL = FenvaRel.SDL.EnabledDisabled.Enabled Then
                 tMailman.StartTLS = True
             End If
 
@@ -117,8 +117,8 @@ Partial Public Class TallaBexClass
                 PauseMe(10)
             End If
 
-            If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.ProcessMessages Then SyrotorDataAccess.LogEvent(ExportObject.IDNum, "CR12", x, "Exiting proceedure")
-            If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.JobMessages Then SyrotorDataAccess.LogEvent(ExportObject.IDNum, "CR12", x, "Sending email notice completed")
+            If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.High Then SyrotorDataAccess.LogEvent(ExportObject.IDNum, "CR12", x, "Exiting proceedure")
+            If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.Medium Then SyrotorDataAccess.LogEvent(ExportObject.IDNum, "CR12", x, "Sending email notice completed")
             Return True
 
         Catch exErr As Exception
@@ -157,8 +157,8 @@ Partial Public Class TallaBexClass
 
         x = 3353
 
-        If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.ProcessMessages Then SyrotorDataAccess.LogEvent(JobInfo.IDNum, "CR12", x, "Entering proceedure")
-        If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.JobMessages Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", x, "Sending to embedded email")
+        If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.High Then SyrotorDataAccess.LogEvent(JobInfo.IDNum, "CR12", x, "Entering proceedure")
+        If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.Medium Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", x, "Sending to embedded email")
 
         Try
             tMailman = New Chilkat.MailMan
@@ -173,7 +173,7 @@ Partial Public Class TallaBexClass
             Else
             End If
 
-            If EmailAccountInfo.UseSSLTSL = FenvaRel.SDL.BooleanIntegers.TrueValue Then
+            If EmailAccountInfo.UseSSLTSL = FenvaRel.SDL.EnabledDisabled.Enabled Then
                 tMailman.StartTLS = True
             End If
 
@@ -187,7 +187,7 @@ Partial Public Class TallaBexClass
             Dim diar1 As IO.DirectoryInfo() = di.GetDirectories()
 
             For Each dra In diar1
-                If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.JobMessages Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", x, "Found directory :" & dra.Name)
+                If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.Medium Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", x, "Found directory :" & dra.Name)
 
                 ' The body follows the order GetFiles returns, and .NET does not guarantee that
                 ' order is sorted.
@@ -196,11 +196,11 @@ Partial Public Class TallaBexClass
                 For Each FI In fiArr
 
                     If FI.Extension.ToLower = ".htm" Then
-                        If JobInfo.AddHeader = FenvaRel.SDL.BooleanIntegers.TrueValue Then
+                        If JobInfo.AddHeader = FenvaRel.SDL.EnabledDisabled.Enabled Then
                             'Add header segment to body
                             Body = Body
                         End If
-                        If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.JobMessages Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", x, "Adding file: " & FI.Name)
+                        If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.Medium Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", x, "Adding file: " & FI.Name)
                         Body = Body & GetFileAsString(FI.FullName)
                     Else
                         tEmail.AddFileAttachment(FI.FullName)
@@ -210,17 +210,17 @@ Partial Public Class TallaBexClass
 
                 For Each drb In dra.GetDirectories()
 
-                    If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.JobMessages Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", x, "Found directory :" & drb.Name)
+                    If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.Medium Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", x, "Found directory :" & drb.Name)
 
                     fiArr = drb.GetFiles()
 
                     For Each FI In fiArr
 
                         If FI.Extension.ToLower = ".htm" Then
-                            If JobInfo.AddHeader = FenvaRel.SDL.BooleanIntegers.TrueValue Then
+                            If JobInfo.AddHeader = FenvaRel.SDL.EnabledDisabled.Enabled Then
                                 'Add header segment to body
                             End If
-                            If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.JobMessages Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", x, "Adding file: " & FI.Name)
+                            If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.Medium Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", x, "Adding file: " & FI.Name)
                             Body = Body & GetFileAsString(FI.FullName)
                         Else
                             tEmail.AddFileAttachment(FI.FullName)
@@ -235,11 +235,11 @@ Partial Public Class TallaBexClass
                         For Each FI In fiArr
 
                             If FI.Extension.ToLower = ".htm" Then
-                                If JobInfo.AddHeader = FenvaRel.SDL.BooleanIntegers.TrueValue Then
+                                If JobInfo.AddHeader = FenvaRel.SDL.EnabledDisabled.Enabled Then
                                     'Add header segment to body
                                     Body = Body
                                 End If
-                                If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.JobMessages Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", x, "Adding file: " & FI.Name)
+                                If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.Medium Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", x, "Adding file: " & FI.Name)
                                 Body = Body & GetFileAsString(FI.FullName)
                             Else
                                 tEmail.AddFileAttachment(FI.FullName)
@@ -249,17 +249,17 @@ Partial Public Class TallaBexClass
 
                         For Each drd In drc.GetDirectories()
 
-                            If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.JobMessages Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", x, "Found directory :" & drd.Name)
+                            If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.Medium Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", x, "Found directory :" & drd.Name)
 
                             fiArr = drd.GetFiles()
 
                             For Each FI In fiArr
 
                                 If FI.Extension.ToLower = ".htm" Then
-                                    If JobInfo.AddHeader = FenvaRel.SDL.BooleanIntegers.TrueValue Then
+                                    If JobInfo.AddHeader = FenvaRel.SDL.EnabledDisabled.Enabled Then
                                         'Add header segment to body
                                     End If
-                                    If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.JobMessages Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", x, "Adding file: " & FI.Name)
+                                    If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.Medium Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", x, "Adding file: " & FI.Name)
                                     Body = Body & GetFileAsString(FI.FullName)
                                 Else
                                     tEmail.AddFileAttachment(FI.FullName)
@@ -340,8 +340,8 @@ Partial Public Class TallaBexClass
                 Return False
             End If
 
-            If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.ProcessMessages Then SyrotorDataAccess.LogEvent(JobInfo.IDNum, "CR12", x, "Exiting proceedure")
-            If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.JobMessages Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", x, "Sending to email completed")
+            If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.High Then SyrotorDataAccess.LogEvent(JobInfo.IDNum, "CR12", x, "Exiting proceedure")
+            If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.Medium Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", x, "Sending to email completed")
             Return True
 
         Catch exErr As Exception
@@ -367,7 +367,7 @@ Partial Public Class TallaBexClass
 
         x = 3355
 
-        If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.ProcessMessages Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", x, "Entering proceedure")
+        If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.High Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", x, "Entering proceedure")
 
         Try
             Using sr As FileStream = File.OpenRead(fileName)
@@ -386,7 +386,7 @@ Partial Public Class TallaBexClass
             RaiseEvent ErrorHasHappened("Error CRXI Engine ID:" & x.ToString, exErr.Message, exErr.StackTrace.ToString, True)
             Return Nothing
         Finally
-            If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.ProcessMessages Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.ExportID, "CR12", x, "Exiting proceedure")
+            If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.High Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.ExportID, "CR12", x, "Exiting proceedure")
         End Try
     End Function
     ''' <summary>
@@ -401,7 +401,7 @@ Partial Public Class TallaBexClass
 
         x = 3358
 
-        If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.ProcessMessages Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", x, "Entering proceedure")
+        If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.High Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", x, "Entering proceedure")
 
         Try
 
@@ -474,7 +474,7 @@ Partial Public Class TallaBexClass
             RaiseEvent ErrorHasHappened("Error CRXI Engine ID:" & x.ToString, exErr.Message, exErr.StackTrace.ToString, True)
             Return Nothing
         Finally
-            If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.ProcessMessages Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.ExportID, "CR12", x, "Exiting proceedure")
+            If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.High Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.ExportID, "CR12", x, "Exiting proceedure")
         End Try
     End Function
 

@@ -19,21 +19,21 @@ Partial Public Class TallaBexClass
         If CLS_UserStopped = True Then Return True
         ' Full-level entries are logged under JobInfo.IDNum and Minimum-level entries under
         ' CLS_ProcessInfo.JobID, so the two may file under different ids.
-        If CLS_SystemLogLevel >= SDL.SystemLogLevel.Full Then SyrotorDataAccess.LogEvent(JobInfo.IDNum, "CR12", ErrorID, "Entering proceedure", "")
-        If CLS_SystemLogLevel >= SDL.SystemLogLevel.Minimum Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ErrorID, "Sending to directory", "")
+        If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(JobInfo.IDNum, "CR12", ErrorID, "Entering proceedure", "")
+        If CLS_SystemLogLevel >= SDL.SystemLogLevel.Low Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ErrorID, "Sending to directory", "")
         Try
             ' Resolved once, and then used as the base for every subfolder below.
             Dim LogicDeviceDirString As String = ReplaceWithDynamic(JobInfo.FileLocation)
-            If CLS_SystemLogLevel >= SDL.SystemLogLevel.Full Then SyrotorDataAccess.LogEvent(JobInfo.IDNum, "CR12", ErrorID, "Set destination dir to:" & LogicDeviceDirString, "")
+            If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(JobInfo.IDNum, "CR12", ErrorID, "Set destination dir to:" & LogicDeviceDirString, "")
 
             'create directory object in current working dir
             Dim CurrentDirectory As New IO.DirectoryInfo(CLS_MasterExportPath)
             'place sub directories into an array of directory object
             For Each CurrDir In CurrentDirectory.GetDirectories
-                If CLS_SystemLogLevel >= SDL.SystemLogLevel.Minimum Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ErrorID, "Found directory :" & CurrDir.Name, "")
+                If CLS_SystemLogLevel >= SDL.SystemLogLevel.Low Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ErrorID, "Found directory :" & CurrDir.Name, "")
                 MoveFilesInDir(JobInfo, CurrDir, LogicDeviceDirString)
                 For Each SubDir In CurrDir.GetDirectories
-                    If CLS_SystemLogLevel >= SDL.SystemLogLevel.Minimum Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ErrorID, "Found directory :" & SubDir.Name, "")
+                    If CLS_SystemLogLevel >= SDL.SystemLogLevel.Low Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ErrorID, "Found directory :" & SubDir.Name, "")
                     ' Files from second-level folders land in the same destination root as
                     ' first-level files. Two files with the same name from different folders
                     ' collide there: with Overwrite 0 the second copy throws and ends that
@@ -49,13 +49,13 @@ Partial Public Class TallaBexClass
                     Next
                 Next
             Next
-            If CLS_SystemLogLevel >= SDL.SystemLogLevel.Full Then SyrotorDataAccess.LogEvent(JobInfo.IDNum, "CR12", ErrorID, "Exiting proceedure", "")
-            If CLS_SystemLogLevel >= SDL.SystemLogLevel.Minimum Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ErrorID, "Sending to directory completed", "")
+            If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(JobInfo.IDNum, "CR12", ErrorID, "Exiting proceedure", "")
+            If CLS_SystemLogLevel >= SDL.SystemLogLevel.Low Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ErrorID, "Sending to directory completed", "")
             CurrentDirectory = Nothing
             Return True
         Catch ex As IO.DirectoryNotFoundException
-            If CLS_SystemLogLevel >= SDL.SystemLogLevel.Minimum Then SyrotorDataAccess.LogEvent(JobInfo.IDNum, "CR12", ErrorID, "No directories found", "")
-            If CLS_SystemLogLevel >= SDL.SystemLogLevel.Full Then SyrotorDataAccess.LogEvent(JobInfo.IDNum, "CR12", ErrorID, "Exiting proceedure", "")
+            If CLS_SystemLogLevel >= SDL.SystemLogLevel.Low Then SyrotorDataAccess.LogEvent(JobInfo.IDNum, "CR12", ErrorID, "No directories found", "")
+            If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(JobInfo.IDNum, "CR12", ErrorID, "Exiting proceedure", "")
             Return True
         Catch ex As Exception
             SyrotorDataAccess.LogEvent(JobInfo.IDNum, "CR12", ErrorID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
@@ -74,21 +74,21 @@ Partial Public Class TallaBexClass
     Private Function MoveFilesInDir(ByVal JobInfo As SDL.JobDetail, ByVal CurrDir As IO.DirectoryInfo, ByVal DestFileLocation As String) As Boolean
         Dim ErrorID As Short = 3365
         If CLS_UserStopped = True Then Return True
-        If CLS_SystemLogLevel >= SDL.SystemLogLevel.Full Then SyrotorDataAccess.LogEvent(JobInfo.IDNum, "CR12", ErrorID, "Entering proceedure", "")
+        If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(JobInfo.IDNum, "CR12", ErrorID, "Entering proceedure", "")
         Try
             Dim FinalFiles() As IO.FileInfo
             Dim File As IO.FileInfo
             FinalFiles = CurrDir.GetFiles
             For Each File In FinalFiles
-                If CLS_SystemLogLevel >= SDL.SystemLogLevel.Full Then SyrotorDataAccess.LogEvent(JobInfo.IDNum, "CR12", ErrorID, "Found file:" & File.Name, "")
-                If CLS_SystemLogLevel >= SDL.SystemLogLevel.Full Then SyrotorDataAccess.LogEvent(JobInfo.IDNum, "CR12", ErrorID, "Creating export location.", "")
+                If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(JobInfo.IDNum, "CR12", ErrorID, "Found file:" & File.Name, "")
+                If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(JobInfo.IDNum, "CR12", ErrorID, "Creating export location.", "")
                 ' The destination is created only once a file is found, so an empty source folder
                 ' creates nothing.
                 If System.IO.Directory.Exists(DestFileLocation) = False Then
                     System.IO.Directory.CreateDirectory(DestFileLocation)
                 End If
 
-                If CLS_SystemLogLevel >= SDL.SystemLogLevel.Full Then SyrotorDataAccess.LogEvent(JobInfo.IDNum, "CR12", ErrorID, "Moving file", "")
+                If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(JobInfo.IDNum, "CR12", ErrorID, "Moving file", "")
                 ' Only 0 (keep existing) and 1 (replace) copy anything. Any other Overwrite value
                 ' skips the copy, but the file is still appended to FileNames and ExportsLoc
                 ' below.
@@ -109,11 +109,11 @@ Partial Public Class TallaBexClass
                     CLS_ProcessInfo.FileNames = CLS_ProcessInfo.FileNames & "|" & File.Name
                     CLS_ProcessInfo.ExportsLoc = CLS_ProcessInfo.ExportsLoc & "|" & DestFileLocation & "\" & File.Name
                 End If
-                If CLS_SystemLogLevel >= SDL.SystemLogLevel.Full Then SyrotorDataAccess.LogEvent(JobInfo.IDNum, "CR12", ErrorID, "File moved", "")
+                If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(JobInfo.IDNum, "CR12", ErrorID, "File moved", "")
             Next
             FinalFiles = Nothing
             File = Nothing
-            If CLS_SystemLogLevel >= SDL.SystemLogLevel.Full Then SyrotorDataAccess.LogEvent(JobInfo.IDNum, "CR12", ErrorID, "Exiting proceedure", "")
+            If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(JobInfo.IDNum, "CR12", ErrorID, "Exiting proceedure", "")
             Return True
         Catch ex As Exception
             SyrotorDataAccess.LogEvent(JobInfo.IDNum, "CR12", ErrorID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
@@ -131,15 +131,15 @@ Partial Public Class TallaBexClass
     Private Function SendToPrinter(ByVal JobDetail As SDL.JobDetail) As Boolean
         Dim ErrorID As Short = 3370
         If CLS_UserStopped = True Then Return True
-        If CLS_SystemLogLevel >= SDL.SystemLogLevel.Full Then SyrotorDataAccess.LogEvent(JobDetail.IDNum, "CR12", ErrorID, "Entering proceedure", "")
-        If CLS_SystemLogLevel >= SDL.SystemLogLevel.Minimum Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ErrorID, "Sending to printer", "")
+        If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(JobDetail.IDNum, "CR12", ErrorID, "Entering proceedure", "")
+        If CLS_SystemLogLevel >= SDL.SystemLogLevel.Low Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ErrorID, "Sending to printer", "")
 
         Try
             CLS_CrystalReport.PrintOptions.PrinterName = JobDetail.PrinterName 'Have to do this is CR employs Windows Default Print machanism
             ' Collation is off. Start and end page 0 print the whole report.
             CLS_CrystalReport.PrintToPrinter(JobDetail.PrinterCopies, False, 0, 0)
-            If CLS_SystemLogLevel >= SDL.SystemLogLevel.Full Then SyrotorDataAccess.LogEvent(JobDetail.IDNum, "CR12", ErrorID, "Exiting proceedure", "")
-            If CLS_SystemLogLevel >= SDL.SystemLogLevel.Minimum Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ErrorID, "Sending to printer completed", "")
+            If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(JobDetail.IDNum, "CR12", ErrorID, "Exiting proceedure", "")
+            If CLS_SystemLogLevel >= SDL.SystemLogLevel.Low Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ErrorID, "Sending to printer completed", "")
             Return True
         Catch ex As Exception
             SyrotorDataAccess.LogEvent(JobDetail.IDNum, "CR12", ErrorID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
@@ -160,8 +160,8 @@ Partial Public Class TallaBexClass
     Private Function SendToFTP(ByVal JobDetail As SDL.JobDetail) As Boolean
         Dim ErrorID As Short = 3380
         If CLS_UserStopped = True Then Return True
-        If CLS_SystemLogLevel >= SDL.SystemLogLevel.Full Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ErrorID, "Entering proceedure", "")
-        If CLS_SystemLogLevel >= SDL.SystemLogLevel.Minimum Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ErrorID, "Sending to FTP Server", "")
+        If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ErrorID, "Entering proceedure", "")
+        If CLS_SystemLogLevel >= SDL.SystemLogLevel.Low Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ErrorID, "Sending to FTP Server", "")
         Try
             Dim FTPDetails As SDL.FTPServer = SyrotorDataAccess.GetFTPServerDetails(JobDetail.FTPIDNum)
 
@@ -190,7 +190,7 @@ Partial Public Class TallaBexClass
                     Return False
                 End If
 
-            ElseIf FTPDetails.SecurityMode = SDL.ServerSecurity.SSL Then
+            ElseIf FTPDetails.SecurityMode = SDL.ServerSecurity.AuthSSLTSL Then
                 ' Every secured mode requires the encryption flag. Without it, the event is logged
                 ' at any log level and the send returns False.
                 If SyrotorDataAccess.clsCurrentSoftwareState.HasEncryptionEnabled = True Then
@@ -205,7 +205,7 @@ Partial Public Class TallaBexClass
                     SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ErrorID, "Encryption module is required.", "")
                     Return False
                 End If
-            ElseIf FTPDetails.SecurityMode = SDL.ServerSecurity.TLS Then
+            ElseIf FTPDetails.SecurityMode = SDL.ServerSecurity.ImplicitSSL Then
 
                 If SyrotorDataAccess.clsCurrentSoftwareState.HasEncryptionEnabled = True Then
                     FTP.AuthSsl = True
@@ -220,7 +220,7 @@ Partial Public Class TallaBexClass
                     Return False
                 End If
 
-            ElseIf FTPDetails.SecurityMode = SDL.ServerSecurity.SecureFTP Then
+            ElseIf FTPDetails.SecurityMode = SDL.ServerSecurity.SFTP Then
                 If SyrotorDataAccess.clsCurrentSoftwareState.HasEncryptionEnabled = True Then
                     Dim result2 As Boolean = ProcessSecFTP(JobDetail, FTPDetails)
                     If result2 = True Then
@@ -240,7 +240,7 @@ Partial Public Class TallaBexClass
             RaiseEvent ErrorHasHappened("Error CRXI Engine ID:" & ErrorID.ToString, ex.Message, ex.StackTrace.ToString, True)
             Return False
         Finally
-            If CLS_SystemLogLevel >= SDL.SystemLogLevel.Full Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ErrorID, "Exiting proceedure.", "")
+            If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ErrorID, "Exiting proceedure.", "")
         End Try
     End Function
 #End Region
@@ -249,7 +249,7 @@ Partial Public Class TallaBexClass
     Private Function ProcessNormalFTP(ByVal FTP As Chilkat.Ftp2, ByVal JobDetail As SDL.JobDetail, ByVal FTPDetails As SDL.FTPServer) As Boolean
         Dim ErrorID As Short = 3382
         If CLS_UserStopped = True Then Return True
-        If CLS_SystemLogLevel >= SDL.SystemLogLevel.Full Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ErrorID, "Entering proceedure", "")
+        If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ErrorID, "Entering proceedure", "")
         Try
             FTP.Hostname = FTPDetails.ServerName
             FTP.Username = FTPDetails.UserName
@@ -260,7 +260,7 @@ Partial Public Class TallaBexClass
             ' The component must be unlocked before Connect will work.
             If FTP.UnlockComponent("CHILKAT_FTP_UNLOCK_CODE") = True Then
                 If (FTP.Connect = True) Then
-                    If CLS_SystemLogLevel >= SDL.SystemLogLevel.Full Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ErrorID, "Connection FTP server successful.", "")
+                    If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ErrorID, "Connection FTP server successful.", "")
                     'Change the remote directory to the incoming directory.
                     Dim Result As Boolean
 
@@ -274,7 +274,7 @@ Partial Public Class TallaBexClass
                     End If
 
                     If Result = True Then
-                        If CLS_SystemLogLevel >= SDL.SystemLogLevel.Full Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ErrorID, "Change to remote DIR (" & FTPDetails.DefaultPath & JobDetail.FTPAddPath & ")successful.", "")
+                        If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ErrorID, "Change to remote DIR (" & FTPDetails.DefaultPath & JobDetail.FTPAddPath & ")successful.", "")
                         'create directory object in current working dir
                         Dim CurrentDirectory As New IO.DirectoryInfo(CLS_MasterExportPath)
                         'place sub directories into an array of directory object
@@ -319,17 +319,17 @@ Partial Public Class TallaBexClass
                             Next
                         Next
                     Else
-                        If CLS_SystemLogLevel >= SDL.SystemLogLevel.Full Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ErrorID, "Error changing to remote DIR.", FTP.LastErrorText)
+                        If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ErrorID, "Error changing to remote DIR.", FTP.LastErrorText)
                     End If
                 Else
-                    If CLS_SystemLogLevel >= SDL.SystemLogLevel.Full Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ErrorID, "Error connecting to server.", FTP.LastErrorText)
+                    If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ErrorID, "Error connecting to server.", FTP.LastErrorText)
                 End If
             Else
-                If CLS_SystemLogLevel >= SDL.SystemLogLevel.Full Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ErrorID, "Error unlocking FTP.", FTP.LastErrorText)
+                If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ErrorID, "Error unlocking FTP.", FTP.LastErrorText)
             End If
             ' LastErrorText holds Chilkat's session log, so it is written at Full level even after
             ' a successful run.
-            If CLS_SystemLogLevel >= SDL.SystemLogLevel.Full Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ErrorID, "FTP log info", FTP.LastErrorText)
+            If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ErrorID, "FTP log info", FTP.LastErrorText)
             FTP.Disconnect()
             Return True
         Catch ex As Exception
@@ -337,7 +337,7 @@ Partial Public Class TallaBexClass
             RaiseEvent ErrorHasHappened("Error CRXI Engine ID:" & ErrorID.ToString, ex.Message, ex.StackTrace.ToString, True)
             Return False
         Finally
-            If CLS_SystemLogLevel >= SDL.SystemLogLevel.Full Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ErrorID, "Exiting proceedure.", "")
+            If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ErrorID, "Exiting proceedure.", "")
         End Try
     End Function
 #End Region
@@ -352,7 +352,7 @@ Partial Public Class TallaBexClass
         Dim ErrorID As Short = 3384
         If CLS_UserStopped = True Then Return True
         Dim SFTP As New Chilkat.SFtp
-        If CLS_SystemLogLevel >= SDL.SystemLogLevel.Full Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ErrorID, "Entering proceedure", "")
+        If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ErrorID, "Entering proceedure", "")
         Try
 
             If SFTP.UnlockComponent("CHILKAT_SSH_UNLOCK_CODE") = True Then
@@ -421,7 +421,7 @@ Partial Public Class TallaBexClass
             RaiseEvent ErrorHasHappened("Error CRXI Engine ID:" & ErrorID.ToString, ex.Message, ex.StackTrace.ToString, True)
             Return False
         Finally
-            If CLS_SystemLogLevel >= SDL.SystemLogLevel.Full Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ErrorID, "Exiting proceedure.", "")
+            If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ErrorID, "Exiting proceedure.", "")
         End Try
     End Function
 #End Region
@@ -436,19 +436,19 @@ Partial Public Class TallaBexClass
         Dim ErrorID As Short = 3385
         If CLS_UserStopped = True Then Return True
         Try
-            If CLS_SystemLogLevel >= SDL.SystemLogLevel.Full Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ErrorID, "Entering proceedure", "")
+            If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ErrorID, "Entering proceedure", "")
 
-            If CLS_SystemLogLevel >= SDL.SystemLogLevel.Full Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ErrorID, "Found file:" & FileName.FullName & " - " & FileName.Name, "")
-            If CLS_SystemLogLevel >= SDL.SystemLogLevel.Full Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ErrorID, "FTP Connection state:" & FTP.IsConnected.ToString, "")
+            If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ErrorID, "Found file:" & FileName.FullName & " - " & FileName.Name, "")
+            If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ErrorID, "FTP Connection state:" & FTP.IsConnected.ToString, "")
 
             If FTP.IsConnected = True Then
                 'Put the file into the default directory
 
                 If FTP.PutFile(FileName.FullName, FileName.Name) = True Then
-                    If CLS_SystemLogLevel >= SDL.SystemLogLevel.Full Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ErrorID, "File Transfered", "")
+                    If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ErrorID, "File Transfered", "")
                     Return True
                 Else
-                    If CLS_SystemLogLevel >= SDL.SystemLogLevel.Full Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ErrorID, "Error transfering file", FTP.LastErrorText)
+                    If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ErrorID, "Error transfering file", FTP.LastErrorText)
                     Return False
                 End If
             End If
@@ -460,8 +460,8 @@ Partial Public Class TallaBexClass
         Finally
             ' Chilkat's LastErrorText is logged after every attempt, whether it succeeded or
             ' failed.
-            If CLS_SystemLogLevel >= SDL.SystemLogLevel.Full Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ErrorID, "FTP Log: " & FTP.LastErrorText, "")
-            If CLS_SystemLogLevel >= SDL.SystemLogLevel.Full Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ErrorID, "Exiting proceedure.", "")
+            If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ErrorID, "FTP Log: " & FTP.LastErrorText, "")
+            If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ErrorID, "Exiting proceedure.", "")
         End Try
     End Function
 #End Region

@@ -43,7 +43,7 @@ Partial Public Class TallaBexClass
         SyrotorStructDef = New SDL
         'E: Module Objects
 
-        If CLS_SystemLogLevel >= SDL.SystemLogLevel.Entry Then
+        If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then
             ' The log level still holds its default here. It is read from the software settings
             ' only after a successful connect.
             SyrotorDataAccess.LogEvent(0, "CR12", ErrNum, "Entering proceedure")
@@ -85,7 +85,7 @@ Partial Public Class TallaBexClass
             ' True.
             RaiseEvent ErrorHasHappened("Error CRXI Engine ID:" & ErrNum.ToString, ex.Message, ex.StackTrace.ToString, True)
         Finally
-            If CLS_SystemLogLevel >= SDL.SystemLogLevel.Entry Then
+            If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then
                 SyrotorDataAccess.LogEvent(0, "CR12", ErrNum, "Exiting proceedure")
             End If
         End Try
@@ -94,7 +94,7 @@ Partial Public Class TallaBexClass
         Dim ErrNum As Int16 = 3014
         'Version : 1000
         'E: Beginning Code
-        If CLS_SystemLogLevel >= SDL.SystemLogLevel.Entry Then
+        If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then
             SyrotorDataAccess.LogEvent(0, "CR12", ErrNum, "Entering proceedure")
         End If
         Try
@@ -111,7 +111,7 @@ Partial Public Class TallaBexClass
         Dim ErrNum As Int16 = 3020
         'Version : 1000
         'E: Beginning Code
-        If CLS_SystemLogLevel >= SDL.SystemLogLevel.Entry Then
+        If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then
             SyrotorDataAccess.LogEvent(0, "CR12", ErrNum, "Entering proceedure")
         End If
         Try
@@ -121,7 +121,7 @@ Partial Public Class TallaBexClass
             CLS_MasterExportPath = Path.GetTempPath() & "PCS Programming\" & MasterExportPath
             Directory.CreateDirectory(CLS_MasterExportPath)
 
-            If CLS_SystemLogLevel >= SDL.SystemLogLevel.Entry Then
+            If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then
                 SyrotorDataAccess.LogEvent(0, "CR12", ErrNum, "Exiting proceedure")
             End If
             Return True
@@ -138,7 +138,7 @@ Partial Public Class TallaBexClass
         Dim ErrNum As Int16 = 3015
         'Version : 1003
         'E: Beginning Code
-        If CLS_SystemLogLevel >= SDL.SystemLogLevel.Entry Then
+        If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then
             SyrotorDataAccess.LogEvent(RPTIDNum, "CR12", ErrNum, "Entering proceedure")
         End If
         ' This is set before the Try so every log line below, including errors raised inside
@@ -181,7 +181,7 @@ Partial Public Class TallaBexClass
             RaiseEvent ErrorHasHappened("Error CRXI Engine ID:" & ErrNum.ToString, ex.Message, ex.StackTrace.ToString, True)
             Return False
         Finally
-            If CLS_SystemLogLevel >= SDL.SystemLogLevel.Entry Then
+            If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then
                 SyrotorDataAccess.LogEvent(RPTIDNum, "CR12", ErrNum, "Exiting proceedure")
             End If
         End Try
@@ -195,7 +195,7 @@ Partial Public Class TallaBexClass
         Dim ErrNum As Int16 = 3025
         'Version : 1002
         'E: Beginning Code
-        If CLS_SystemLogLevel >= SDL.SystemLogLevel.Entry Then
+        If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then
             SyrotorDataAccess.LogEvent(ProGrpNum, "CR12", ErrNum, "Entering proceedure")
         End If
         Try
@@ -206,7 +206,7 @@ Partial Public Class TallaBexClass
             CLS_MasterExportPath = Path.GetTempPath() & "PCS Programming\" & MasterExportPath
             Directory.CreateDirectory(CLS_MasterExportPath)
 
-            If CLS_SystemLogLevel >= SDL.SystemLogLevel.VariableDump Then
+            If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then
                 SyrotorDataAccess.LogEvent(ProGrpNum, "CR12", ErrNum, "Set master export path to: " & CLS_MasterExportPath)
             End If
 
@@ -214,7 +214,7 @@ Partial Public Class TallaBexClass
             ' The form exists only when the constructor was asked to show progress, so this stays
             ' guarded by CLS_DisplayProgress.
             If CLS_DisplayProgress = True Then CLS_FormProgress.txtGroupNumber.Text = ProGrpNum.ToString
-            If CLS_SystemLogLevel >= SDL.SystemLogLevel.Entry Then
+            If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then
                 SyrotorDataAccess.LogEvent(ProGrpNum, "CR12", ErrNum, "Exiting proceedure")
             End If
             Return True
@@ -249,7 +249,7 @@ Partial Public Class TallaBexClass
     Public Function GetDatasourceConnections() As SDL.CRConnectionInfo()
         Dim ErrNum As Int16 = 3120
         Dim IncreaseIndex As Int16
-        If CLS_SystemLogLevel >= SDL.SystemLogLevel.Entry Then
+        If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then
             SyrotorDataAccess.LogEvent(CLS_ProcessInfo.CurrentRptIdNum, "CR12", ErrNum, "Entering proceedure")
         End If
         Try
@@ -290,7 +290,7 @@ Partial Public Class TallaBexClass
                     Next
                 Next
             End If
-            If CLS_SystemLogLevel >= SDL.SystemLogLevel.Entry Then
+            If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then
                 SyrotorDataAccess.LogEvent(CLS_ProcessInfo.CurrentRptIdNum, "CR12", ErrNum, "Exiting proceedure")
             End If
             Return ConnectionInfo
@@ -308,7 +308,7 @@ Partial Public Class TallaBexClass
         Dim ErrNum As Int16 = 3130
         'Version : 1000
         'E: Beginning Code
-        If CLS_SystemLogLevel >= SDL.SystemLogLevel.Entry Then
+        If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then
             SyrotorDataAccess.LogEvent(CLS_ProcessInfo.CurrentRptIdNum, "CR12", ErrNum, "Entering proceedure")
         End If
         Dim ReturnObject() As FenvaRel.SDL.ParameterObject = Nothing
@@ -318,25 +318,25 @@ Partial Public Class TallaBexClass
         Dim CRValueRange As New CrystalDecisions.Shared.ParameterRangeValue
         Try
             For Each CRParameter As CrystalDecisions.Shared.ParameterField In CLS_CrystalReport.ParameterFields
-                If CLS_SystemLogLevel >= SDL.SystemLogLevel.Entry Then
+                If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then
                     SyrotorDataAccess.LogEvent(CLS_ProcessInfo.CurrentRptIdNum, "CR12", ErrNum, "Found Parm:" & CRParameter.Name)
                 End If
                 ' Only main report parameters have an empty ReportName. Subreport parameters are
                 ' logged and left out.
                 If CRParameter.ReportName = "" Then
-                    If CLS_SystemLogLevel >= SDL.SystemLogLevel.Entry Then
+                    If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then
                         SyrotorDataAccess.LogEvent(CLS_ProcessInfo.CurrentRptIdNum, "CR12", ErrNum, "Parm is in main report")
                     End If
                     ' Parameters whose usage value is 2 are skipped. The log calls them not in
                     ' use.
                     If CRParameter.ParameterFieldUsage2 <> 2 Then
-                        If CLS_SystemLogLevel >= SDL.SystemLogLevel.Entry Then
+                        If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then
                             SyrotorDataAccess.LogEvent(CLS_ProcessInfo.CurrentRptIdNum, "CR12", ErrNum, "Parm found is in use.")
                         End If
                         ' Names starting with "pm-" in any case are left out. Names shorter than
                         ' three characters are compared whole.
                         If Left(CRParameter.Name, 3).ToLower <> "pm-" Then
-                            If CLS_SystemLogLevel >= SDL.SystemLogLevel.Entry Then
+                            If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then
                                 SyrotorDataAccess.LogEvent(CLS_ProcessInfo.CurrentRptIdNum, "CR12", ErrNum, "Parm is not pm-")
                             End If
                             ' ReturnObject stays Nothing when no parameter qualifies, so callers
@@ -355,7 +355,7 @@ Partial Public Class TallaBexClass
                             ' an empty array.
                             If CRParameter.PromptingType = 0 Then
 
-                                If CLS_SystemLogLevel >= SDL.SystemLogLevel.Entry Then
+                                If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then
                                     SyrotorDataAccess.LogEvent(CLS_ProcessInfo.CurrentRptIdNum, "CR12", ErrNum, "Found Discrete")
                                 End If
 
@@ -368,7 +368,7 @@ Partial Public Class TallaBexClass
                                 Next
                             ElseIf CRParameter.PromptingType = 1 Then
 
-                                If CLS_SystemLogLevel >= SDL.SystemLogLevel.Entry Then
+                                If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then
                                     SyrotorDataAccess.LogEvent(CLS_ProcessInfo.CurrentRptIdNum, "CR12", ErrNum, "Found Range")
                                 End If
 
@@ -382,25 +382,25 @@ Partial Public Class TallaBexClass
                             End If
                             ObjectCount += 1
                         Else
-                            If CLS_SystemLogLevel >= SDL.SystemLogLevel.Entry Then
+                            If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then
                                 SyrotorDataAccess.LogEvent(CLS_ProcessInfo.CurrentRptIdNum, "CR12", ErrNum, "Parm is pm-")
                             End If
                         End If
                     Else
-                        If CLS_SystemLogLevel >= SDL.SystemLogLevel.Entry Then
+                        If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then
                             SyrotorDataAccess.LogEvent(CLS_ProcessInfo.CurrentRptIdNum, "CR12", ErrNum, "Parm not in use")
                         End If
                     End If
                 Else
-                    If CLS_SystemLogLevel >= SDL.SystemLogLevel.Entry Then
+                    If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then
                         SyrotorDataAccess.LogEvent(CLS_ProcessInfo.CurrentRptIdNum, "CR12", ErrNum, "Parm is in sub report:" & CRParameter.ReportName)
                     End If
                 End If
-                If CLS_SystemLogLevel >= SDL.SystemLogLevel.Entry Then
+                If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then
                     SyrotorDataAccess.LogEvent(CLS_ProcessInfo.CurrentRptIdNum, "CR12", ErrNum, "Moving to next parm")
                 End If
             Next
-            If CLS_SystemLogLevel >= SDL.SystemLogLevel.Entry Then
+            If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then
                 SyrotorDataAccess.LogEvent(CLS_ProcessInfo.CurrentRptIdNum, "CR12", ErrNum, "Exiting proceedure")
             End If
             Return ReturnObject
@@ -421,7 +421,7 @@ Partial Public Class TallaBexClass
 
         'Version : 1002
         'E: Beginning Code
-        If CLS_SystemLogLevel >= SDL.SystemLogLevel.Entry Then
+        If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then
             SyrotorDataAccess.LogEvent(CLS_ProcessInfo.CurrentRptIdNum, "CR12", ErrNum, "Entering proceedure (Load Report:" & FileName & ")")
         End If
 
@@ -443,7 +443,7 @@ Partial Public Class TallaBexClass
             RaiseEvent ErrorHasHappened("Error CRXI Engine ID:" & ErrNum.ToString, ex.Message, ex.StackTrace.ToString, True)
             Return False
         Finally
-            If CLS_SystemLogLevel >= SDL.SystemLogLevel.Entry Then
+            If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then
                 SyrotorDataAccess.LogEvent(CLS_ProcessInfo.CurrentRptIdNum, "CR12", ErrNum, "Exiting proceedure")
             End If
         End Try
@@ -457,7 +457,7 @@ Partial Public Class TallaBexClass
         Dim ErrNum As Int16 = 3205
         'Version : 1001
         'E: Beginning Code
-        If CLS_SystemLogLevel >= SDL.SystemLogLevel.Entry Then
+        If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then
             SyrotorDataAccess.LogEvent(CLS_ProcessInfo.CurrentRptIdNum, "CR12", ErrNum, "Entering proceedure")
         End If
         Try
@@ -505,7 +505,7 @@ Partial Public Class TallaBexClass
                     End If
                 End If
             Next
-            If CLS_SystemLogLevel >= SDL.SystemLogLevel.Entry Then
+            If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then
                 SyrotorDataAccess.LogEvent(CLS_ProcessInfo.CurrentRptIdNum, "CR12", ErrNum, "Exiting proceedure")
             End If
             Return True
