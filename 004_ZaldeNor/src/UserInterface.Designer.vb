@@ -2047,7 +2047,11 @@ Partial Class UserInterface
         '
         'ServiceController1
         '
-        Me.ServiceController1.ServiceName = "BelrotroV6"
+        ' Mono has no service manager: its controller throws NotImplementedException on naming a service.
+        Try
+            Me.ServiceController1.ServiceName = "BelrotroV6"
+        Catch ex As NotImplementedException
+        End Try
         '
         'pnlOptionsGeneral
         '
