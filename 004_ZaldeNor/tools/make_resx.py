@@ -317,12 +317,10 @@ def user_interface():
             layout(name, 155)
     bounds['NavigationPane1'] = (0, 0, 155, FORM_H - 24)
 
+    resx.string('$this.Text', TEXTS['$this'])
+    resx.size('$this.ClientSize', FORM_W, FORM_H)
     for control, name in applied:
         kind = kinds.get(control, '')
-        if name == '$this':
-            resx.string('$this.Text', TEXTS['$this'])
-            resx.size('$this.ClientSize', FORM_W, FORM_H)
-            continue
         if kind not in NO_TEXT:
             resx.string(name + '.Text', caption(control))
         if kind in ('ToolStripMenuItem', 'ToolStripStatusLabel'):
@@ -335,6 +333,10 @@ def user_interface():
     for name in ('pnlEmailAccounts', 'btnEmailEdit', 'btnEmailDelete', 'btnEmailCancel', 'pnlFTPServers', 'btnFTPEdit',
                  'btnFTPDelete', 'btnPeriodSave', 'btnPeriodCancel'):
         resx.boolean(name + '.Enabled', False)
+    for name in ('pnlSchedule', 'pnlStoredReports', 'pnlReportStoage', 'pnlUserMaintenance', 'pnlOptionsGeneral', 'pnlOptionsService',
+                 'pnlOptionsEmail', 'pnlOptionsGroups', 'pnlOptionsFTp', 'pnlOptionsINI', 'pnlOptionsStatus', 'pnlOptionsReg',
+                 'pnlOptionsPeriods'):
+        resx.boolean(name + '.Visible', False)
     for name in ('trvReportList', 'Label58', 'grdUserProcessGroups', 'lblUserGroups', 'grpTransferTo', 'grpUserGeneral',
                  'grpClientType'):
         resx.boolean(name + '.Visible', False)
