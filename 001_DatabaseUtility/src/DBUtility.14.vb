@@ -558,15 +558,15 @@ Partial Public Class DBUtility
     ''' </summary>
     Private Sub optClientMaster_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optClientMaster.CheckedChanged, optClientAdmin.CheckedChanged, optClientNormal.CheckedChanged, optClientViewer.CheckedChanged, optClientService.CheckedChanged
         If optClientMaster.Checked = True Then
-            optClientMaster.Tag = FenvaRel.SDL.ClientLevels.MasterClient
+            optClientMaster.Tag = FenvaRel.SDL.ClientLevels.Master
         ElseIf optClientAdmin.Checked = True Then
-            optClientMaster.Tag = FenvaRel.SDL.ClientLevels.AdminClient
+            optClientMaster.Tag = FenvaRel.SDL.ClientLevels.MasterClient
         ElseIf optClientNormal.Checked = True Then
-            optClientMaster.Tag = FenvaRel.SDL.ClientLevels.LocalClient
+            optClientMaster.Tag = FenvaRel.SDL.ClientLevels.Client
         ElseIf optClientViewer.Checked = True Then
-            optClientMaster.Tag = FenvaRel.SDL.ClientLevels.ViewerClient
+            optClientMaster.Tag = FenvaRel.SDL.ClientLevels.Viewer
         ElseIf optClientService.Checked = True Then
-            optClientMaster.Tag = FenvaRel.SDL.ClientLevels.ServiceClient
+            optClientMaster.Tag = FenvaRel.SDL.ClientLevels.Service
         End If
     End Sub
 #End Region

@@ -59,11 +59,11 @@ Partial Public Class DBUtility
             txtUserID.Text = BelrotroSettings.clsCurrentSoftwareSettings.DBUserId
             txtDatabasePassword.Text = BelrotroSettings.clsCurrentSoftwareSettings.DBPassword
             ' A start-up mode other than these three leaves all three option buttons as they were.
-            If BelrotroSettings.clsCurrentSoftwareSettings.ServerStartUpMode = FenvaRel.SDL.ServiceStart.Nothing_To_Do Then
+            If BelrotroSettings.clsCurrentSoftwareSettings.ServerStartUpMode = FenvaRel.SDL.ServiceStart.Normal Then
                 optNothing.Checked = True
             ElseIf BelrotroSettings.clsCurrentSoftwareSettings.ServerStartUpMode = FenvaRel.SDL.ServiceStart.Reschedule Then
                 optReschedule.Checked = True
-            ElseIf BelrotroSettings.clsCurrentSoftwareSettings.ServerStartUpMode = FenvaRel.SDL.ServiceStart.Run_And_Reschedule Then
+            ElseIf BelrotroSettings.clsCurrentSoftwareSettings.ServerStartUpMode = FenvaRel.SDL.ServiceStart.RunReschedule Then
                 optRunReschedule.Checked = True
             End If
             numQueueDepth.Value = BelrotroSettings.clsCurrentSoftwareSettings.QueueDepth

@@ -123,10 +123,10 @@ Partial Public Class DBUtility
 
         ElseIf cmdChangeConnectionInfo.Text = "Save Settings" Then
 
-            clsCurrentSoftwareSettings.DBName = txtDatabaseName.Text
-            clsCurrentSoftwareSettings.DBPassword = txtDatabasePassword.Text
-            clsCurrentSoftwareSettings.DBServerName = txtServerName.Text
-            clsCurrentSoftwareSettings.DBUserId = txtUserID.Text
+            BelrotroSettings.clsCurrentSoftwareSettings.DBName = txtDatabaseName.Text
+            BelrotroSettings.clsCurrentSoftwareSettings.DBPassword = txtDatabasePassword.Text
+            BelrotroSettings.clsCurrentSoftwareSettings.DBServerName = txtServerName.Text
+            BelrotroSettings.clsCurrentSoftwareSettings.DBUserId = txtUserID.Text
 
             ' The values are written before MainStartup runs, so it starts from the new connection
             ' settings.
@@ -235,58 +235,58 @@ Partial Public Class DBUtility
                 BelrotroSettings.Connect(True)
             End If
 
-            If clsCurrentSoftwareState.Authorized = True Then
+            If BelrotroSettings.clsCurrentSoftwareState.Authorized = True Then
 
                 txtAuthMod.Text = "Authorized"
 
-                txtSerialNumber.Text = clsCurrentSoftwareState.SerialNumber
-                txtMaintenanceDate.Text = clsCurrentSoftwareState.MaintenanceDate
-                lblMaintenanceDate.Text = clsCurrentSoftwareState.MaintenanceDate
+                txtSerialNumber.Text = BelrotroSettings.clsCurrentSoftwareState.SerialNumber
+                txtMaintenanceDate.Text = BelrotroSettings.clsCurrentSoftwareState.MaintenanceDate
+                lblMaintenanceDate.Text = BelrotroSettings.clsCurrentSoftwareState.MaintenanceDate
 
-                txtCustomerName.Text = clsCurrentSoftwareState.CustomerName
+                txtCustomerName.Text = BelrotroSettings.clsCurrentSoftwareState.CustomerName
 
-                txtAllowedScheduleClients.Text = clsCurrentSoftwareState.AllowedClients
-                txtAllowedServiceclients.Text = clsCurrentSoftwareState.AllowedServiceSlaves
-                txtAllowedViewerClients.Text = clsCurrentSoftwareState.AllowedVeiwers
+                txtAllowedScheduleClients.Text = BelrotroSettings.clsCurrentSoftwareState.AllowedClients
+                txtAllowedServiceclients.Text = BelrotroSettings.clsCurrentSoftwareState.AllowedServiceSlaves
+                txtAllowedViewerClients.Text = BelrotroSettings.clsCurrentSoftwareState.AllowedVeiwers
 
-                If clsCurrentSoftwareState.Level = SoftwareLevels.viewOnly Then
+                If BelrotroSettings.clsCurrentSoftwareState.Level = SoftwareLevels.ViewerOnly Then
 
                     txtSoftwareMode.Text = "Viewer Only"
                     txtServiceMod.Text = "Disabled"
 
-                ElseIf clsCurrentSoftwareState.Level = SoftwareLevels.Basic Then
+                ElseIf BelrotroSettings.clsCurrentSoftwareState.Level = SoftwareLevels.Basic Then
 
                     txtSoftwareMode.Text = "Basic"
 
                     ' A trial date equal to this literal is shown as expired without any day
                     ' count.
-                    If clsCurrentSoftwareState.HasServiceTrialDate = #4/1/1989# Then
+                    If BelrotroSettings.clsCurrentSoftwareState.HasServiceTrialDate = #4/1/1989# Then
                         txtServiceMod.Text = "Trial ( Expired )"
                     Else
                         ' DateDiff by day counts whole 24-hour spans from Now, truncated; at 10:00
                         ' a trial date of the next midnight gives 0 and shows as expired.
-                        If DateDiff(DateInterval.Day, Now, clsCurrentSoftwareState.HasServiceTrialDate) > 0 Then
-                            txtServiceMod.Text = "Trial ( " & clsCurrentSoftwareState.HasServiceTrialDate.ToShortDateString & " )"
+                        If DateDiff(DateInterval.Day, Now, BelrotroSettings.clsCurrentSoftwareState.HasServiceTrialDate) > 0 Then
+                            txtServiceMod.Text = "Trial ( " & BelrotroSettings.clsCurrentSoftwareState.HasServiceTrialDate.ToShortDateString & " )"
                         Else
                             txtServiceMod.Text = "Trial ( Expired )"
                         End If
                     End If
 
-                ElseIf clsCurrentSoftwareState.Level = SoftwareLevels.Advanced Then
+                ElseIf BelrotroSettings.clsCurrentSoftwareState.Level = SoftwareLevels.Advanced Then
 
                     txtSoftwareMode.Text = "Advanced"
 
-                    If clsCurrentSoftwareState.HasServiceTrialDate = #4/1/1989# Then
+                    If BelrotroSettings.clsCurrentSoftwareState.HasServiceTrialDate = #4/1/1989# Then
                         txtServiceMod.Text = "Trial ( Expired )"
                     Else
-                        If DateDiff(DateInterval.Day, Now, clsCurrentSoftwareState.HasServiceTrialDate) > 0 Then
-                            txtServiceMod.Text = "Trial ( " & clsCurrentSoftwareState.HasServiceTrialDate.ToShortDateString & " )"
+                        If DateDiff(DateInterval.Day, Now, BelrotroSettings.clsCurrentSoftwareState.HasServiceTrialDate) > 0 Then
+                            txtServiceMod.Text = "Trial ( " & BelrotroSettings.clsCurrentSoftwareState.HasServiceTrialDate.ToShortDateString & " )"
                         Else
                             txtServiceMod.Text = "Trial ( Expired )"
                         End If
                     End If
 
-                ElseIf clsCurrentSoftwareState.Level = SoftwareLevels.Enterprise Then
+                ElseIf BelrotroSettings.clsCurrentSoftwareState.Level = SoftwareLevels.Enterprise Then
 
                     txtSoftwareMode.Text = "Advanced"
                     txtServiceMod.Text = "Enabled"
@@ -296,48 +296,48 @@ Partial Public Class DBUtility
 
                 ' View-only overrides the enabled flags: the module shows as disabled even when
                 ' HasMassEnabled is True. The same rule holds for bulk and encryption below.
-                If clsCurrentSoftwareState.Level = SoftwareLevels.viewOnly Then
+                If BelrotroSettings.clsCurrentSoftwareState.Level = SoftwareLevels.ViewerOnly Then
                     txtMassMod.Text = "Disabled"
-                ElseIf clsCurrentSoftwareState.HasMassEnabled = True Then
+                ElseIf BelrotroSettings.clsCurrentSoftwareState.HasMassEnabled = True Then
                     txtMassMod.Text = "Enabled"
                 Else
-                    If clsCurrentSoftwareState.HasMassTrialDate = #4/1/1989# Then
+                    If BelrotroSettings.clsCurrentSoftwareState.HasMassTrialDate = #4/1/1989# Then
                         txtMassMod.Text = "Trial ( Expired )"
                     Else
-                        If DateDiff(DateInterval.Day, Now, clsCurrentSoftwareState.HasMassTrialDate) > 0 Then
-                            txtMassMod.Text = "Trial ( " & clsCurrentSoftwareState.HasMassTrialDate.ToShortDateString & " )"
+                        If DateDiff(DateInterval.Day, Now, BelrotroSettings.clsCurrentSoftwareState.HasMassTrialDate) > 0 Then
+                            txtMassMod.Text = "Trial ( " & BelrotroSettings.clsCurrentSoftwareState.HasMassTrialDate.ToShortDateString & " )"
                         Else
                             txtMassMod.Text = "Trial ( Expired )"
                         End If
                     End If
                 End If
 
-                If clsCurrentSoftwareState.Level = SoftwareLevels.viewOnly Then
+                If BelrotroSettings.clsCurrentSoftwareState.Level = SoftwareLevels.ViewerOnly Then
                     txtBulkMod.Text = "Disabled"
-                ElseIf clsCurrentSoftwareState.HasBulkEnabled = True Then
+                ElseIf BelrotroSettings.clsCurrentSoftwareState.HasBulkEnabled = True Then
                     txtBulkMod.Text = "Enabled"
                 Else
-                    If clsCurrentSoftwareState.HasBulkTrialDate = #4/1/1989# Then
+                    If BelrotroSettings.clsCurrentSoftwareState.HasBulkTrialDate = #4/1/1989# Then
                         txtBulkMod.Text = "Trial ( Expired )"
                     Else
-                        If DateDiff(DateInterval.Day, Now, clsCurrentSoftwareState.HasBulkTrialDate) > 0 Then
-                            txtBulkMod.Text = "Trial ( " & clsCurrentSoftwareState.HasBulkTrialDate.ToShortDateString & " )"
+                        If DateDiff(DateInterval.Day, Now, BelrotroSettings.clsCurrentSoftwareState.HasBulkTrialDate) > 0 Then
+                            txtBulkMod.Text = "Trial ( " & BelrotroSettings.clsCurrentSoftwareState.HasBulkTrialDate.ToShortDateString & " )"
                         Else
                             txtBulkMod.Text = "Trial ( Expired )"
                         End If
                     End If
                 End If
 
-                If clsCurrentSoftwareState.Level = SoftwareLevels.viewOnly Then
+                If BelrotroSettings.clsCurrentSoftwareState.Level = SoftwareLevels.ViewerOnly Then
                     txtEncryptionMod.Text = "Disabled"
-                ElseIf clsCurrentSoftwareState.HasEncryptionEnabled = True Then
+                ElseIf BelrotroSettings.clsCurrentSoftwareState.HasEncryptionEnabled = True Then
                     txtEncryptionMod.Text = "Enabled"
                 Else
-                    If clsCurrentSoftwareState.HasEncryptionTrialDate = #4/1/1989# Then
+                    If BelrotroSettings.clsCurrentSoftwareState.HasEncryptionTrialDate = #4/1/1989# Then
                         txtEncryptionMod.Text = "Trial ( Expired )"
                     Else
-                        If DateDiff(DateInterval.Day, Now, clsCurrentSoftwareState.HasEncryptionTrialDate) > 0 Then
-                            txtEncryptionMod.Text = "Trial ( " & clsCurrentSoftwareState.HasEncryptionTrialDate.ToShortDateString & " )"
+                        If DateDiff(DateInterval.Day, Now, BelrotroSettings.clsCurrentSoftwareState.HasEncryptionTrialDate) > 0 Then
+                            txtEncryptionMod.Text = "Trial ( " & BelrotroSettings.clsCurrentSoftwareState.HasEncryptionTrialDate.ToShortDateString & " )"
                         Else
                             txtEncryptionMod.Text = "Trial ( Expired )"
                         End If
@@ -351,18 +351,18 @@ Partial Public Class DBUtility
 
                 ' This compares by day only, so a TrialDate anywhere on that calendar day shows as
                 ' expired.
-                If DateDiff(DateInterval.Day, #4/1/1989#, clsCurrentSoftwareState.TrialDate) = 0 Then
+                If DateDiff(DateInterval.Day, #4/1/1989#, BelrotroSettings.clsCurrentSoftwareState.TrialDate) = 0 Then
                     txtTrialDate.Text = "Expired"
                 Else
-                    txtTrialDate.Text = clsCurrentSoftwareState.TrialDate
+                    txtTrialDate.Text = BelrotroSettings.clsCurrentSoftwareState.TrialDate
                 End If
 
             End If
 
             ' Any level without its own option, including an unknown value, is shown as optLow.
-            Select Case clsCurrentSoftwareSettings.DebugLevel
+            Select Case BelrotroSettings.clsCurrentSoftwareSettings.DebugLevel
 
-                Case SDL.SystemLogLevel.Nothing
+                Case SDL.SystemLogLevel.Low
                     optLow.Checked = True
                 Case SDL.SystemLogLevel.Medium
                     optMed.Checked = True
@@ -389,18 +389,18 @@ Partial Public Class DBUtility
         ' The first checked option in this order wins. optOMG stores the same High level as
         ' optHigh, so after a reload it shows as optHigh.
         If optLow.Checked = True Then
-            clsCurrentSoftwareSettings.DebugLevel = SDL.SystemLogLevel.Nothing
+            BelrotroSettings.clsCurrentSoftwareSettings.DebugLevel = SDL.SystemLogLevel.Low
         ElseIf optMed.Checked = True Then
-            clsCurrentSoftwareSettings.DebugLevel = SDL.SystemLogLevel.Medium
+            BelrotroSettings.clsCurrentSoftwareSettings.DebugLevel = SDL.SystemLogLevel.Medium
         ElseIf optHigh.Checked = True Then
-            clsCurrentSoftwareSettings.DebugLevel = SDL.SystemLogLevel.High
+            BelrotroSettings.clsCurrentSoftwareSettings.DebugLevel = SDL.SystemLogLevel.High
         ElseIf optOMG.Checked = True Then
-            clsCurrentSoftwareSettings.DebugLevel = SDL.SystemLogLevel.High
+            BelrotroSettings.clsCurrentSoftwareSettings.DebugLevel = SDL.SystemLogLevel.High
         End If
 
     End Sub
     Private Sub cmdSaveGlobalSettings_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSaveGlobalSettings.Click
-        ' The option handlers only change clsCurrentSoftwareSettings in memory; nothing is stored
+        ' The option handlers only change BelrotroSettings.clsCurrentSoftwareSettings in memory; nothing is stored
         ' until one of these save buttons is used.
         If BelrotroSettings.PutGlobalSettings = True Then
             MessageBox.Show("Saved data completed")
@@ -412,18 +412,18 @@ Partial Public Class DBUtility
     Private Sub ClientModeChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optClientOff.CheckedChanged, optClientOn.CheckedChanged
 
         If optClientOn.Checked Then
-            clsCurrentSoftwareState.ClientMode = True
+            BelrotroSettings.clsCurrentSoftwareState.ClientMode = True
         Else
-            clsCurrentSoftwareState.ClientMode = False
+            BelrotroSettings.clsCurrentSoftwareState.ClientMode = False
         End If
 
     End Sub
     Private Sub optShowWelcomeOn_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optShowWelcomeOn.CheckedChanged
 
         If optShowWelcomeOn.Checked Then
-            clsCurrentSoftwareSettings.ShowWelcome = True
+            BelrotroSettings.clsCurrentSoftwareSettings.ShowWelcome = True
         ElseIf optshowWelcomeOff.Checked = True Then
-            clsCurrentSoftwareSettings.ShowWelcome = False
+            BelrotroSettings.clsCurrentSoftwareSettings.ShowWelcome = False
         End If
 
     End Sub
@@ -440,17 +440,17 @@ Partial Public Class DBUtility
 
         ' The first checked option in this order decides the service start mode.
         If optNothing.Checked Then
-            clsCurrentSoftwareSettings.ServerStartUpMode = SDL.ServiceStart.Nothing
+            BelrotroSettings.clsCurrentSoftwareSettings.ServerStartUpMode = SDL.ServiceStart.Normal
         ElseIf optReschedule.Checked Then
-            clsCurrentSoftwareSettings.ServerStartUpMode = SDL.ServiceStart.Mark
+            BelrotroSettings.clsCurrentSoftwareSettings.ServerStartUpMode = SDL.ServiceStart.Reschedule
         ElseIf optRunReschedule.Checked Then
-            clsCurrentSoftwareSettings.ServerStartUpMode = SDL.ServiceStart.Run
+            BelrotroSettings.clsCurrentSoftwareSettings.ServerStartUpMode = SDL.ServiceStart.RunReschedule
         End If
 
 
     End Sub
     Private Sub numQueueDepth_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles numQueueDepth.ValueChanged
-        clsCurrentSoftwareSettings.QueueDepth = numQueueDepth.Value
+        BelrotroSettings.clsCurrentSoftwareSettings.QueueDepth = numQueueDepth.Value
     End Sub
     Private Sub cmdSavePublicSettings_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSavePublicSettings.Click
 

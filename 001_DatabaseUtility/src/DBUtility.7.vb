@@ -262,7 +262,7 @@ Partial Public Class DBUtility
                 ' value.
                 AllV6FTP.Password = myENCR.Decrypt(ver5FTPServers(i).PW, "<V5_ENCRYPTION_KEY>")
                 AllV6FTP.AnonymousLogin = 0
-                AllV6FTP.SecurityMode = SDL.ServerSecurity.FTP
+                AllV6FTP.SecurityMode = SDL.ServerSecurity.None
                 AllV6FTP.TransferMode = SDL.TransferType.Passive
                 ' A failure partway through leaves the servers already added in V6. The method
                 ' still returns Nothing, so their new IDs are not passed back.

@@ -134,13 +134,13 @@ Partial Public Class DBUtility
 
             End If
 
-            V6ProcessGrp.Status = FenvaRel.SDL.GroupStatus.Idle
+            V6ProcessGrp.Status = FenvaRel.SDL.GroupStatus.Normal
             V6ProcessGrp.Priority = 5
             V6ProcessGrp.LastProcessTime = 0
             V6ProcessGrp.TotalProcessTime = 0
             V6ProcessGrp.TotalRuns = 0
 
-            V6ProcessGrp.ErrorMode.ErrorType = FenvaRel.SDL.ErrorType.Continue
+            V6ProcessGrp.ErrorMode.ErrorType = FenvaRel.SDL.ErrorType.Proceed
             V6ProcessGrp.ErrorMode.ErrorRetry = 3
             V6ProcessGrp.ErrorMode.ErrorPause = 5
             V6ProcessGrp.ErrorCount = 0
@@ -209,18 +209,18 @@ Partial Public Class DBUtility
                 ScheduleObj.NextRunDate = Now
                 ScheduleObj.Enabled = 1
 
-                ScheduleObj.SchedType = FenvaRel.SDL.ScheduleType.Simple
+                ScheduleObj.SchedType = FenvaRel.SDL.ScheduleType.Recurring
 
                 ScheduleObj.Frequency = FenvaRel.SDL.ScheduleFreq.Daily
                 ScheduleObj.DayRecursEvery = 1
-                ScheduleObj.DailyFreqOption = FenvaRel.SDL.ScheduleDailyOccurs.Once
+                ScheduleObj.DailyFreqOption = FenvaRel.SDL.ScheduleDailyOccurs.OnceADay
                 ScheduleObj.DailyOnceAt = V5Job.OccursAt
                 ScheduleObj.DailyEveryInc = 1
-                ScheduleObj.DailyEveryUnit = FenvaRel.SDL.DailyEveryUnit.Hour ' 0 = min, 1 = hour
+                ScheduleObj.DailyEveryUnit = FenvaRel.SDL.DailyEveryUnit.Hours ' 0 = hour, 1 = min
                 ScheduleObj.DailyStarting = "12:01:00 AM"
                 ScheduleObj.DailyEnding = "11:59:59 PM"
                 ScheduleObj.DurStartDate = Now
-                ScheduleObj.DurEndingOption = FenvaRel.SDL.ScheduleDurationEnding.None
+                ScheduleObj.DurEndingOption = FenvaRel.SDL.ScheduleDurationEnding.Noend
                 ScheduleObj.DurEnding = Now
 
             ElseIf V5Job.Occurs = 2 Then
@@ -232,22 +232,22 @@ Partial Public Class DBUtility
                 ScheduleObj.ProGrpIDNum = ProGrpObject.IDNum
                 ScheduleObj.Name = "Main"
 
-                ScheduleObj.SchedType = FenvaRel.SDL.ScheduleType.Simple
+                ScheduleObj.SchedType = FenvaRel.SDL.ScheduleType.Recurring
 
                 ScheduleObj.NextRunDate = Now
                 ScheduleObj.Enabled = 1
 
-                ScheduleObj.SchedType = FenvaRel.SDL.ScheduleType.Simple
+                ScheduleObj.SchedType = FenvaRel.SDL.ScheduleType.Recurring
 
                 ScheduleObj.Frequency = FenvaRel.SDL.ScheduleFreq.Weekly
-                ScheduleObj.DailyFreqOption = FenvaRel.SDL.ScheduleDailyOccurs.Once
+                ScheduleObj.DailyFreqOption = FenvaRel.SDL.ScheduleDailyOccurs.OnceADay
                 ScheduleObj.DailyOnceAt = V5Job.OccursAt
                 ScheduleObj.DailyEveryInc = 1
-                ScheduleObj.DailyEveryUnit = FenvaRel.SDL.DailyEveryUnit.Hour ' 0 = min, 1 = hour
+                ScheduleObj.DailyEveryUnit = FenvaRel.SDL.DailyEveryUnit.Hours ' 0 = hour, 1 = min
                 ScheduleObj.DailyStarting = "12:01:00 AM"
                 ScheduleObj.DailyEnding = "11:59:59 PM"
                 ScheduleObj.DurStartDate = Now
-                ScheduleObj.DurEndingOption = FenvaRel.SDL.ScheduleDurationEnding.None
+                ScheduleObj.DurEndingOption = FenvaRel.SDL.ScheduleDurationEnding.Noend
                 ScheduleObj.DurEnding = Now
                 ScheduleObj.WeeklyRecursEvery = 1
                 ' Copied from V5 unchanged apart from trimming; no conversion of the day format
@@ -263,30 +263,30 @@ Partial Public Class DBUtility
                 ScheduleObj.ProGrpIDNum = ProGrpObject.IDNum
                 ScheduleObj.Name = "Main"
 
-                ScheduleObj.SchedType = FenvaRel.SDL.ScheduleType.Simple
+                ScheduleObj.SchedType = FenvaRel.SDL.ScheduleType.Recurring
 
                 ScheduleObj.NextRunDate = Now
                 ScheduleObj.Enabled = 1
 
-                ScheduleObj.SchedType = FenvaRel.SDL.ScheduleType.Simple
+                ScheduleObj.SchedType = FenvaRel.SDL.ScheduleType.Recurring
 
                 ScheduleObj.Frequency = FenvaRel.SDL.ScheduleFreq.Monthly
-                ScheduleObj.DailyFreqOption = FenvaRel.SDL.ScheduleDailyOccurs.Once
+                ScheduleObj.DailyFreqOption = FenvaRel.SDL.ScheduleDailyOccurs.OnceADay
                 ScheduleObj.DailyOnceAt = V5Job.OccursAt
                 ScheduleObj.DailyEveryInc = 1
-                ScheduleObj.DailyEveryUnit = FenvaRel.SDL.DailyEveryUnit.Hour ' 0 = min, 1 = hour
+                ScheduleObj.DailyEveryUnit = FenvaRel.SDL.DailyEveryUnit.Hours ' 0 = hour, 1 = min
                 ScheduleObj.DailyStarting = "12:01:00 AM"
                 ScheduleObj.DailyEnding = "11:59:59 PM"
                 ScheduleObj.DurStartDate = Now
-                ScheduleObj.DurEndingOption = FenvaRel.SDL.ScheduleDurationEnding.None
+                ScheduleObj.DurEndingOption = FenvaRel.SDL.ScheduleDurationEnding.Noend
                 ScheduleObj.DurEnding = Now
 
-                ScheduleObj.MonthlyOccursOption = FenvaRel.SDL.ScheduleMonthOccurs.Day
+                ScheduleObj.MonthlyOccursOption = FenvaRel.SDL.ScheduleMonthOccurs.OnADay
                 ScheduleObj.MonthlyDay = V5Job.DayofMonth
                 ' AdvMonth is the month interval between runs.
                 ScheduleObj.MonthlyEvery = V5Job.AdvMonth
-                ScheduleObj.MonthlyUnit = FenvaRel.SDL.ScheduleMonthUnit.months
-                ScheduleObj.MonthlySelected = FenvaRel.SDL.ScheduleMonthSelected.Specific
+                ScheduleObj.MonthlyUnit = FenvaRel.SDL.ScheduleMonthUnit.First
+                ScheduleObj.MonthlySelected = FenvaRel.SDL.ScheduleMonthSelected.Day
 
             ElseIf V5Job.Occurs = 4 Then
                 ' Custom date
@@ -405,7 +405,7 @@ Partial Public Class DBUtility
                     'mass job
 
                     lstImportDetails.Items.Add("Adding Job type 'Mass Distribution' options ")
-                    V6JobObject.JobType = FenvaRel.SDL.JobType.MassDistribution
+                    V6JobObject.JobType = FenvaRel.SDL.JobType.Mass
                     ' The mass options are built here but written only after PutJobObject succeeds
                     ' below. They take the job's IDNum, so the job number has to be set before
                     ' this call.
@@ -531,7 +531,7 @@ Partial Public Class DBUtility
         For Each V5MassDistl As V5MassDistribution In V5MassDistribution
             If V5MassDistl.JobNum = V5JobObject.IDNum Then
                 DataItem.IDNum = JobInfo.IDNum
-                DataItem.SQLmode = FenvaRel.SDL.SQLMode.PassThroughParms      'records select item
+                DataItem.SQLmode = FenvaRel.SDL.SQLMode.AutoSQL      'records select item
 
                 DataItem.DSNName = V5MassDistl.OdbcName
                 DataItem.UserID = V5MassDistl.OdbcUID
@@ -602,14 +602,14 @@ Partial Public Class DBUtility
             ReportItem.TotalProcessTime = 0
             ReportItem.TotalRuns = 0
 
-            ReportItem.Encrypt = FenvaRel.SDL.EncryptAttachments.None
-            ReportItem.PasswordType = FenvaRel.SDL.PasswordType.None
+            ReportItem.Encrypt = FenvaRel.SDL.EncryptAttachments.Disabled
+            ReportItem.PasswordType = FenvaRel.SDL.PasswordType.SendRandam
             ReportItem.Password = ""
-            ReportItem.AttachmentType = FenvaRel.SDL.AttachmentType.None
-            ReportItem.ErrorMode.ErrorType = FenvaRel.SDL.ErrorType.Stop
+            ReportItem.AttachmentType = FenvaRel.SDL.AttachmentType.AttachZip
+            ReportItem.ErrorMode.ErrorType = FenvaRel.SDL.ErrorType.Fail
             ReportItem.ErrorMode.ErrorPause = 0
             ReportItem.ErrorMode.ErrorRetry = 0
-            ReportItem.ImportType = FenvaRel.SDL.ParmImportType.GUI
+            ReportItem.ImportType = FenvaRel.SDL.ParmImportType.ImportDisabled
 
 
             lstImportDetails.Items.Add("Locating report")
@@ -736,17 +736,17 @@ Partial Public Class DBUtility
                 If V5JobObject.ExportType = 0 Then
                     ExportObj.AttachmentType = FenvaRel.SDL.AttachType.PDF
                 ElseIf V5JobObject.ExportType = 1 Then
-                    ExportObj.AttachmentType = FenvaRel.SDL.AttachType.Excel
+                    ExportObj.AttachmentType = FenvaRel.SDL.AttachType.XLS
                 ElseIf V5JobObject.ExportType = 2 Then
-                    ExportObj.AttachmentType = FenvaRel.SDL.AttachType.MSWordWord
+                    ExportObj.AttachmentType = FenvaRel.SDL.AttachType.DOC
                 ElseIf V5JobObject.ExportType = 3 Then
                     ExportObj.AttachmentType = FenvaRel.SDL.AttachType.CSV
                 ElseIf V5JobObject.ExportType = 4 Then
                     ExportObj.AttachmentType = FenvaRel.SDL.AttachType.RPT
                 ElseIf V5JobObject.ExportType = 5 Then
-                    ExportObj.AttachmentType = FenvaRel.SDL.AttachType.TIFF
+                    ExportObj.AttachmentType = FenvaRel.SDL.AttachType.DOXLS
                 ElseIf V5JobObject.ExportType = 6 Then
-                    ExportObj.AttachmentType = FenvaRel.SDL.AttachType.HTML
+                    ExportObj.AttachmentType = FenvaRel.SDL.AttachType.HTML4
                 End If
 
             End If

@@ -54,7 +54,7 @@ Partial Public Class DBUtility
                         AllParmObjects(0).StoredValues(0).DiscreteValue = "1234"
                         AllParmObjects(0).StoredValues(0).VariStartType = "Mass Distrubution 1"
                         AllParmObjects(0).StoredValues(0).VariStartAmount = 0
-                        AllParmObjects(0).StoredValues(0).Apply = SDL.ParmApply.None
+                        AllParmObjects(0).StoredValues(0).Apply = SDL.ParmApply.Normal
                     ElseIf TestParm.ParmType.Trim = "D" Then
                         AllParmObjects(0).ParmKind = SDL.ParmKind.Discrete
                         AllParmObjects(0).StoredValues(0).DiscreteValue = TestParm.ParmValue.Trim
@@ -90,9 +90,9 @@ Partial Public Class DBUtility
                         End If
                         AllParmObjects(0).StoredValues(0).DiscreteValue = TestParm.ParmValue
                         AllParmObjects(0).StoredValues(0).VariStartAmount = TestParm.VariAmount
-                        AllParmObjects(0).StoredValues(0).Apply = SDL.ParmApply.None
+                        AllParmObjects(0).StoredValues(0).Apply = SDL.ParmApply.Normal
                     ElseIf TestParm.ParmType.Trim = "R" Then
-                        AllParmObjects(0).ParmKind = SDL.ParmKind.RangeData
+                        AllParmObjects(0).ParmKind = SDL.ParmKind.Range
                         AllParmObjects(0).StoredValues(0).RangeStart = TestParm.RStart.Trim
                         AllParmObjects(0).StoredValues(0).RangeEnd = TestParm.REnd.Trim
                         ' RType packs four flags into one number: 8 makes the start inclusive, 4
@@ -103,22 +103,22 @@ Partial Public Class DBUtility
                         ' end.
                         If TestParm.RType >= 8 Then
                             TestParm.RType = TestParm.RType - 8
-                            AllParmObjects(0).StoredValues(0).RangeStartType = SDL.RangeType.Inclusive
+                            AllParmObjects(0).StoredValues(0).RangeStartType = SDL.RangeType.BoundInclusive
                         End If
                         If TestParm.RType >= 4 Then
                             TestParm.RType = TestParm.RType - 4
-                            AllParmObjects(0).StoredValues(0).RangeEndType = SDL.RangeType.Inclusive
+                            AllParmObjects(0).StoredValues(0).RangeEndType = SDL.RangeType.BoundInclusive
                         End If
                         ' This assignment replaces the Inclusive start set by the 8 flag, so 10
                         ' (8+2) leaves the start as Variable only.
                         If TestParm.RType >= 2 Then
                             TestParm.RType = TestParm.RType - 2
-                            AllParmObjects(0).StoredValues(0).RangeStartType = SDL.RangeType.Variable
+                            AllParmObjects(0).StoredValues(0).RangeStartType = SDL.RangeType.BoundInclusive
                         End If
                         ' After 8, 4 and 2 are taken off, a value from 0 to 15 leaves only 0 or 1,
                         ' so an equality test is enough here.
                         If TestParm.RType = 1 Then
-                            AllParmObjects(0).StoredValues(0).RangeEndType = SDL.RangeType.Variable
+                            AllParmObjects(0).StoredValues(0).RangeEndType = SDL.RangeType.BoundInclusive
                         End If
                         ' A range parm has only one VariType in V5, so the start and end get the
                         ' same variable name and differ only in their amounts (VariAmount and
@@ -184,7 +184,7 @@ Partial Public Class DBUtility
                         End If
                         AllParmObjects(0).StoredValues(0).VariStartAmount = TestParm.VariAmount
                         AllParmObjects(0).StoredValues(0).VariEndAmount = TestParm.VariAmount2
-                        AllParmObjects(0).StoredValues(0).Apply = SDL.ParmApply.None
+                        AllParmObjects(0).StoredValues(0).Apply = SDL.ParmApply.Normal
                     End If
                     ' This runs once for each matching parm, against the new report item's IDNum.
                     ' A failed save is only logged. The loop goes on, and the function still

@@ -471,7 +471,7 @@ Partial Public Class DAL
 
             ' The database copy is written only when the connection is already open. No method
             ' here opens it.
-            If clsSQLConn1.State = ConnectionState.Open Then
+            If clsSQLConn1 IsNot Nothing AndAlso clsSQLConn1.State = ConnectionState.Open Then
 
                 ' These updates have no WHERE clause, so every row of Syrotor_Config is set.
                 clsSQLCommand1.CommandText = "Update Syrotor_Config Set Data1 =@Data1"
