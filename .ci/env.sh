@@ -10,4 +10,6 @@ export TEMP=$RUN_DIR/Temp
 export MONO_IOMAP=all
 export MONO_EVENTLOG_TYPE=local:$RUN_DIR/EventLog
 export DISPLAY=${DISPLAY:-:99}
+# The local SMTP/FTP/SFTP/printer servers (stubs/servers/start.sh) keep what they receive here, machine-wide.
+export SERVERS_DIR=${SERVERS_DIR:-/var/tmp/reportmanager-servers}
 mkdir -p "$COMMONPROGRAMFILES" "$APPDATA" "$ALLUSERSPROFILE" "$TEMP" "$RUN_DIR/EventLog" "$RUN_DIR/sql"

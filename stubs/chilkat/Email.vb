@@ -75,7 +75,7 @@ Namespace Chilkat
             Next
             Message.Subject = Subject
             Message.SubjectEncoding = Encoding.UTF8
-            Message.BodyEncoding = Encoding.UTF8
+            Message.BodyEncoding = New UTF8Encoding(False)
             If HtmlBody Is Nothing Then
                 Message.Body = Body
             Else

@@ -1,6 +1,7 @@
 ' Stand-in for Chilkat's Ftp2 (the real library can't be had here): one FTP session through FluentFTP.
-' Only the members the project calls. AuthTls and AuthSsl both ask for TLS after connecting (explicit FTPS,
-' "AUTH TLS" / "AUTH SSL"), as the real ones do; as the real one by default, the server's certificate is not checked.
+' Only the members the project calls. AuthTls and AuthSsl both ask for TLS after connecting (explicit FTPS), as the
+' real ones do (they send AUTH TLS / AUTH SSL; here both send AUTH TLS); as the real one by default, the server's
+' certificate is not checked.
 ' UnlockComponent passes no purchase check: it answers False unless a test's own call set UnlockAnswer.
 Imports FluentFTP
 
