@@ -1,6 +1,8 @@
 ' Stand-in for Chilkat's Zip (the real library can't be had here): writes the archive through DotNetZip,
 ' with WinZip AES (Encryption 4) or PKZIP (Encryption 5) password protection. WriteExe writes a
-' self-extracting archive through DotNetZip's SaveSelfExtractor. Only the members the project calls.
+' self-extracting archive through DotNetZip's SaveSelfExtractor: a Windows Forms .NET program with the archive
+' appended (zip tools open it too; under Mono the program runs only with DotNetZip.dll beside it).
+' Only the members the project calls.
 ' UnlockComponent passes no purchase check: it answers False unless a test's own call set UnlockAnswer.
 ' As the callers ignore its answer, writing does not wait on it.
 Imports System.IO
@@ -15,7 +17,6 @@ Namespace Chilkat
         Public Encryption As Integer = 0
         Public EncryptKeyLength As Integer = 128
         Public EncryptPassword As String
-        Public LastErrorText As String = ""
         Private FileName As String
         Private ReadOnly Paths As New List(Of String)
         Private ReadOnly ExeConfig As New Dictionary(Of String, String)
@@ -63,7 +64,6 @@ Namespace Chilkat
                 End Using
                 Return True
             Catch ex As Exception
-                LastErrorText = ex.ToString()
                 Return False
             End Try
         End Function
@@ -78,7 +78,6 @@ Namespace Chilkat
                 End Using
                 Return True
             Catch ex As Exception
-                LastErrorText = ex.ToString()
                 Return False
             End Try
         End Function
