@@ -1,14 +1,16 @@
 #!/usr/bin/env python3
 """Stand-in for Microsoft SQL Server, for tests and local runs (SQL Server can't be had here).
 
-Speaks TDS 7.4 to Mono's System.Data.SqlClient on 127.0.0.1 (port 1433, --port to change) and hands
+Speaks TDS 7.4 to Mono's System.Data.SqlClient (and FreeTDS's ODBC driver) on 127.0.0.1 (port 1433, --port to change) and hands
 every statement on to SQLite through Python's built-in sqlite3: one database file per database,
 <name>.sqlite in the --data folder (master.sqlite always exists). It stores and queries for real.
 
     python3 stubs/sqlserver/tds_server.py --data DIR [--port 1433] [--host 127.0.0.1] [--password PW] [-v]
 
 Protocol: PRELOGIN (no encryption), LOGIN7 (any user; the password given with --password, else any; a database that doesn't exist
-fails the login with 4060), SQL batches, RPC sp_executesql with named parameters, transaction
+fails the login with 4060), SQL batches, RPC sp_executesql with named parameters (or unnamed, as FreeTDS
+sends them), sp_prepare/sp_prepexec/sp_execute/sp_unprepare, the ODBC catalog procedures sp_tables, sp_columns and
+sp_stored_procedures (the stand-in keeps no procedures) by RPC or EXEC, transaction
 manager requests, the pooled-connection reset flag, ATTENTION.
 T-SQL is translated to SQLite (see translate()): [names], N'..', case-insensitive names and text
 (COLLATE NOCASE), string +, GETDATE, DATEDIFF/DATEADD/DATEPART, STR, CONVERT/CAST (style 101..),
@@ -424,6 +426,19 @@ def split_statements(toks):
     return stmts + [cur] if cur else stmts
 
 
+ODBC_TYPES = {'bit': (-7, 1), 'tinyint': (-6, 3), 'smallint': (5, 5), 'int': (4, 10), 'integer': (4, 10), 'bigint': (-5, 19),
+              'real': (7, 24), 'float': (6, 53), 'decimal': (3, 18), 'numeric': (2, 18), 'money': (3, 19), 'datetime': (11, 23),
+              'char': (1, 1), 'varchar': (12, 1), 'nchar': (-8, 1), 'nvarchar': (-9, 1), 'text': (-1, 2147483647),
+              'ntext': (-10, 1073741823), 'image': (-4, 2147483647), 'varbinary': (-3, 1), 'uniqueidentifier': (-11, 36)}
+RPC_IDS = {10: 'sp_executesql', 11: 'sp_prepare', 12: 'sp_execute', 13: 'sp_prepexec', 15: 'sp_unprepare'}
+
+
+def bind(params, args, defs):
+    """Parameter values by name: their own names, or (unnamed, as FreeTDS sends them) the names declared in defs."""
+    names = [n for n, _ in params] if params and params[0][0] else re.findall(r'@\w+', defs or '')
+    return {n.lstrip('@').lower(): v for n, v in zip(names, args)}
+
+
 class Param(str):
     pass
 
@@ -493,7 +508,7 @@ class Session:
         self.cat, self.sock, self.spid = cat, sock, next(Session.spids)
         self.conn = self.path = self.db = None
         self.pktsize, self.trancount, self.nocount, self.fmtonly = 4096, 0, False, False
-        self.desc, self.udf_error = b'\0' * 8, None
+        self.desc, self.udf_error, self.handles = b'\0' * 8, None, []
 
     # -- the sqlite connection of the current database
     def open(self, name):
@@ -831,6 +846,9 @@ class Session:
             return self.batch(text, params)
         name, i = qualified(st, i)
         args = [self.arg(a[-1], params) for a in split_commas(st[i:])]
+        named = {a[0][1][1:].lower(): self.arg(a[-1], params) for a in split_commas(st[i:]) if a[0][0] == 'var' and a[1:2] == [('op', '=')]}
+        if name.lower() in ('sp_tables', 'sp_columns', 'sp_stored_procedures'):
+            return self.catalog(name.lower(), named)
         if name.lower() != 'sp_rename' or len(args) < 2:
             raise TSQLError(2812, "Could not find stored procedure '%s'." % name)
         old, new = args[0].split('.'), args[1]
@@ -839,6 +857,38 @@ class Session:
         else:
             self.sql('ALTER TABLE %s RENAME TO %s' % (qid(old[-1].strip('[]')), qid(new.split('.')[-1].strip('[]'))))
         return [('none',)]
+
+    def catalog(self, proc, a):
+        """ODBC's catalog calls as FreeTDS makes them (SQLTables, SQLColumns, SQLProcedures): this database's tables,
+        views and their columns (the stand-in keeps no procedures)."""
+        if proc == 'sp_stored_procedures':
+            return [('rows', ['PROCEDURE_QUALIFIER', 'PROCEDURE_OWNER', 'PROCEDURE_NAME', 'NUM_INPUT_PARAMS', 'NUM_OUTPUT_PARAMS',
+                              'NUM_RESULT_SETS', 'REMARKS', 'PROCEDURE_TYPE'], ['sysname', 'sysname', 'nvarchar(134)', 'int', 'int',
+                                                                               'int', 'varchar(254)', 'smallint'], [])]
+        objs = self.sql("SELECT name, upper(type) FROM sqlite_master WHERE type IN ('table', 'view') AND name NOT LIKE 'sqlite%' "
+                        "AND name LIKE ? ORDER BY type, name", (a.get('table_name') or '%',)).fetchall()
+        if (a.get('table_owner') or '%') not in ('%', 'dbo'):
+            objs = []
+        if proc == 'sp_tables':
+            types = [t.strip(" '").upper() for t in (a.get('table_type') or 'TABLE,VIEW').split(',')]
+            return [('rows', ['TABLE_QUALIFIER', 'TABLE_OWNER', 'TABLE_NAME', 'TABLE_TYPE', 'REMARKS'],
+                     ['sysname', 'sysname', 'sysname', 'varchar(32)', 'varchar(254)'],
+                     [(self.db, 'dbo', n, t, None) for n, t in objs if t in types])]
+        rows = []
+        for n, _ in objs:
+            for cid, col, typ, notnull, dflt, _ in self.sql('PRAGMA table_info(%s)' % qid(n)).fetchall():
+                base = (re.match(r'\s*(\w*)', typ.lower()).group(1) or 'nvarchar')
+                size = int(re.sub(r'\D', '', typ.split(',')[0]) or 0) or None
+                code, prec = ODBC_TYPES.get(base, (-9, 4000))
+                if re.fullmatch(re.escape(a.get('column_name') or '%').replace('%', '.*').replace('_', '.'), col, re.I):
+                    rows.append((self.db, 'dbo', n, col, code, base, size or prec, size or prec, None, None, 1 - notnull,
+                                 None, dflt, code, None, size, cid + 1, 'NO' if notnull else 'YES', None))
+        return [('rows', ['TABLE_QUALIFIER', 'TABLE_OWNER', 'TABLE_NAME', 'COLUMN_NAME', 'DATA_TYPE', 'TYPE_NAME', 'PRECISION',
+                          'LENGTH', 'SCALE', 'RADIX', 'NULLABLE', 'REMARKS', 'COLUMN_DEF', 'SQL_DATA_TYPE', 'SQL_DATETIME_SUB',
+                          'CHAR_OCTET_LENGTH', 'ORDINAL_POSITION', 'IS_NULLABLE', 'SS_DATA_TYPE'],
+                 ['sysname', 'sysname', 'sysname', 'sysname', 'smallint', 'sysname', 'int', 'int', 'smallint', 'smallint',
+                  'smallint', 'varchar(254)', 'nvarchar(4000)', 'smallint', 'smallint', 'int', 'int', 'varchar(254)', 'tinyint'],
+                 rows)]
 
     # -- DDL
     def coldef(self, toks, params):
@@ -1211,7 +1261,7 @@ class Session:
         p = 2
         n = struct.unpack_from('<H', d, 0)[0]
         if n == 0xFFFF:
-            proc, p = {10: 'sp_executesql'}.get(struct.unpack_from('<H', d, 2)[0], 'proc'), 4
+            proc, p = RPC_IDS.get(struct.unpack_from('<H', d, 2)[0], 'proc'), 4
         else:
             proc, p = d[2:2 + 2 * n].decode('utf-16-le'), 2 + 2 * n
         p += 2
@@ -1221,16 +1271,29 @@ class Session:
             name = d[p + 1:p + 1 + 2 * n].decode('utf-16-le')
             value, p = read_value(d, p + 2 + 2 * n)
             params.append((name, value))
-        if proc.lower().split('.')[-1] != 'sp_executesql':
-            raise TSQLError(2812, "Could not find stored procedure '%s'." % proc)
-        named = {}
-        for name, v in params[2:]:
-            if isinstance(v, dt.datetime):
-                v = canon(v)
-            elif isinstance(v, str):
-                v = date_literal(v, strict=False)
-            named[name.lstrip('@').lower()] = v
-        return self.respond(params[0][1] or '', named, True)
+        proc = proc.lower().split('.')[-1].strip('[]')
+        args = [canon(v) if isinstance(v, dt.datetime) else date_literal(v, strict=False) if isinstance(v, str) else v
+                for _, v in params]
+        if proc in ('sp_prepare', 'sp_prepexec'):                # FreeTDS's prepared statements (ODBC's `?`)
+            self.handles.append((args[2] or '', args[1]))
+            if proc == 'sp_prepare':
+                return self.respond('', {}, True, len(self.handles))
+            return self.execute_prepared(len(self.handles), params[3:], args[3:], True)
+        if proc == 'sp_execute':
+            return self.execute_prepared(args[0], params[1:], args[1:])
+        if proc == 'sp_unprepare':
+            return self.respond('', {}, True)
+        if proc == 'sp_executesql':
+            return self.respond(args[0] or '', bind(params[2:], args[2:], args[1] if len(args) > 1 else ''), True)
+        named = {'p%d' % n: v for n, v in enumerate(args)}       # any other procedure (sp_tables, ..): EXEC it
+        return self.respond('EXEC [%s] ' % proc.replace(']', ']]') + ', '.join(
+            ('%s = ' % name if name else '') + '@p%d' % n for n, (name, _) in enumerate(params)), named, True)
+
+    def execute_prepared(self, handle, params, args, new=False):
+        if not 0 < (handle or 0) <= len(self.handles):
+            raise TSQLError(8179, 'Could not find prepared statement with handle %s.' % handle)
+        sql, defs = self.handles[handle - 1]
+        return self.respond(sql, bind(params, args, defs), True, handle if new else None)
 
     def tm(self, d):
         req = struct.unpack_from('<H', d, 0)[0]
@@ -1244,7 +1307,7 @@ class Session:
             return out + done(0, 0, 0)
         raise unsupported('transaction request %d' % req)
 
-    def respond(self, sql, params, rpc):
+    def respond(self, sql, params, rpc, handle=None):
         """Runs a batch and encodes its results: result sets, row counts, then DONE (or DONEINPROC .. DONEPROC)."""
         if VERBOSE:
             print('batch %d%s: %s %s' % (self.spid, ' rpc' if rpc else '', sql.strip()[:500], params or ''), file=sys.stderr)
@@ -1285,7 +1348,10 @@ class Session:
             dones.append(len(out))
             out += done(0x03 if rpc else 0x02, 0, 0, tok)
         if rpc:
-            out += b'\x79\0\0\0\0' + done(0x02 if err else 0, 0, 0, 0xFE)
+            out += b'\x79\0\0\0\0'
+            if handle is not None:                            # sp_prepare's output parameter: the handle
+                out += b'\xAC\0\0' + bvarchar('@handle') + b'\x01' + struct.pack('<IH', 0, 0) + b'\x26\x04\x04' + struct.pack('<i', handle)
+            out += done(0x02 if err else 0, 0, 0, 0xFE)
         elif dones:
             out[dones[-1] + 1] &= 0xFE
         else:
