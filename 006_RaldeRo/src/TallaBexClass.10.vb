@@ -467,7 +467,7 @@ Partial Public Class TallaBexClass
     ''' <summary>
     ''' Emails a notice to the Reply address of the account set as EmailOnError; that address is
     ''' used as both sender and recipient. It returns False only when an exception is thrown. A
-    ''' failed send is logged, and only at Detailed level, but still returns True.
+    ''' failed send is logged, and only at High level, but still returns True.
     ''' </summary>
     Private Function NotifyErrorByEmail(ErrorType As FenvaRel.SDL.ErrorType, ProGrp As Boolean, Job As Boolean, Item As Boolean) As Boolean
         If CLS_UserStopped = True Then Return True

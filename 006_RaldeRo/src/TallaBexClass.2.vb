@@ -12,7 +12,7 @@ Partial Public Class TallaBexClass
         ' UpdateID tags every log entry from this procedure and the error title raised from it.
         ' The other procedures use 3210 and 3220.
         Dim UpdateID As Int16 = 3208
-        ' Trace entries are written only at log_debug_trace level or above.
+        ' Trace entries are written only at OMG level or above.
         If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.CurrentRptIdNum, "CR12", UpdateID, "Entering proceedure", "")
         Try
             For Each ReportParm As ParameterField In CLS_CrystalReport.ParameterFields

@@ -52,7 +52,7 @@ Partial Public Class TallaBexClass
             CLS_ProcessInfo.ProGrpDesc = ProGrp.Description
 
             SyrotorDataAccess.UpdateDBActivity("Processing group: " & ProGrp.IDNum.ToString & " " & ProGrp.Description)
-            ' The group goes back to Awaiting only after every job passes. Failure, stop and
+            ' The group goes back to Normal only after every job passes. Failure, stop and
             ' exception exits leave this Processing status in place.
             SyrotorDataAccess.UpdateGrpStatus(ProGrp.IDNum, GroupStatus.Processing, False)
 

@@ -539,8 +539,8 @@ Partial Public Class TallaBexClass
 
                             SyrotorDataAccess.UpdateGrpStatus(CLS_ProcessInfo.ProGrpID, GroupStatus.Paused, False)
                             ' Example: ErrorPause 5 with CLS_TimerMultipler 60 gives Delay(300).
-                            ' While it waits, the group shows StopPause, and it is set back to
-                            ' Running before the next attempt.
+                            ' While it waits, the group shows Paused, and it is set back to
+                            ' Processing before the next attempt.
                             Delay(obj_GroupInfo.ErrorMode.ErrorPause * CLS_TimerMultipler)
                             SyrotorDataAccess.UpdateGrpStatus(CLS_ProcessInfo.ProGrpID, GroupStatus.Processing, False)
                         End If
@@ -569,7 +569,7 @@ Partial Public Class TallaBexClass
     End Function
 
     ''' <summary>
-    ''' Sends the exported output to the destination chosen by ExportType. For DirLink and FTPLink,
+    ''' Sends the exported output to the destination chosen by ExportType. For FileEmail and FTPEmail,
     ''' the e-mail is sent only after the folder copy or FTP upload succeeds. An ExportType with no
     ''' matching case returns False.
     ''' </summary>

@@ -468,7 +468,7 @@ Partial Public Class TallaBexClass
                                 'Update status to delay
                                 SyrotorDataAccess.UpdateGrpStatus(CLS_ProcessInfo.ProGrpID, GroupStatus.Paused, False)
                                 ' The pause is ErrorPause scaled by CLS_TimerMultipler, with the
-                                ' group shown as Delay during the wait.
+                                ' group shown as Paused during the wait.
                                 Delay(obj_ItemDetail.ErrorMode.ErrorPause * CLS_TimerMultipler)
                                 SyrotorDataAccess.UpdateGrpStatus(CLS_ProcessInfo.ProGrpID, GroupStatus.Processing, False)
                             End If

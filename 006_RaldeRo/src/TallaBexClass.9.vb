@@ -17,7 +17,7 @@ Partial Public Class TallaBexClass
         Dim ErrorID As Short = 3360
         ' A user stop returns True, so callers read it as success.
         If CLS_UserStopped = True Then Return True
-        ' Full-level entries are logged under JobInfo.IDNum and Minimum-level entries under
+        ' OMG-level entries are logged under JobInfo.IDNum and Low-level entries under
         ' CLS_ProcessInfo.JobID, so the two may file under different ids.
         If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(JobInfo.IDNum, "CR12", ErrorID, "Entering proceedure", "")
         If CLS_SystemLogLevel >= SDL.SystemLogLevel.Low Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ErrorID, "Sending to directory", "")
