@@ -16,9 +16,11 @@ End Class
 Public Class TestDatabase
     Implements IDisposable
 
-    ''' <summary>The stand-in's port: 14331, or the TEST_SQL_PORT environment variable's.</summary>
-    Public Shared ReadOnly Port As Integer = CInt(If(Environment.GetEnvironmentVariable("TEST_SQL_PORT"), "14331"))
+    ''' <summary>The stand-in's port: 14330, or the TEST_SQL_PORT environment variable's.</summary>
+    Public Shared ReadOnly Port As Integer = CInt(If(Environment.GetEnvironmentVariable("TEST_SQL_PORT"), "14330"))
     Public Shared ReadOnly ServerName As String = "127.0.0.1," & Port
+    ''' <summary>The password the stand-in asks of every login.</summary>
+    Public Const Password As String = "Report-6"
     ''' <summary>The checkout's root folder (where ReportManager.slnx is).</summary>
     Public ReadOnly Root As String
     ''' <summary>A fresh folder for this test run's files.</summary>
@@ -38,7 +40,7 @@ Public Class TestDatabase
         Folder = Path.Combine(RunDir, "tests", Date.Now.ToString("yyyyMMdd-HHmmss-fff"))
         Directory.CreateDirectory(Path.Combine(Folder, "sql"))
         If Not Listening() Then
-            Server = Process.Start(New ProcessStartInfo("python3", """" & Path.Combine(Root, "stubs", "sqlserver", "tds_server.py") & """ --port " & Port & " --data """ & Path.Combine(Folder, "sql") & """") With {.UseShellExecute = False})
+            Server = Process.Start(New ProcessStartInfo("python3", """" & Path.Combine(Root, "stubs", "sqlserver", "tds_server.py") & """ --port " & Port & " --password " & Password & " --data """ & Path.Combine(Folder, "sql") & """") With {.UseShellExecute = False})
             Dim Waited As Integer = 0
             Do Until Listening()
                 Threading.Thread.Sleep(100)
@@ -63,7 +65,7 @@ Public Class TestDatabase
     ''' registration of TrialDays days, and returns a DAL unlocked and connected to it.
     ''' </summary>
     Public Function Create(ByVal Name As String, Optional ByVal TrialDays As Short = 31, Optional ByVal ArchiveLocation As String = " ") As DAL
-        Using Master As New SqlConnection("server=" & ServerName & ";user=sa;password=")
+        Using Master As New SqlConnection("server=" & ServerName & ";user=sa;password=" & Password)
             Master.Open()
             ' A stand-in left running by an earlier run may still hold the database.
             Try
@@ -77,7 +79,7 @@ Public Class TestDatabase
             End Using
         End Using
         Dim Script As String = File.ReadAllText(Path.Combine(Root, "001_DatabaseUtility", "src", "createdatabase_V6.sql"))
-        Using Connection As New SqlConnection("server=" & ServerName & ";database=" & Name & ";user=sa;password=")
+        Using Connection As New SqlConnection("server=" & ServerName & ";database=" & Name & ";user=sa;password=" & Password)
             Connection.Open()
             For Each Batch As String In Regex.Split(Script, "^GO", RegexOptions.IgnoreCase Or RegexOptions.Multiline)
                 If Batch.Trim <> "" Then
@@ -92,7 +94,7 @@ Public Class TestDatabase
             .DBServerName = ServerName
             .DBName = Name
             .DBUserId = "sa"
-            .DBPassword = ""
+            .DBPassword = Password
             .LocalCypherKey = Dal.GenerateSalt(10)
             .QueueDepth = 1
             .ServerHangTime = 60
@@ -100,7 +102,7 @@ Public Class TestDatabase
         End With
         If Not Dal.PutPublicData() Then Throw New InvalidOperationException("The public settings file was not written.")
         If Not Dal.Connect(False) Then Throw New InvalidOperationException("The DAL did not connect to " & Name & ".")
-        Using Command As New SqlCommand("update Syrotor_Config set GlobalEncryptionKey = @GlobalEncryptionKey", New SqlConnection("server=" & ServerName & ";database=" & Name & ";user=sa;password="))
+        Using Command As New SqlCommand("update Syrotor_Config set GlobalEncryptionKey = @GlobalEncryptionKey", New SqlConnection("server=" & ServerName & ";database=" & Name & ";user=sa;password=" & Password))
             Command.Parameters.AddWithValue("@GlobalEncryptionKey", Dal.GenerateSalt(20))
             Command.Connection.Open()
             Command.ExecuteNonQuery()
@@ -115,6 +117,14 @@ Public Class TestDatabase
         If Not Dal.CreatePrivateInfo(True, TrialDays) Then Throw New InvalidOperationException("The registration was not written.")
         If Not Dal.Unlock("") OrElse Not Dal.Connect(False) Then Throw New InvalidOperationException("The DAL did not unlock and connect.")
     End Sub
+
+    ''' <summary>The first value that Query gives in database Name, read on a connection of its own.</summary>
+    Public Function Scalar(ByVal Name As String, ByVal Query As String) As Object
+        Using Connection As New SqlConnection("server=" & ServerName & ";database=" & Name & ";user=sa;password=" & Password), Command As New SqlCommand(Query, Connection)
+            Connection.Open()
+            Return Command.ExecuteScalar()
+        End Using
+    End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
         If Server IsNot Nothing AndAlso Not Server.HasExited Then Server.Kill()

@@ -113,7 +113,7 @@ Partial Public Class DAL
     End Function
 
     ''' <summary>
-    ''' Adds an unlocked row for this computer and user at Level, each column "salt:value:salt"
+    ''' Adds an unlocked row for this computer and user at Level, each column "salt:value:"
     ''' encrypted with the registration key, as ChangeClientType reads them.
     ''' </summary>
     Public Function AddNewRegistration(ByVal Level As SDL.ClientLevels) As Boolean
@@ -124,10 +124,10 @@ Partial Public Class DAL
         Try
             clsSQLCommand1.CommandText = "Insert into Syrotor_Config_Users (Data1, Data2, Data3, Data4) values (@Data1, @Data2, @Data3, @Data4)"
             clsSQLCommand1.Parameters.Clear()
-            clsSQLCommand1.Parameters.AddWithValue("@Data1", EncryptData(GenerateSalt(6) & ":" & Environment.UserName & ":" & GenerateSalt(6), clsPrivatePassWD))
-            clsSQLCommand1.Parameters.AddWithValue("@Data2", EncryptData(GenerateSalt(6) & ":" & My.Computer.Name & ":" & GenerateSalt(6), clsPrivatePassWD))
-            clsSQLCommand1.Parameters.AddWithValue("@Data3", EncryptData(GenerateSalt(6) & ":" & CInt(Level).ToString & ":" & GenerateSalt(6), clsPrivatePassWD))
-            clsSQLCommand1.Parameters.AddWithValue("@Data4", EncryptData(GenerateSalt(6) & ":1:" & GenerateSalt(6), clsPrivatePassWD))
+            clsSQLCommand1.Parameters.AddWithValue("@Data1", EncryptData(GenerateSalt(6) & ":" & Environment.UserName & ":", clsPrivatePassWD))
+            clsSQLCommand1.Parameters.AddWithValue("@Data2", EncryptData(GenerateSalt(6) & ":" & My.Computer.Name & ":", clsPrivatePassWD))
+            clsSQLCommand1.Parameters.AddWithValue("@Data3", EncryptData(GenerateSalt(6) & ":" & CInt(Level).ToString & ":", clsPrivatePassWD))
+            clsSQLCommand1.Parameters.AddWithValue("@Data4", EncryptData(GenerateSalt(6) & ":1:", clsPrivatePassWD))
             clsSQLCommand1.ExecuteNonQuery()
             clsSQLCommand1.Parameters.Clear()
             Return True
