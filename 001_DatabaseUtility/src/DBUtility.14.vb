@@ -323,9 +323,8 @@ Partial Public Class DBUtility
             Select Case strdata3(1)
                 Case "4" 'Normal client
                     trvClientList.Nodes("nodClients").Nodes.Add(nodTemp)
-                    ' Combo entries read "(ID) NAME". cmdTransfer_Click takes the ID back as the
-                    ' three characters after "(", so this format and that parse must change
-                    ' together.
+                    ' Combo entries read "(ID) NAME". cmdTransfer_Click takes the ID back from
+                    ' between "(" and ")", so this format and that parse must change together.
                     cmbCurrentUsers.Items.Add("(" & nodTemp.Name & ") " & nodTemp.Text)
                 Case "5" 'Master client
                     trvClientList.Nodes("nodMaster").Nodes.Add(nodTemp)
@@ -357,7 +356,7 @@ Partial Public Class DBUtility
         Dim dsReports As DataSet = BelrotroSettings.GetAllRPT
         dtbReports = dsReports.Tables(0)
 
-        Dim dsUsersRPTs As DataSet = BelrotroSettings.GetUsersAllowedRPT(txtUserID.Text)
+        Dim dsUsersRPTs As DataSet = BelrotroSettings.GetUsersAllowedRPT(txtUserID2.Text)
         dtbUsersRPTs = dsUsersRPTs.Tables(0)
 
         ' Reports are grouped under one root node per value in column 3. Column 1 is the report
@@ -395,6 +394,19 @@ Partial Public Class DBUtility
             Next
 
             trvReportList.Nodes.Item(drwReports.Item(3)).Nodes.Add(nodChild)
+        Next
+        Button3.Visible = True
+        Button5.Visible = True
+    End Sub
+
+    ''' <summary>
+    ''' "Select All" ticks every report in the list and "Clear All" clears them; Save stores them.
+    ''' </summary>
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click, Button5.Click
+        For Each nodRoot As TreeNode In trvReportList.Nodes
+            For Each nodChild As TreeNode In nodRoot.Nodes
+                nodChild.Checked = (sender Is Button3)
+            Next
         Next
     End Sub
 
@@ -434,7 +446,7 @@ Partial Public Class DBUtility
 
         End If
         ' Process groups are loaded for normal, master and admin clients only. Master is the only
-        ' type that does not hide the report list here.
+        ' type that shows the report list here.
         If objUser.ClientType = 4 Then
             optClientNormal.Checked = True
             grdUserProcessGroups.DataSource = BelrotroSettings.GetUsersProcessGroups(objUser.ID).Tables(0)
@@ -447,6 +459,9 @@ Partial Public Class DBUtility
         ElseIf objUser.ClientType = 5 Then
             optClientMaster.Checked = True
             grdUserProcessGroups.DataSource = BelrotroSettings.GetUsersProcessGroups(objUser.ID).Tables(0)
+            Label58.Visible = True
+            trvReportList.Visible = True
+            LoadReports()
         ElseIf objUser.ClientType = 6 Then
             Label58.Visible = False
             trvReportList.Visible = False
@@ -491,6 +506,14 @@ Partial Public Class DBUtility
                     ' chkClientLocked.Tag holds the lock flag. Both Tags are set only by their
                     ' CheckedChanged handlers.
                     If BelrotroSettings.ChangeClientType(txtUserID2.Text, optClientMaster.Tag, chkClientLocked.Tag, txtComputerName.Text) = True Then
+                        ' The ticked reports of a shown report list replace the user's allowed reports.
+                        If trvReportList.Visible AndAlso BelrotroSettings.RemoveUsersAllowedRPT(txtUserID2.Text) Then
+                            For Each nodRoot As TreeNode In trvReportList.Nodes
+                                For Each nodChild As TreeNode In nodRoot.Nodes
+                                    If nodChild.Checked Then BelrotroSettings.AddUserRPT(txtUserID2.Text, nodChild.Tag)
+                                Next
+                            Next
+                        End If
 
                     Else
                         MessageBox.Show("Failed to update client ID", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -517,6 +540,8 @@ Partial Public Class DBUtility
 
         Label58.Visible = False
         trvReportList.Visible = False
+        Button3.Visible = False
+        Button5.Visible = False
         cmdChangeClientType.Enabled = False
 
         optClientAdmin.Enabled = False
@@ -594,11 +619,11 @@ Partial Public Class DBUtility
 
     Private Sub cmdTransfer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdTransfer.Click
         Dim sClientId As Int16
-        If txtUserID2.Text <> "" Or txtUserID2.Text <> 0 Then
+        If txtUserID2.Text <> "" AndAlso txtUserID2.Text <> 0 Then
             If cmbCurrentUsers.Text <> "" Then
-                ' Characters 1 to 3 of "(ID) NAME" are converted to Int16. This matches the format
-                ' built in LoadCurrentUsers.
-                sClientId = cmbCurrentUsers.Text.Substring(1, 3)
+                ' The ID between "(" and ")" of "(ID) NAME" is converted to Int16. This matches the
+                ' format built in LoadCurrentUsers.
+                sClientId = cmbCurrentUsers.Text.Substring(1, cmbCurrentUsers.Text.IndexOf(")") - 1)
 
                 If MessageBox.Show("Do you wish to transfer all process groups to user :" & sClientId.ToString & "?", "Transfer", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
                     ' The source owner is read from the detail box and the new owner from the

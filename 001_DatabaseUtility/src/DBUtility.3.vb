@@ -128,9 +128,10 @@ Partial Public Class DBUtility
     End Function
 
     Private Sub Main_Startup_Precdure(ByVal sender As Object, ByVal e As System.EventArgs) Handles tmrMainStartUp.Tick
-        ' The timer is disabled first so this handler runs only once per start.
+        ' The timer is disabled first so this handler runs only once per start; it reconnects
+        ' after a restore.
         tmrMainStartUp.Enabled = False
-        MessageBox.Show("ops")
+        MainStartup()
     End Sub
 
     Public Function MainStartup() As Boolean

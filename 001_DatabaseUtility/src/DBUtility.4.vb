@@ -129,8 +129,9 @@ Partial Public Class DBUtility
             BelrotroSettings.clsCurrentSoftwareSettings.DBUserId = txtUserID.Text
 
             ' The values are written before MainStartup runs, so it starts from the new connection
-            ' settings.
+            ' settings; the DAL's old connection is closed so that LoadSettings connects anew.
             BelrotroSettings.PutPublicData()
+            BelrotroSettings.Close()
 
 
             txtDatabaseName.Enabled = False
