@@ -393,7 +393,7 @@ Partial Public Class UserInterface
                 ' Column 0 is shrunk to one pixel rather than removed, because the double-click
                 ' handler reads the group ID from column 0.
                 grdRptGroups.Columns(0).AutoSizeMode = DataGridViewAutoSizeColumnMode.None
-                grdRptGroups.Columns(0).Width = 1
+                grdRptGroups.Columns(0).Width = 5 ' Mono refuses a width under MinimumWidth (5)
                 grdRptGroups.Columns(0).Resizable = DataGridViewTriState.False
             Else
                 'For autorized users only, future
@@ -421,7 +421,7 @@ Partial Public Class UserInterface
             'fix id visibility
             If chkShowRPTIDS.Checked = False Then
                 grdRpt.Columns(0).AutoSizeMode = DataGridViewAutoSizeColumnMode.None
-                grdRpt.Columns(0).Width = 1
+                grdRpt.Columns(0).Width = 5 ' Mono refuses a width under MinimumWidth (5)
                 grdRpt.Columns(0).Resizable = DataGridViewTriState.False
             Else
                 'For autorized users only, future
@@ -471,7 +471,7 @@ Partial Public Class UserInterface
             'show id or not
             If chkShowIDS.Checked = False Then
                 grdProcessGroup.Columns(0).AutoSizeMode = DataGridViewAutoSizeColumnMode.None
-                grdProcessGroup.Columns(0).Width = 1
+                grdProcessGroup.Columns(0).Width = 5 ' Mono refuses a width under MinimumWidth (5)
                 grdProcessGroup.Columns(0).Resizable = DataGridViewTriState.False
             Else
                 'For authorized users only, future
@@ -505,7 +505,7 @@ Partial Public Class UserInterface
             End If
             If chkShowIDS.Checked = False Then
                 grdLateProcessGroup.Columns(0).AutoSizeMode = DataGridViewAutoSizeColumnMode.None
-                grdLateProcessGroup.Columns(0).Width = 1
+                grdLateProcessGroup.Columns(0).Width = 5 ' Mono refuses a width under MinimumWidth (5)
                 grdLateProcessGroup.Columns(0).Resizable = DataGridViewTriState.False
             Else
                 'For autorized users only, future
@@ -536,7 +536,7 @@ Partial Public Class UserInterface
             End If
             If chkShowIDS.Checked = False Then
                 grdHoldProcessGroup.Columns(0).AutoSizeMode = DataGridViewAutoSizeColumnMode.None
-                grdHoldProcessGroup.Columns(0).Width = 1
+                grdHoldProcessGroup.Columns(0).Width = 5 ' Mono refuses a width under MinimumWidth (5)
                 grdHoldProcessGroup.Columns(0).Resizable = DataGridViewTriState.False
             Else
                 'For autorized users only, future

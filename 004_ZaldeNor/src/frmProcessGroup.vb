@@ -135,7 +135,7 @@ Public Class frmProcessGroup
                 ' Column 0 holds the record ID that the edit, delete and move handlers read. When
                 ' IDs are hidden, the column is squeezed to 1 pixel rather than removed.
                 grdSchedules.Columns(0).AutoSizeMode = DataGridViewAutoSizeColumnMode.None
-                grdSchedules.Columns(0).Width = 1
+                grdSchedules.Columns(0).Width = 5 ' Mono refuses a width under MinimumWidth (5)
                 grdSchedules.Columns(0).Resizable = DataGridViewTriState.False
 
             Else
@@ -158,7 +158,7 @@ Public Class frmProcessGroup
             If chkShowIDs.Checked = False Then
 
                 grdJobs.Columns(0).AutoSizeMode = DataGridViewAutoSizeColumnMode.None
-                grdJobs.Columns(0).Width = 1
+                grdJobs.Columns(0).Width = 5 ' Mono refuses a width under MinimumWidth (5)
                 grdJobs.Columns(0).Resizable = DataGridViewTriState.False
 
             Else
@@ -192,7 +192,7 @@ Public Class frmProcessGroup
                 If chkShowIDs.Checked = False Then
 
                     grdReportItems.Columns(0).AutoSizeMode = DataGridViewAutoSizeColumnMode.None
-                    grdReportItems.Columns(0).Width = 1
+                    grdReportItems.Columns(0).Width = 5 ' Mono refuses a width under MinimumWidth (5)
                     grdReportItems.Columns(0).Resizable = DataGridViewTriState.False
 
                 Else
