@@ -45,6 +45,21 @@ Partial Public Class Form2
         NavigationPane1.Visible = False
         Controls.Add(TabControlPanel2)
         TabControlPanel2.BringToFront()
+        ' The designer adds the editor's frames to TabControlPanel2 but not their controls, and
+        ' leaves their labels blank: each control goes into the frame its position was given in.
+        GroupBox7.Controls.AddRange(New Control() {chkEnabled, Label11, txtName, Label10, optOneTime, optRecurring})
+        frmOneTime.Controls.AddRange(New Control() {Label13, dtOnceDate, Label12, tmOnceTime})
+        frmFreq.Controls.AddRange(New Control() {optFreqDaily, optFreqWeekly, optFreqMonthly})
+        frmDaily.Controls.AddRange(New Control() {Label22, cntDayInc, Label21})
+        frmWeekly.Controls.AddRange(New Control() {Label20, cntWeeklyInc, Label19, chkSunday, chkMonday, chkTuesday, chkWednesday, chkThursday, chkFriday, chkSaturday})
+        frmMonthly.Controls.AddRange(New Control() {optMonthDay, cntMonthlyDay, optMonthThe, cmbMonthUnit, cmbMonthDay, Label18, cntMonthInc, Label17})
+        frmDailyFeq.Controls.AddRange(New Control() {optDailyOnce, tmDailyOnceAt, optDailyEvery, cntDailyEveryInc, cmbDailyEveryUnit, Label14, tmDailyStart, Label15, tmDailyEnd})
+        frmDuration.Controls.AddRange(New Control() {Label16, dtDurationStartDate, optDurationNoEndDate, optDurationEndDate, dtDurationEndDate})
+        GroupBox9.Controls.AddRange(New Control() {Label7, txtDescription, txtNextRunDateTime, lblError})
+        Label11.Text = "Name" : Label10.Text = "Type" : Label13.Text = "Date" : Label12.Text = "Time"
+        Label22.Text = "Recurs every" : Label21.Text = "day(s)" : Label20.Text = "Every" : Label19.Text = "week(s) on"
+        Label18.Text = "of every" : Label17.Text = "month(s)" : Label14.Text = "Starting" : Label15.Text = "Ending"
+        Label16.Text = "Start" : Label7.Text = "Next run date and time"
         cmdSave.Text = "Save"
         cmdSave.SetBounds(652, 510, 75, 25)
         cmdCancel.Text = "Cancel"

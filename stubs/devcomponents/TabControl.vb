@@ -10,6 +10,7 @@ Namespace DevComponents.DotNetBar
 
     Public Class TabControl
         Inherits Panel
+        Implements System.ComponentModel.ISupportInitialize
 
         Private _SelectedTabIndex As Integer
         Private ReadOnly TabStrip As New FlowLayoutPanel
@@ -46,6 +47,12 @@ Namespace DevComponents.DotNetBar
                 ShowSelected()
             End Set
         End Property
+
+        Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
+        End Sub
+
+        Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
+        End Sub
 
         Private Sub AddTabButton(ByVal tab As TabItem)
             Dim b As New Button
