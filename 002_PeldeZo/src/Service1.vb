@@ -28,7 +28,11 @@ Public Class Service1
     'using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
         Me.ServiceController1 = New System.ServiceProcess.ServiceController
-        Me.ServiceController1.ServiceName = "BelrotroV6"
+        ' Mono has no service manager: its controller throws NotImplementedException on naming a service.
+        Try
+            Me.ServiceController1.ServiceName = "BelrotroV6"
+        Catch ex As NotImplementedException
+        End Try
         '
         'Service1
         '
@@ -208,19 +212,19 @@ Public Class Service1
             Else
                 WrightEvent("Service client started", MyID + 4, EventLogEntryType.Information, "SytaZo")
             End If
-            ' The loop exits only when ClientLevel is Service. Unknown, NoMatch and failed
-            ' registrations end the process. NotSet and Unauthorized try to register and then
+            ' The loop exits only when ClientLevel is Service. HadError, Locked and failed
+            ' registrations end the process. CreatedNew and NotFound try to register and then
             ' check the level again.
             While True
                 Select Case SyrotorDataAccess.clsCurrentSoftwareState.ClientLevel
-                    Case SDL.ClientLevels.Unknown
+                    Case SDL.ClientLevels.HadError
                         WrightEvent("Failed to start service client", MyID + 5, EventLogEntryType.Error, "SytaZo")
                         End
 
-                    Case SDL.ClientLevels.NoMatch
+                    Case SDL.ClientLevels.Locked
                         WrightEvent("This Client ID is locked.", MyID + 6, EventLogEntryType.Error, "SytaZo")
                         End
-                    Case SDL.ClientLevels.NotSet
+                    Case SDL.ClientLevels.CreatedNew
                         Dim TempBool As Boolean
                         SyrotorDataAccess.StartClient(SDL.ClientLevels.Service)
                         TempBool = SyrotorDataAccess.clsCurrentSoftwareState.ClientLevel = SDL.ClientLevels.Service
@@ -230,7 +234,7 @@ Public Class Service1
                             WrightEvent("Failed to register service client", MyID + 7, EventLogEntryType.Error, "SytaZo")
                             End
                         End If
-                    Case SDL.ClientLevels.Unauthorized
+                    Case SDL.ClientLevels.NotFound
                         Dim TempBool As Boolean
                         WrightEvent("Creating new client ID for service", MyID + 8, EventLogEntryType.Information, "SytaZo")
                         TempBool = SyrotorDataAccess.AddNewRegistration(SDL.ClientLevels.Service)
@@ -269,7 +273,7 @@ Public Class Service1
     End Function
     Private Sub ProcessStartUpOptions()
         Dim SubID As Int16 = 4080
-        If SyrotorDataAccess.clsCurrentSoftwareSettings.DebugLevel >= SDL.DebugLevels.TellMePenny Then
+        If SyrotorDataAccess.clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
             WrightEvent("Processing startup options...", SubID, EventLogEntryType.Information, "SytaZo")
             SyrotorDataAccess.LogEvent(0, "SM", SubID, "Searching database.....", "")
         End If
@@ -281,7 +285,7 @@ Public Class Service1
                 Dim RecordSet As DataSet = SyrotorDataAccess.GetAllLateProcessGroups(0)
                 Dim Table As DataTable = RecordSet.Tables(0)
                 Dim Row As DataRow
-                If SyrotorDataAccess.clsCurrentSoftwareSettings.DebugLevel >= SDL.DebugLevels.IheardOnTheGrapevine Then
+                If SyrotorDataAccess.clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.High Then
                     For Each Row In Table.Rows
                         WrightEvent("Found group: " & Row("ID No").ToString, 1111, EventLogEntryType.Information, "SytaZo")
                     Next
@@ -301,7 +305,7 @@ Public Class Service1
                         WrightEvent("Found: " & Table.Rows.Count.ToString & " groups to process", SubID, EventLogEntryType.Information, "SytaZo")
                         For Each Row In Table.Rows
                             WrightEvent("Processing: " & Row("ID No").ToString, SubID, EventLogEntryType.Information, "SytaZo")
-                            If SyrotorDataAccess.clsCurrentSoftwareSettings.DebugLevel >= SDL.DebugLevels.TellMePenny Then
+                            If SyrotorDataAccess.clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
                                 SyrotorDataAccess.LogEvent(CType(Row("ID No"), Int16), "SM", SubID, "Creating export object", "")
 
                             End If
@@ -310,7 +314,7 @@ Public Class Service1
                             ' the GenerateSalt(15) output. For example, group 12 gives "GRP12_"
                             ' followed by that text.
                             TempExportObject.LoadGrpIDNum(CType(Row("ID No"), Int16), "GRP" & Row("ID No").ToString.Trim & "_" & SyrotorDataAccess.GenerateSalt(15), True)
-                            If SyrotorDataAccess.clsCurrentSoftwareSettings.DebugLevel >= SDL.DebugLevels.TellMePenny Then
+                            If SyrotorDataAccess.clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
                                 SyrotorDataAccess.LogEvent(CType(Row("ID No"), Int16), "SM", SubID, "Export object created and set, starting to process.", "")
                             End If
 
@@ -318,7 +322,7 @@ Public Class Service1
                             ' They do not use the thread pool, so SearchQueue never checks them
                             ' for hang time.
                             TempExportObject.ProcessEntireGroup()
-                            If SyrotorDataAccess.clsCurrentSoftwareSettings.DebugLevel >= SDL.DebugLevels.TellMePenny Then
+                            If SyrotorDataAccess.clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
                                 SyrotorDataAccess.LogEvent(CType(Row("ID No"), Int16), "SM", SubID, "Processing completed.", "")
                             End If
                         Next
@@ -355,7 +359,7 @@ Public Class Service1
                 End If
             End If
 
-            If SyrotorDataAccess.clsCurrentSoftwareSettings.DebugLevel >= SDL.DebugLevels.TellMePenny Then
+            If SyrotorDataAccess.clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
                 WrightEvent("Searching database...", SubID, EventLogEntryType.Information, "SytaZo")
                 SyrotorDataAccess.LogEvent(0, "SM", SubID, "Searching database.....", "")
             End If
@@ -371,15 +375,15 @@ Public Class Service1
                     'Search by Next Run
                     CurrentActivity = SyrotorDataAccess.FindNextProcessGroupToRun(System.DateTime.MinValue)
 
-                    If SyrotorDataAccess.clsCurrentSoftwareSettings.TimeFrom = SDL.TimeAs.FromDatabase Then
+                    If SyrotorDataAccess.clsCurrentSoftwareSettings.TimeFrom = SDL.TimeAs.Database Then
                         CurrentTime = SyrotorDataAccess.GetDatabaseDateTime
-                        If SyrotorDataAccess.clsCurrentSoftwareSettings.DebugLevel >= SDL.DebugLevels.TellMePenny Then
+                        If SyrotorDataAccess.clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
                             WrightEvent("Database time is : " & CurrentTime.ToString, SubID, EventLogEntryType.Information, "SytaZo")
                             SyrotorDataAccess.LogEvent(0, "SM", SubID, "Database time is : " & CurrentTime.ToString, "")
                         End If
                     Else
                         CurrentTime = Now()
-                        If SyrotorDataAccess.clsCurrentSoftwareSettings.DebugLevel >= SDL.DebugLevels.TellMePenny Then
+                        If SyrotorDataAccess.clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
                             WrightEvent("Local time is : " & CurrentTime.ToString, SubID, EventLogEntryType.Information, "SytaZo")
                             SyrotorDataAccess.LogEvent(0, "SM", SubID, "Local time is : " & CurrentTime.ToString, "")
                         End If
@@ -389,7 +393,7 @@ Public Class Service1
                     ' as due.
                     LocalTime = New DateTime(CurrentTime.Year, CurrentTime.Month, CurrentTime.Day, CurrentTime.Hour, CurrentTime.Minute, 0)
                     NextRunTime = New DateTime(CurrentActivity.NextRun.Year, CurrentActivity.NextRun.Month, CurrentActivity.NextRun.Day, CurrentActivity.NextRun.Hour, CurrentActivity.NextRun.Minute, 0)
-                    If SyrotorDataAccess.clsCurrentSoftwareSettings.DebugLevel >= SDL.DebugLevels.IheardOnTheGrapevine Then
+                    If SyrotorDataAccess.clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.High Then
                         SyrotorDataAccess.LogEvent(0, "SM", SubID, "Next run date: " & CurrentActivity.NextRun.ToString, "")
                     End If
 
@@ -400,7 +404,7 @@ Public Class Service1
                         ' of the loop take the lookback branch instead of looking up the next run.
                         CLS_CurrentLookBackTime = New DateTime(CurrentActivity.NextRun.Year, CurrentActivity.NextRun.Month, CurrentActivity.NextRun.Day, CurrentActivity.NextRun.Hour, CurrentActivity.NextRun.Minute, 0)
                         CLS_CurrentLookBackTime = CLS_CurrentLookBackTime.AddMinutes(1)
-                        If SyrotorDataAccess.clsCurrentSoftwareSettings.DebugLevel >= SDL.DebugLevels.IheardOnTheGrapevine Then
+                        If SyrotorDataAccess.clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.High Then
                             SyrotorDataAccess.LogEvent(0, "SM", SubID, "Lookback set to: " & CLS_CurrentLookBackTime.ToString, "")
                         End If
                         ProcessGroup(CurrentActivity)
@@ -420,13 +424,13 @@ Public Class Service1
                         End If
                     End If
                 Else
-                    If SyrotorDataAccess.clsCurrentSoftwareSettings.DebugLevel >= SDL.DebugLevels.IheardOnTheGrapevine Then
+                    If SyrotorDataAccess.clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.High Then
                         SyrotorDataAccess.LogEvent(0, "SM", SubID, "Searching lookback..", "")
                     End If
 
                     CurrentActivity = SyrotorDataAccess.FindNextProcessGroupToRun(CLS_CurrentLookBackTime)
                     If CurrentActivity.FoundProGrp = False Then
-                        If SyrotorDataAccess.clsCurrentSoftwareSettings.DebugLevel >= SDL.DebugLevels.IheardOnTheGrapevine Then
+                        If SyrotorDataAccess.clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.High Then
                             SyrotorDataAccess.LogEvent(0, "SM", SubID, "Nothing found in lookback.", "")
                         End If
 
@@ -448,35 +452,35 @@ Public Class Service1
     Private Sub ProcessGroup(ByVal NextCurrentActivity As FenvaRel.SDL.CurrentActivity)
         Dim SubID As Int16 = 4070
         Try
-            If SyrotorDataAccess.clsCurrentSoftwareSettings.DebugLevel >= SDL.DebugLevels.TellMePenny Then
+            If SyrotorDataAccess.clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
                 SyrotorDataAccess.LogEvent(0, "SM", SubID, "searching for groups to run at: " & NextCurrentActivity.NextRun.ToString, "")
             End If
             Dim RecordSet As DataSet = SyrotorDataAccess.GetProcessGroupsForNextRunTime(NextCurrentActivity.NextRun)
             Dim Table As DataTable = RecordSet.Tables(0)
             Dim Row As DataRow
-            If SyrotorDataAccess.clsCurrentSoftwareSettings.DebugLevel >= SDL.DebugLevels.TellMePenny Then
+            If SyrotorDataAccess.clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
                 SyrotorDataAccess.LogEvent(0, "SM", SubID, "Found " & Table.Rows.Count.ToString & " Group(s) to run.", "")
             End If
             'Update group as scheduled to stop dual execution
             For Each Row In Table.Rows
                 ' Every group due at this time is marked before any thread starts. All rows are
                 ' marked even if starting a later row fails.
-                SyrotorDataAccess.UpdateGrpStatus(CType(Row("ProGrpIdNum"), Int16), SDL.GroupStatus.Scheduled, False)
+                SyrotorDataAccess.UpdateGrpStatus(CType(Row("ProGrpIdNum"), Int16), SDL.GroupStatus.InQueue, False)
             Next
             For Each Row In Table.Rows
-                If SyrotorDataAccess.clsCurrentSoftwareSettings.DebugLevel >= SDL.DebugLevels.TellMePenny Then
+                If SyrotorDataAccess.clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
                     SyrotorDataAccess.LogEvent(CType(Row("ProGrpIdNum"), Int16), "SM", SubID, "Start of processing", "")
                 End If
 
-                ' The schedule row is set to Temp before its export object is loaded.
-                SyrotorDataAccess.UpdateScheduleStatus(CType(Row("SchedIdNum"), Int16), SDL.GroupStatus.Temp)
-                If SyrotorDataAccess.clsCurrentSoftwareSettings.DebugLevel >= SDL.DebugLevels.TellMePenny Then
+                ' The schedule row is set to Processing before its export object is loaded.
+                SyrotorDataAccess.UpdateScheduleStatus(CType(Row("SchedIdNum"), Int16), SDL.GroupStatus.Processing)
+                If SyrotorDataAccess.clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
                     SyrotorDataAccess.LogEvent(CType(Row("ProGrpIdNum"), Int16), "SM", SubID, "Creating export engine object", "")
                 End If
 
                 Dim TempExportObject As New RaldeRo.TallaBexClass(False, False)
                 TempExportObject.LoadGrpIDNum(CType(Row("ProGrpIdNum"), Int16), "GRP" & Row("ProGrpIdNum").ToString.Trim & "_" & SyrotorDataAccess.GenerateSalt(15), True)
-                If SyrotorDataAccess.clsCurrentSoftwareSettings.DebugLevel >= SDL.DebugLevels.TellMePenny Then
+                If SyrotorDataAccess.clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
                     SyrotorDataAccess.LogEvent(CType(Row("ProGrpIdNum"), Int16), "SM", SubID, "Locating available thread", "")
 
                 End If
@@ -486,7 +490,7 @@ Public Class Service1
                 Dim CurrentNumberOfThreads As Int16 = AssignToQueue
 
 
-                If SyrotorDataAccess.clsCurrentSoftwareSettings.DebugLevel >= SDL.DebugLevels.TellMePenny Then
+                If SyrotorDataAccess.clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
                     SyrotorDataAccess.LogEvent(CType(Row("ProGrpIdNum"), Int16), "SM", SubID, "Found open thread location at:" & CurrentNumberOfThreads.ToString, "")
                 End If
                 ' The thread name must stay "group id|start time". SearchQueue splits it on "|",
@@ -494,11 +498,11 @@ Public Class Service1
                 ' measure hang time.
                 CLS_ProcessGroupThreads(CurrentNumberOfThreads) = New System.Threading.Thread(AddressOf TempExportObject.ProcessEntireGroup)
                 CLS_ProcessGroupThreads(CurrentNumberOfThreads).Name = Row("ProGrpIdNum").ToString & "|" & Now().ToString
-                If SyrotorDataAccess.clsCurrentSoftwareSettings.DebugLevel >= SDL.DebugLevels.TellMePenny Then
+                If SyrotorDataAccess.clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
                     SyrotorDataAccess.LogEvent(CType(Row("ProGrpIdNum"), Int16), "SM", SubID, "Thread object created and set, starting to process.", "")
                 End If
                 CLS_ProcessGroupThreads(CurrentNumberOfThreads).Start()
-                If SyrotorDataAccess.clsCurrentSoftwareSettings.DebugLevel >= SDL.DebugLevels.TellMePenny Then
+                If SyrotorDataAccess.clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
                     SyrotorDataAccess.LogEvent(CType(Row("ProGrpIdNum"), Int16), "SM", SubID, "Thread started.", "")
                 End If
                 ' The thread's delegate still refers to the export object, so the object stays
@@ -521,9 +525,9 @@ Public Class Service1
     Private Function ProcessGroup(ByVal ProGrpIdNum As Int16) As Boolean
         Dim SubID As Int16 = 4070
         Try
-            ' Run-now sets the group status straight to Temp. The scheduled path marks the group
-            ' as Scheduled and sets its schedule row to Temp.
-            SyrotorDataAccess.UpdateGrpStatus(ProGrpIdNum, SDL.GroupStatus.Temp, False)
+            ' Run-now sets the group status straight to Processing. The scheduled path marks the
+            ' group as InQueue and sets its schedule row to Processing.
+            SyrotorDataAccess.UpdateGrpStatus(ProGrpIdNum, SDL.GroupStatus.Processing, False)
             Dim TempExportObject As New RaldeRo.TallaBexClass(False, False)
             ' Run-now groups pass False as the third argument, where scheduled groups pass True.
             TempExportObject.LoadGrpIDNum(ProGrpIdNum, "GRP" & ProGrpIdNum.ToString.Trim & "_" & SyrotorDataAccess.GenerateSalt(15), False)
@@ -543,7 +547,7 @@ Public Class Service1
     Private Function AssignToQueue() As Int32
 
         Dim SubID As Int16 = 4085
-        If SyrotorDataAccess.clsCurrentSoftwareSettings.DebugLevel >= SDL.DebugLevels.TellMePenny Then
+        If SyrotorDataAccess.clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
             SyrotorDataAccess.LogEvent(0, "SM", SubID, "Entering proceddure", "")
         End If
 
@@ -555,7 +559,7 @@ Public Class Service1
                 ' Slots are searched from index 0. The slot of a finished thread is reused, and
                 ' the old Thread object is replaced.
                 For i = 0 To CLS_ProcessGroupThreads.Count - 1
-                    If SyrotorDataAccess.clsCurrentSoftwareSettings.DebugLevel >= SDL.DebugLevels.TellMePenny Then
+                    If SyrotorDataAccess.clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
                         SyrotorDataAccess.LogEvent(0, "SM", SubID, "Searching thread queue :" & i.ToString, "")
                     End If
                     If CLS_ProcessGroupThreads(i) Is Nothing = True Then
@@ -567,7 +571,7 @@ Public Class Service1
                     End If
 
                 Next
-                If SyrotorDataAccess.clsCurrentSoftwareSettings.DebugLevel >= SDL.DebugLevels.TellMePenny Then
+                If SyrotorDataAccess.clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
                     SyrotorDataAccess.LogEvent(0, "SM", SubID, "Queue full", "")
                 End If
 
@@ -579,7 +583,7 @@ Public Class Service1
         Finally
 
             ' This runs on every exit, including the return of a slot index.
-            If SyrotorDataAccess.clsCurrentSoftwareSettings.DebugLevel >= SDL.DebugLevels.TellMePenny Then
+            If SyrotorDataAccess.clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
                 SyrotorDataAccess.LogEvent(0, "SM", SubID, "Exiting proceedure", "")
             End If
 
