@@ -45,7 +45,7 @@ Public Class OdbcTests
         Assert.True(D.Dal.AddUpdateRPTGroup(New SDL.RPTGroup With {.GrpName = "Tests", .Description = "test reports"}))
 
         ' The customer data the DSN reads: three recipients, two of them in the North.
-        Using Master As New SqlConnection("server=" & TestDatabase.ServerName & ";user=sa;password=")
+        Using Master As New SqlConnection("server=" & TestDatabase.ServerName & ";user=sa;password=" & TestDatabase.Password)
             Master.Open()
             Try
                 Using Command As New SqlCommand("drop database [OdbcData]", Master)
@@ -57,7 +57,7 @@ Public Class OdbcTests
                 Command.ExecuteNonQuery()
             End Using
         End Using
-        Using Customers As New SqlConnection("server=" & TestDatabase.ServerName & ";database=OdbcData;user=sa;password=")
+        Using Customers As New SqlConnection("server=" & TestDatabase.ServerName & ";database=OdbcData;user=sa;password=" & TestDatabase.Password)
             Customers.Open()
             Using Command As New SqlCommand("create table Recipients (Id int identity(1,1) primary key, Name nvarchar(50), Email nvarchar(100), Region nvarchar(20))", Customers)
                 Command.ExecuteNonQuery()
@@ -120,7 +120,7 @@ Public Class OdbcTests
         Mass.IDNum = Job.IDNum
         Mass.DSNName = If(Mass.DSNName, "ReportData")
         Mass.UserID = "sa"
-        Mass.Password = "any"
+        Mass.Password = TestDatabase.Password
         Mass.Variable1 = "Name"
         Mass.Variable2 = "Email"
         Assert.True(Data.Dal.PutMassDistribution(Mass))
@@ -131,7 +131,7 @@ Public Class OdbcTests
     Private Shared Function NewImportItem(ByVal DSN As String) As SDL.ItemDetail
         Dim Item As New SDL.ItemDetail With {.IDNum = Data.Dal.GetNextJobItemNumber(), .JobIDNum = NewJob("import", SDL.JobType.Normal, SDL.ExportType.File).IDNum,
                                              .RptIDNum = Data.StatementRpt, .Name = "Imported", .Description = "imported parameter", .NoRecordsExport = 1,
-                                             .ImportType = SDL.ParmImportType.ImportDynamic, .ImportDSNName = DSN, .ImportUserName = "sa", .ImportPassword = "any",
+                                             .ImportType = SDL.ParmImportType.ImportDynamic, .ImportDSNName = DSN, .ImportUserName = "sa", .ImportPassword = TestDatabase.Password,
                                              .ImportTable = "Recipients", .ImportField = "Name", .ImportFilterField = "Region", .ImportFilterCondition = "=", .ImportFilter = "North"}
         Item.ErrorMode.ErrorType = SDL.ErrorType.Fail
         Assert.True(Data.Dal.PutItemobject(Item))
@@ -228,7 +228,7 @@ Public Class OdbcTests
             Assert.False(Engine.DoJobNumber(New SDL.ProcessGroup With {.IDNum = Job.ProGrpIDNum}, Job, False))
             Assert.Empty(FilesIn(Job.FileLocation))
             Using Command As New SqlCommand("select count(*) from Syrotor_Config_Events where IDNum = @Job and Description = 'Mass Distribution module has expired.'",
-                                            New SqlConnection("server=" & TestDatabase.ServerName & ";database=OdbcTests;user=sa;password="))
+                                            New SqlConnection("server=" & TestDatabase.ServerName & ";database=OdbcTests;user=sa;password=" & TestDatabase.Password))
                 Command.Parameters.AddWithValue("@Job", Job.IDNum)
                 Command.Connection.Open()
                 Assert.Equal(1, CInt(Command.ExecuteScalar()))

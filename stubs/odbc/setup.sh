@@ -2,10 +2,10 @@
 # ODBC data sources for the jobs that read customer data (report parameters imported from a data source, mass
 # distribution): unixODBC's driver entry for FreeTDS (Debian's tdsodbc) and a system DSN through it to the SQL Server
 # stand-in (stubs/sqlserver) on 127.0.0.1. Run as root; running it again replaces the entries.
-#   bash stubs/odbc/setup.sh [DSN [PORT [DATABASE]]]     (default: ReportData, $TEST_SQL_PORT or 14331, OdbcData)
+#   bash stubs/odbc/setup.sh [DSN [PORT [DATABASE]]]     (default: ReportData, $TEST_SQL_PORT or 14330, OdbcData)
 set -euo pipefail
 DSN=${1:-ReportData}
-PORT=${2:-${TEST_SQL_PORT:-14331}}
+PORT=${2:-${TEST_SQL_PORT:-14330}}
 DATABASE=${3:-OdbcData}
 DRIVER=$(dpkg -L tdsodbc | grep -m1 '/libtdsodbc\.so$')
 tmp=$(mktemp)
