@@ -12,4 +12,6 @@ export MONO_EVENTLOG_TYPE=local:$RUN_DIR/EventLog
 export DISPLAY=${DISPLAY:-:99}
 # The local SMTP/FTP/SFTP/printer servers (stubs/servers/start.sh) keep what they receive here, machine-wide.
 export SERVERS_DIR=${SERVERS_DIR:-/var/tmp/reportmanager-servers}
-mkdir -p "$COMMONPROGRAMFILES" "$APPDATA" "$ALLUSERSPROFILE" "$TEMP" "$RUN_DIR/EventLog" "$RUN_DIR/sql"
+# unixODBC's driver list and system DSNs (odbcinst.ini, odbc.ini; written by stubs/odbc/setup.sh) are the checkout's own.
+export ODBCSYSINI=$RUN_DIR/odbc
+mkdir -p "$COMMONPROGRAMFILES" "$APPDATA" "$ALLUSERSPROFILE" "$TEMP" "$RUN_DIR/EventLog" "$RUN_DIR/sql" "$ODBCSYSINI"
