@@ -2,6 +2,7 @@
 ' is made in the test (Windows Forms under Mono needs the X server that .ci/test starts); its message boxes and
 ' folder/file dialogs are answered by Replies below. The settings files are the machine's (.ci/env.sh), so these
 ' tests share the "Database" collection with the other tests that use them.
+Imports System.Data.SqlClient
 Imports System.IO
 Imports System.Reflection
 Imports System.Windows.Forms
@@ -10,12 +11,91 @@ Imports Database_Utility
 <Collection("Database")>
 Public Class UtilityTests
 
+    Private ReadOnly Db As TestDatabase
     ''' <summary>A fresh folder for this test's files.</summary>
-    Private ReadOnly Folder As String = Path.Combine(Environment.GetEnvironmentVariable("TEMP"), "utility", Guid.NewGuid.ToString("N"))
+    Private ReadOnly Folder As String
 
-    Public Sub New()
+    Public Sub New(ByVal Db As TestDatabase)
+        Me.Db = Db
+        Folder = Path.Combine(Db.Folder, "utility", Guid.NewGuid.ToString("N"))
         Directory.CreateDirectory(Folder)
     End Sub
+
+    ''' <summary>A database name no test has used yet.</summary>
+    Private Shared Function NewName() As String
+        Return "Util" & Guid.NewGuid.ToString("N").Substring(0, 10)
+    End Function
+
+    Private Shared Function Query(ByVal Database As String, ByVal Sql As String) As DataTable
+        Using Connection As New SqlConnection("server=" & TestDatabase.ServerName & ";database=" & Database & ";user=sa;password=" & TestDatabase.Password)
+            Dim Table As New DataTable
+            Using Adapter As New SqlDataAdapter(Sql, Connection)
+                Adapter.Fill(Table)
+            End Using
+            Return Table
+        End Using
+    End Function
+
+    Private Shared Function Scalar(ByVal Database As String, ByVal Sql As String) As Object
+        Return Query(Database, Sql).Rows(0)(0)
+    End Function
+
+    ''' <summary>
+    ''' The start-up as a user does it on a new database of the stand-in: "Change Settings", the server and the
+    ''' database typed in, "Save Settings" (which saves them and starts again), and the answers given. Returns what
+    ''' the message boxes said.
+    ''' </summary>
+    Private Function ChangeSettings(ByVal Form As DBUtility, ByVal Server As String, ByVal Database As String, ParamArray ByVal PiecesAndAnswers() As Object) As List(Of String)
+        Dim Answers As New Replies(Form, PiecesAndAnswers)
+        Using Answers
+            Raise(Form, "cmdChange_Click", Form.cmdChangeConnectionInfo)
+            Assert.Equal("Save Settings", Form.cmdChangeConnectionInfo.Text)
+            Form.txtServerName.Text = Server
+            Form.txtUserID.Text = "sa"
+            Form.txtDatabasePassword.Text = TestDatabase.Password
+            Form.txtDatabaseName.Text = Database
+            Raise(Form, "cmdChange_Click", Form.cmdChangeConnectionInfo)
+        End Using
+        Return Answers.Said
+    End Function
+
+    ''' <summary>
+    ''' The program's start on a fresh database made by the script (TestDatabase), as the settings file names it:
+    ''' the form is shown, and its Shown handler runs the start-up.
+    ''' </summary>
+    Private Function FormOn(ByVal Database As String) As DBUtility
+        Db.Create(Database)
+        Dim Form As New DBUtility
+        Dim Answers As New Replies(Form)
+        Using Answers
+            Form.Show()
+            Dim Waited As Integer = 0
+            Do Until Answers.Said.Contains("Connected to database successfully!") OrElse Waited > 20000
+                Application.DoEvents()
+                Threading.Thread.Sleep(20)
+                Waited += 20
+            Loop
+        End Using
+        Assert.Contains("Connected to database successfully!", Answers.Said)
+        Return Form
+    End Function
+
+    Private Shared Sub Execute(ByVal Database As String, ByVal Sql As String)
+        Using Connection As New SqlConnection("server=" & TestDatabase.ServerName & ";database=" & Database & ";user=sa;password=" & TestDatabase.Password)
+            Connection.Open()
+            Using Command As New SqlCommand(Sql, Connection)
+                Command.ExecuteNonQuery()
+            End Using
+        End Using
+    End Sub
+
+    ''' <summary>A form started on a new database that its own start created, with the standard tables.</summary>
+    Private Function StartedForm(ByVal Database As String) As DBUtility
+        Dim Form As DBUtility = NewForm()
+        Dim Said As List(Of String) = ChangeSettings(Form, TestDatabase.ServerName, Database, "Do you wish to create it?", DialogResult.Yes, "create all the standard tables", DialogResult.Yes)
+        Assert.Contains("Connected to database successfully!", Said)
+        Return Form
+    End Function
 
     ''' <summary>Runs the form's handler for Source's event (its Click or other event), as the form joins them.</summary>
     Private Shared Sub Raise(ByVal Form As DBUtility, ByVal Handler As String, Optional ByVal Source As Object = Nothing)
@@ -28,6 +108,11 @@ Public Class UtilityTests
 
     Private Shared Function Private_(Of T)(ByVal Form As DBUtility, ByVal Name As String) As T
         Return CType(GetType(DBUtility).GetMethod(Name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Form, Nothing), T)
+    End Function
+
+    ''' <summary>Whether the control is set visible on its page (the form itself is not shown in the tests).</summary>
+    Private Shared Function Showing(ByVal Control As Control) As Boolean
+        Return CBool(GetType(Control).GetField("is_visible", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Control))
     End Function
 
     Private Shared Function Dal(ByVal Form As DBUtility) As FenvaRel.DAL
@@ -48,6 +133,218 @@ Public Class UtilityTests
         End Using
         Return Form
     End Function
+
+    <Fact>
+    Public Sub StartUpCreatesTheDatabaseAndItsTablesAndShowsTheLicence()
+        Dim Database As String = NewName()
+        Dim Form As DBUtility = StartedForm(Database)
+        Assert.True(Showing(Form.lblConnConnected) AndAlso Showing(Form.lblDBConnected) AndAlso Showing(Form.lblTablesConnected))
+        Assert.Equal("6", Form.lblDatabaseLevel.Text)
+        Assert.Equal("4", Form.lblDatabasePatchLevel.Text)
+        Assert.Equal("4", Form.lblSoftwarePatchLevel.Text)
+        Assert.False(Form.btnUpgradeV6.Enabled)
+        ' The script's Syrotor_Config row got a global key; the licence tab shows the DAL's trial.
+        Assert.Equal(20, CStr(Scalar(Database, "select GlobalEncryptionKey from Syrotor_Config")).Length)
+        Assert.Equal("Trial Mode", Form.txtAuthMod.Text)
+        Assert.Equal(CStr(Dal(Form).clsCurrentSoftwareState.TrialDate), Form.txtTrialDate.Text)
+        ' The settings file now names the new database.
+        Dim Check As New FenvaRel.DAL
+        Assert.True(Check.LoadPublicSettings())
+        Assert.Equal(Database, Check.clsCurrentSoftwareSettings.DBName)
+        Assert.Equal(TestDatabase.ServerName, Check.clsCurrentSoftwareSettings.DBServerName)
+    End Sub
+
+    <Fact>
+    Public Sub StartUpStopsWhereTheServerOrTheDatabaseIsMissing()
+        Dim Form As DBUtility = NewForm()
+        ' The server box takes connection keywords too: these only keep SqlClient from waiting and retrying.
+        Dim Said As List(Of String) = ChangeSettings(Form, "127.0.0.1,1;Connect Timeout=2;ConnectRetryCount=0", NewName())
+        Assert.Contains("Connection to the server could not be made.  Please correct by pressing the change button.", Said)
+        Assert.True(Showing(Form.lblConnFailed))
+        Dim Database As String = NewName()
+        Said = ChangeSettings(Form, TestDatabase.ServerName, Database, "Do you wish to create it?", DialogResult.No)
+        Assert.Contains("Connection to the specified database could not be made.  Please correct by pressing the change button", Said)
+        Assert.True(Showing(Form.lblDBFailed))
+        Assert.Throws(Of SqlException)(Sub() Query(Database, "select 1"))
+    End Sub
+
+    <Fact>
+    Public Sub BackUpAndRestoreInPlaceWithReplaceAndWithMove()
+        Dim Database As String = NewName()
+        Dim Form As DBUtility = FormOn(Database)
+        Execute(Database, "insert into Syrotor_RPT_Group (GRPName) values ('before the backup')")
+        Dim Answers As New Replies(Form, "Do you wish to restore", DialogResult.Yes, "Are you sure", DialogResult.Yes, "Here we go", DialogResult.Yes) With {.FolderPath = Folder}
+        Using Answers
+            Raise(Form, "cmdFindBackup_Click", Form.cmdFindBackup)
+            Assert.True(Form.cmdBackupDatabase.Enabled)
+            Raise(Form, "cmdBackupDatabase_Click", Form.cmdBackupDatabase)
+            Assert.Contains("Backup completed successfully!", Answers.Said)
+            Dim Backup As String = Directory.GetFiles(Folder, "SyrotorV6_*.bak").Single
+            Execute(Database, "delete from Syrotor_RPT_Group")
+            ' In place, over the database itself.
+            Answers.FilePath = Backup
+            Raise(Form, "cmdFindRestore_Click", Form.cmdFindRestore)
+            Assert.Equal(Backup, Form.txtRestoreLocation.Text)
+            Raise(Form, "cmdRestoreDatabase_Click", Form.cmdRestoreDatabase)
+            Assert.Equal(1, CInt(Scalar(Database, "select count(*) from Syrotor_RPT_Group where GRPName = 'before the backup'")))
+            ' The timer that the restore starts runs the start-up again, which reconnects.
+            Dim Waited As Integer = 0
+            Do While Answers.Said.Where(Function(Said) Said = "Connected to database successfully!").Count < 1 AndAlso Waited < 20000
+                Application.DoEvents()
+                Threading.Thread.Sleep(20)
+                Waited += 20
+            Loop
+            Assert.Contains("Connected to database successfully!", Answers.Said)
+            ' With REPLACE, and then with MOVE to the files the dialogs name.
+            Execute(Database, "delete from Syrotor_RPT_Group")
+            Form.chkOverwight.Checked = True
+            Raise(Form, "cmdRestoreDatabase_Click", Form.cmdRestoreDatabase)
+            Assert.Equal(1, CInt(Scalar(Database, "select count(*) from Syrotor_RPT_Group")))
+            Execute(Database, "delete from Syrotor_RPT_Group")
+            Form.optMoveOrginal.Checked = True
+            File.WriteAllText(Path.Combine(Folder, "moved.mdf"), "")
+            File.WriteAllText(Path.Combine(Folder, "moved.ldf"), "")
+            Answers.FilePath = Path.Combine(Folder, "moved.mdf")
+            Raise(Form, "cmdFindDataFileLoc_Click", Form.cmdFindDataFileLoc)
+            Answers.FilePath = Path.Combine(Folder, "moved.ldf")
+            Raise(Form, "cmdFindLogFileLoc_Click", Form.cmdFindLogFileLoc)
+            Raise(Form, "cmdRestoreDatabase_Click", Form.cmdRestoreDatabase)
+            Assert.Equal(1, CInt(Scalar(Database, "select count(*) from Syrotor_RPT_Group")))
+        End Using
+        Assert.Equal(3, Answers.Said.Where(Function(Said) Said.StartsWith("Restore completed successfully!")).Count)
+    End Sub
+
+    <Fact>
+    Public Sub BackUpAndRestoreReportTheirErrors()
+        Dim Database As String = NewName()
+        Dim Form As DBUtility = FormOn(Database)
+        Dim Answers As New Replies(Form, "Do you wish to restore", DialogResult.Yes, "Are you sure", DialogResult.Yes, "Here we go", DialogResult.Yes)
+        Using Answers
+            Form.txtBackupLocation.Text = Path.Combine(Folder, "no such folder", "x.bak")
+            Raise(Form, "cmdBackupDatabase_Click", Form.cmdBackupDatabase)
+            Form.txtRestoreLocation.Text = Path.Combine(Folder, "none.bak")
+            Raise(Form, "cmdRestoreDatabase_Click", Form.cmdRestoreDatabase)
+            Form.optMoveOrginal.Checked = True
+            Raise(Form, "cmdRestoreDatabase_Click", Form.cmdRestoreDatabase)
+        End Using
+        Assert.StartsWith("Error executing backup script:", Answers.Said(0))
+        Assert.StartsWith("Error executing restore script:", Answers.Said(4))
+        Assert.Equal("You must select the location of the SQL data file location that you wish to replace.", Answers.Said(8))
+    End Sub
+
+    <Fact>
+    Public Sub UtilitiesMakeANewGlobalKeyAndClearTheEventLog()
+        Dim Database As String = NewName()
+        Dim Form As DBUtility = FormOn(Database)
+        Dim OldKey As String = CStr(Scalar(Database, "select GlobalEncryptionKey from Syrotor_Config"))
+        Execute(Database, "insert into Syrotor_Config_Events (IDNum, Module, Description) values (1, 'TEST', 'an event')")
+        Dim Answers As New Replies(Form, "create a new global encryption", DialogResult.Yes, "remove all the events", DialogResult.Yes)
+        Using Answers
+            Raise(Form, "cmdPrivateKey_Click", Form.cmdPrivateKey)
+            Raise(Form, "btnClearEvents_Click", Form.btnClearEvents)
+        End Using
+        Dim NewKey As String = CStr(Scalar(Database, "select GlobalEncryptionKey from Syrotor_Config"))
+        Assert.Equal(20, NewKey.Length)
+        Assert.NotEqual(OldKey, NewKey)
+        Assert.Contains("Removal completed", Answers.Said)
+        Assert.Equal(0, CInt(Scalar(Database, "select count(*) from Syrotor_Config_Events")))
+    End Sub
+
+    <Fact>
+    Public Sub GlobalSettingsAreSavedToTheDatabase()
+        Dim Database As String = NewName()
+        Dim Form As DBUtility = FormOn(Database)
+        Dim Key As String = CStr(Scalar(Database, "select GlobalEncryptionKey from Syrotor_Config"))
+        Form.optHigh.Checked = True
+        Dim Answers As New Replies(Form)
+        Using Answers
+            Raise(Form, "cmdSaveGlobalSettings_Click", Form.cmdSaveGlobalSettings)
+        End Using
+        Assert.Equal({"Saved data completed"}, Answers.Said.ToArray)
+        Assert.Equal(CInt(FenvaRel.SDL.SystemLogLevel.High), CInt(Scalar(Database, "select SystemLogLevel from Syrotor_Config")))
+        Assert.Equal(Key, CStr(Scalar(Database, "select GlobalEncryptionKey from Syrotor_Config")))
+    End Sub
+
+    <Fact>
+    Public Sub SqlScriptRunsWithAndWithoutResultsAndRollsBackOnError()
+        Dim Database As String = NewName()
+        Dim Form As DBUtility = FormOn(Database)
+        Dim Script As String = Path.Combine(Folder, "script.sql")
+        File.WriteAllText(Script, "insert into Syrotor_RPT_Group (GRPName) values ('one')" & vbLf & "GO" & vbLf & _
+                                  "insert into Syrotor_RPT_Group (GRPName) values ('two')" & vbLf & "update Syrotor_RPT_Group set PublicDisplay = 1" & vbLf)
+        Dim Answers As New Replies(Form, "Are you sure you want to run this script?", DialogResult.Yes) With {.FilePath = Script}
+        Using Answers
+            Raise(Form, "cmdLoadSqlScript_Click", Form.cmdLoadSqlScript)
+            Raise(Form, "cmdExecuteSqlScript_Click", Form.cmdExecuteSqlScript)
+            Assert.Equal({"(1 row(s) affected)", "(3 row(s) affected)"}, Form.lstResults.Items.Cast(Of String).ToArray)
+            Form.chkShowResults.Checked = True
+            Form.txtSqlText.Text = "select GRPName, PublicDisplay from Syrotor_RPT_Group order by GRPName"
+            Raise(Form, "cmdExecuteSqlScript_Click", Form.cmdExecuteSqlScript)
+            Dim Shown As DataTable = CType(Form.grdResults.DataSource, DataTable)
+            Assert.Equal({"one", "two"}, Shown.Rows.Cast(Of DataRow).Select(Function(Row) CStr(Row("GRPName"))).ToArray)
+            Form.txtSqlText.Text = "delete from Syrotor_RPT_Group" & vbLf & "GO" & vbLf & "select * from NoSuchTable"
+            Raise(Form, "cmdExecuteSqlScript_Click", Form.cmdExecuteSqlScript)
+        End Using
+        Assert.Equal(2, Answers.Said.Where(Function(Said) Said = "The SQL script completed successfully.").Count)
+        Assert.StartsWith("Error executing SQL script:", Answers.Said.Last)
+        Assert.Equal(2, CInt(Scalar(Database, "select count(*) from Syrotor_RPT_Group where PublicDisplay = 1")))
+    End Sub
+
+    <Fact>
+    Public Sub UsersAreListedChangedLockedGivenReportsTransferredAndDeleted()
+        Dim Database As String = NewName()
+        Dim Form As DBUtility = FormOn(Database)
+        Dim Registrar As FenvaRel.DAL = Dal(Form)
+        Assert.True(Registrar.AddNewRegistration(FenvaRel.SDL.ClientLevels.Master))
+        Assert.True(Registrar.AddNewRegistration(FenvaRel.SDL.ClientLevels.Client))
+        Dim Master As Integer = CInt(Scalar(Database, "select min(UserIDNum) from Syrotor_Config_Users"))
+        Dim Client As Integer = CInt(Scalar(Database, "select max(UserIDNum) from Syrotor_Config_Users"))
+        Execute(Database, "insert into Syrotor_RPT_Group (GRPName) values ('Sales')")
+        Execute(Database, "insert into Syrotor_RPT (RptIDNum, RPTGrpIDNum, Name) values (1, 1, 'Orders')")
+        Execute(Database, "insert into Syrotor_RPT (RptIDNum, RPTGrpIDNum, Name) values (2, 1, 'Invoices')")
+        Execute(Database, "insert into Syrotor_ProGrp (ProGrpIDNum, Name, UserIDNum) values (1, 'Nightly', " & Client & ")")
+        Dim Answers As New Replies(Form, "save changes to this user?", DialogResult.Yes, "transfer all process groups", DialogResult.Yes, "delete the selected user?", DialogResult.Yes)
+        Using Answers
+            Form.TabControl1.SelectedTab = Form.tabUsers
+            Assert.Equal(1, Form.trvClientList.Nodes("nodMaster").Nodes.Count)
+            Assert.Equal(1, Form.trvClientList.Nodes("nodClients").Nodes.Count)
+            Assert.Equal(2, Form.cmbCurrentUsers.Items.Count)
+            ' The master's reports: none allowed yet; Select All, then made an administrator and saved.
+            Form.trvClientList.SelectedNode = Form.trvClientList.Nodes("nodMaster").Nodes(0)
+            Assert.Equal(CStr(Master), Form.txtUserID2.Text)
+            Dim Reports As TreeNode = Form.trvReportList.Nodes("Sales")
+            Assert.Equal(2, Reports.Nodes.Count)
+            Assert.False(Reports.Nodes(0).Checked OrElse Reports.Nodes(1).Checked)
+            Raise(Form, "cmdChangeClientType_Click", Form.cmdChangeClientType)
+            Raise(Form, "Button3_Click", Form.Button3)
+            Assert.True(Reports.Nodes(0).Checked AndAlso Reports.Nodes(1).Checked)
+            Form.optClientAdmin.Checked = True
+            Raise(Form, "cmdChangeClientType_Click", Form.cmdChangeClientType)
+            Assert.Equal(2, CInt(Scalar(Database, "select count(*) from Syrotor_RPT_User where UserIDNum = " & Master)))
+            Assert.Equal(1, Form.trvClientList.Nodes("nodAdminClients").Nodes.Count)
+            ' The client locked; its process group handed to the administrator.
+            Form.trvClientList.SelectedNode = Form.trvClientList.Nodes("nodClients").Nodes(0)
+            Raise(Form, "cmdChangeClientType_Click", Form.cmdChangeClientType)
+            Form.chkClientLocked.Checked = True
+            Raise(Form, "cmdChangeClientType_Click", Form.cmdChangeClientType)
+            Form.trvClientList.SelectedNode = Form.trvClientList.Nodes("nodClients").Nodes(0)
+            Assert.True(Form.chkClientLocked.Checked)
+            Form.cmbCurrentUsers.Text = Form.cmbCurrentUsers.Items.Cast(Of String).First(Function(Item) Item.StartsWith("(" & Master & ")"))
+            Raise(Form, "cmdTransfer_Click", Form.cmdTransfer)
+            Assert.Equal(Master, CInt(Scalar(Database, "select UserIDNum from Syrotor_ProGrp where ProGrpIDNum = 1")))
+            Form.trvClientList.SelectedNode = Form.trvClientList.Nodes("nodClients").Nodes(0)
+            Raise(Form, "cmdChangeClientType_Click", Form.cmdChangeClientType)
+            Raise(Form, "btnDeleteUser_Click", Form.btnDeleteUser)
+            ' The administrator owns a group now, so the database keeps it.
+            Form.trvClientList.SelectedNode = Form.trvClientList.Nodes("nodAdminClients").Nodes(0)
+            Raise(Form, "cmdChangeClientType_Click", Form.cmdChangeClientType)
+            Raise(Form, "btnDeleteUser_Click", Form.btnDeleteUser)
+        End Using
+        Assert.Equal({"User deleted successfully", "Failed to delete user ID"}, Answers.Said.Where(Function(Said) Said.Contains("delete")).Skip(1).Where(Function(Said) Not Said.Contains("?")).ToArray)
+        Assert.Equal(Master, CInt(Scalar(Database, "select UserIDNum from Syrotor_Config_Users")))
+        Dim Type As String = Registrar.DecryptData(CStr(Scalar(Database, "select Data3 from Syrotor_Config_Users")), Registrar.clsPrivatePassWD).Split(":"c)(1)
+        Assert.Equal(CInt(FenvaRel.SDL.ClientLevels.MasterClient).ToString, Type)
+    End Sub
 
     <Fact>
     Public Sub ResetToTrialRewritesTheRegistrationAsExpired()
@@ -167,6 +464,8 @@ Friend Class Replies
             Dim TextField As FieldInfo = Dialog.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
             Dim OwnerField As FieldInfo = Dialog.GetType.GetField("owner", BindingFlags.NonPublic Or BindingFlags.Instance)
             If TextField IsNot Nothing Then
+                ' A person takes longer to answer than SqlClient's pool keeps a failed login in mind.
+                SqlConnection.ClearAllPools()
                 Dim Text As String = CStr(TextField.GetValue(Dialog))
                 Said.Add(Text)
                 Dim Answer As DialogResult = DialogResult.OK
