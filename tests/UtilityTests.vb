@@ -5,6 +5,7 @@
 Imports System.Data.SqlClient
 Imports System.IO
 Imports System.Reflection
+Imports System.Text.RegularExpressions
 Imports System.Windows.Forms
 Imports Database_Utility
 
@@ -63,8 +64,13 @@ Public Class UtilityTests
     ''' The program's start on a fresh database made by the script (TestDatabase), as the settings file names it:
     ''' the form is shown, and its Shown handler runs the start-up.
     ''' </summary>
-    Private Function FormOn(ByVal Database As String) As DBUtility
+    Private Function FormOn(ByVal Database As String, Optional ByVal Prepare As String = Nothing) As DBUtility
         Db.Create(Database)
+        If Prepare IsNot Nothing Then
+            For Each Batch As String In Regex.Split(File.ReadAllText(Path.Combine(Db.Root, "tests", Prepare)), "^GO", RegexOptions.IgnoreCase Or RegexOptions.Multiline)
+                If Batch.Trim <> "" Then Execute(Database, Batch)
+            Next
+        End If
         Dim Form As New DBUtility
         Dim Answers As New Replies(Form)
         Using Answers
@@ -344,6 +350,25 @@ Public Class UtilityTests
         Assert.Equal(Master, CInt(Scalar(Database, "select UserIDNum from Syrotor_Config_Users")))
         Dim Type As String = Registrar.DecryptData(CStr(Scalar(Database, "select Data3 from Syrotor_Config_Users")), Registrar.clsPrivatePassWD).Split(":"c)(1)
         Assert.Equal(CInt(FenvaRel.SDL.ClientLevels.MasterClient).ToString, Type)
+    End Sub
+
+    <Fact(Skip:="The SQL Server stand-in doesn't yet take patch 1's 'varchar(50) NOT NULL CONSTRAINT [PK_..] PRIMARY KEY CLUSTERED ([Value])' (CREATE TABLE Syrotor_Lookup_Group_Status); with that it passes.")>
+    Public Sub AVersion6DatabaseAtPatch1IsUpgradedToPatch4()
+        Dim Database As String = NewName()
+        Dim Form As DBUtility = FormOn(Database, "Version6Patch1.sql")
+        Assert.Equal("1", Form.lblDatabasePatchLevel.Text)
+        Assert.True(Form.btnUpgradeV6.Enabled)
+        Dim Answers As New Replies(Form, "upgrade the database to patch level 4", DialogResult.Yes, "made a database backup", DialogResult.Yes)
+        Using Answers
+            Raise(Form, "btnUpgradeV6_Click", Form.btnUpgradeV6)
+        End Using
+        Assert.Contains("Upgrade complete", Answers.Said)
+        Assert.Equal(4, CInt(Scalar(Database, "select PatchLevel from Syrotor_Config")))
+        ' The group kept its row through the rebuilds and has the columns the patches add.
+        Assert.Equal("Nightly", CStr(Scalar(Database, "select Name from Syrotor_ProGrp where ProGrpIDNum = 7")))
+        Assert.Equal(0, CInt(Scalar(Database, "select NumberOfRuns from Syrotor_ProGrp where ProGrpIDNum = 7")))
+        Assert.Equal(0, CInt(Scalar(Database, "select count(*) from Syrotor_RPT_User")))
+        Assert.Equal(0, CInt(Scalar(Database, "select count(SecPDFEmailIDNum) from Syrotor_ProGrp_Item_Export")))
     End Sub
 
     <Fact>

@@ -125,7 +125,7 @@ Partial Public Class DBUtility
                                         ' case. HOLDLOCK TABLOCKX holds an exclusive table lock
                                         ' until the transaction ends, so no rows reach the old
                                         ' table between the copy and the drop.
-                                        comm.CommandText = "IF EXISTS(SELECT * FROM Syrotor_ProGrp) EXEC('INSERT INTO Tmp_Syrotor_ProGrp (ProGrpIDNum, Name, Description, UserIDNum, RunNow, NextRunDate, Priority, ErrorType, ErrorPause, ErrorRetry, ErrorCount)	SELECT ProGrpIDNum, Name, Description, UserIDNum, RunNow, NextRunDate, Priority FROM Syrotor_ProGrp WITH (HOLDLOCK TABLOCKX)')"
+                                        comm.CommandText = "IF EXISTS(SELECT * FROM Syrotor_ProGrp) EXEC('INSERT INTO Tmp_Syrotor_ProGrp (ProGrpIDNum, Name, Description, UserIDNum, RunNow, NextRunDate, Priority)	SELECT ProGrpIDNum, Name, Description, UserIDNum, RunNow, NextRunDate, Priority FROM Syrotor_ProGrp WITH (HOLDLOCK TABLOCKX)')"
                                         comm.ExecuteNonQuery()
                                         comm.CommandText = "ALTER TABLE Syrotor_ProGrp_Job DROP CONSTRAINT FK_Syrotor_ProGrp_Job_To_Syrotor_ProGrp"
                                         comm.ExecuteNonQuery()
