@@ -197,7 +197,9 @@ Partial Public Class Items
                 myReport = New RaldeRo.TallaBexClass(False, True)
 
 
-                If (myReport.LoadRPTIDNum(cmbReportList.SelectedValue)) = True Then
+                ' The id goes in by value: LoadRPTIDNum takes it ByRef, and writing the Int16 back
+                ' through SelectedValue clears the selection under Mono.
+                If (myReport.LoadRPTIDNum((cmbReportList.SelectedValue))) = True Then
 
                     '------------------------------------------------------------------------------------
                     'this section will read the parameters of the selected report 

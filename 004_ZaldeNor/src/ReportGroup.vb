@@ -17,14 +17,15 @@ Public Class ReportGroup
 
     Private Sub SaveData()
         Dim RPTGrpDetails As FenvaRel.SDL.RPTGroup
-        ' The id travels in txtGroupName.Tag, which Shown sets only for an existing group; for a
-        ' new group it stays unset.
+        ' The id travels in txtGroupName.Tag, which Shown sets for an existing group and the first
+        ' save sets for a new one, so a second Apply or Save updates the group it added.
         RPTGrpDetails.IDNum = txtGroupName.Tag
         RPTGrpDetails.Description = txtGroupDescription.Text
         RPTGrpDetails.PublicGrp = If(chkPublicGroup.Checked, 1S, 0S)
         RPTGrpDetails.GrpName = txtGroupName.Text
 
         SyrotorDataAccess.AddUpdateRPTGroup(RPTGrpDetails)
+        If RPTGrpDetails.IDNum = 0 Then txtGroupName.Tag = SyrotorDataAccess.GetAllRPTGroups.Tables(0).Compute("Max([ID Num])", "")
 
     End Sub
 

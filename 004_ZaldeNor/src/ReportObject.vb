@@ -386,11 +386,11 @@ Public Class ReportObject
                         txtConnServerDB.Text = StoredConnectionInfo(i).ServerName
                         txtConnDatabaseDB.Text = StoredConnectionInfo(i).DatabaseName
 
-                        ' Values other than 0 or 1 leave the checkbox as the previous connection
-                        ' set it.
+                        ' Any value but 0 is trusted: a stored row holds 1, a connection just read
+                        ' from the report holds True as -1.
                         If StoredConnectionInfo(i).IntegradedSecurity = 0 Then
                             chkConnTrustedDB.Checked = False
-                        ElseIf StoredConnectionInfo(i).IntegradedSecurity = 1 Then
+                        Else
                             chkConnTrustedDB.Checked = True
                         End If
 
@@ -433,8 +433,7 @@ Public Class ReportObject
                 StoredConnectionInfo(i).ServerName = txtConnServerDB.Text
                 StoredConnectionInfo(i).DatabaseName = txtConnDatabaseDB.Text
 
-                ' Trusted is stored as 1, otherwise 0. DisplayConnectionInfo recognises only those
-                ' two values.
+                ' Trusted is stored as 1, otherwise 0.
                 If chkConnTrustedDB.Checked Then
                     StoredConnectionInfo(i).IntegradedSecurity = 1
                 Else

@@ -346,8 +346,8 @@ def user_interface():
 
 
 STRINGS = {
-    'Label95.Text': 'Encryption packs the job\'s attachments into a password-protected file: a zip file or a '
-                    'self-extracting file. The password can be sent by e-mail, made at random, or be one you give.',
+    'Label95.Text': 'Mass distribution runs this job once for each record that the selected ODBC data source '
+                    'returns. Connect to the data source, then choose the records and the fields that fill the job\'s variables.',
 }
 
 
