@@ -372,6 +372,54 @@ Public Class UtilityTests
     End Sub
 
     <Fact>
+    Public Sub AVersion5DatabaseIsUpgradedToPatch15AndItsJobsImported()
+        Dim V6 As String = NewName()
+        Dim Form As DBUtility = FormOn(V6)
+        Assert.True(Dal(Form).AddNewRegistration(FenvaRel.SDL.ClientLevels.Master))
+        Dim V5 As String = NewName()
+        Execute("master", "create database [" & V5 & "]")
+        For Each Batch As String In Regex.Split(File.ReadAllText(Path.Combine(Db.Root, "tests", "Version5Patch13.sql")), "^GO", RegexOptions.IgnoreCase Or RegexOptions.Multiline)
+            If Batch.Trim <> "" Then Execute(V5, Batch)
+        Next
+        ' Version 5 kept the FTP password encrypted, as V5Encryption.Main decrypts it.
+        Execute(V5, "update FTP set PW = '" & Dal(Form).EncryptData("ftp-pass", "<V5_ENCRYPTION_KEY>") & "'")
+        Dim Answers As New Replies(Form, "Click OK to start the import process.", DialogResult.OK)
+        Using Answers
+            Form.txtImportSQLServer.Text = TestDatabase.ServerName
+            Form.txtImportUser.Text = "sa"
+            Form.txtImportPassword.Text = TestDatabase.Password
+            Raise(Form, "cmdImportConnect_Click", Form.cmdImportConnect)
+            Assert.Equal("Disconnect", Form.cmdImportConnect.Text)
+            Form.txtImportDatabaseName.Text = V5
+            Raise(Form, "cmdFindDB_Click", Form.cmdFindDB)
+            Assert.Equal("13", Form.txtPatchNum.Text)
+            Assert.Equal({"(1) Daily orders", "(2) Weekly stock"}, Form.lstImportJobsList.Items.Cast(Of String).ToArray)
+            Form.optImportAllJobs.Checked = True
+            ' Below patch 15 the conversion offers the upgrade first; its OK goes on to the import.
+            Raise(Form, "cmdStartConversion_Click", Form.cmdStartConversion)
+            Assert.True(Showing(Form.grpVer5PatchUpgrade))
+            Raise(Form, "btnVer5Upgrade_Click", Form.btnVer5Upgrade)
+            Raise(Form, "btnVer5UpgradeStart_Click", Form.btnVer5UpgradeStart)
+        End Using
+        Assert.Contains("Import Completed", Answers.Said)
+        Assert.Equal(15, CInt(Scalar(V5, "select PatchLevel from DBInfo")))
+        Assert.Equal("15", Form.txtPatchNum.Text)
+        Assert.Equal(2, Form.lstImportJobsList.Items.Count)
+        ' Version 6 now holds a group per job: a daily PDF to a file with its parameter, a weekly PDF to the FTP server.
+        Dim Daily As Integer = CInt(Scalar(V6, "select ProGrpIDNum from Syrotor_ProGrp where Name = 'Daily orders(1)'"))
+        Dim Weekly As Integer = CInt(Scalar(V6, "select ProGrpIDNum from Syrotor_ProGrp where Name = 'Weekly stock(2)'"))
+        Assert.Equal(CInt(FenvaRel.SDL.ExportType.File), CInt(Scalar(V6, "select ExportType from Syrotor_ProGrp_Job where ProGrpIDNum = " & Daily)))
+        Assert.Equal("C:\Exports\", CStr(Scalar(V6, "select FileLocation from Syrotor_ProGrp_Job where ProGrpIDNum = " & Daily)).Trim)
+        Assert.Equal("North", CStr(Scalar(V6, "select p.DescreteValue from Syrotor_ProGrp_Item_Parameter p, Syrotor_ProGrp_Item i, Syrotor_ProGrp_Job j where p.ItemIDNum = i.ItemIDNum and i.JobIDNum = j.JobIDNum and j.ProGrpIDNum = " & Daily)).Trim)
+        Assert.Equal(CInt(FenvaRel.SDL.ExportType.FTP), CInt(Scalar(V6, "select ExportType from Syrotor_ProGrp_Job where ProGrpIDNum = " & Weekly)))
+        Dim FtpID As Short = CShort(Scalar(V6, "select FTPIDNum from Syrotor_ProGrp_Job where ProGrpIDNum = " & Weekly))
+        Dim Ftp As FenvaRel.SDL.FTPServer = Dal(Form).GetFTPServerDetails(FtpID)
+        Assert.Equal("127.0.0.1", Ftp.ServerName)
+        Assert.Equal("ftp-pass", Ftp.Password)
+        Assert.Equal(2, CInt(Scalar(V6, "select count(*) from Syrotor_RPT where RPTGrpIDNum = (select RPTGrpIDNum from Syrotor_RPT_Group where GRPName = 'V5 Imported Reports')")))
+    End Sub
+
+    <Fact>
     Public Sub ResetToTrialRewritesTheRegistrationAsExpired()
         Dim Form As DBUtility = NewForm()
         Dim Answers As New Replies(Form, "back to the trial version?", DialogResult.Yes)

@@ -186,6 +186,7 @@ Partial Public Class DBUtility
                     If AnswerBox = Windows.Forms.DialogResult.OK Then
                         ' The import starts only on OK. The group switch below happens even when
                         ' the user cancels.
+                        txtPatchNum.Text = "15"
                         cmdStartConversion_Click(Nothing, Nothing)
                     End If
                     grpVer5PatchUpgrade.Visible = False
@@ -203,6 +204,7 @@ Partial Public Class DBUtility
                 Dim AnswerBox As DialogResult
                 AnswerBox = MessageBox.Show("Upgraded database to Version 5 Patch 15." & vbLf & "Click OK to start the import process.", "Upgrade", MessageBoxButtons.OKCancel, MessageBoxIcon.Information)
                 If AnswerBox = Windows.Forms.DialogResult.OK Then
+                    txtPatchNum.Text = "15"
                     cmdStartConversion_Click(Nothing, Nothing)
                 End If
                 grpVer5PatchUpgrade.Visible = False

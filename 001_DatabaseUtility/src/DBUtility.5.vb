@@ -256,6 +256,7 @@ Partial Public Class DBUtility
                             reader.Close()
                             ImportSQLCommand1.CommandText = "Select JobNumber,JobName from Schedule"
                             reader = ImportSQLCommand1.ExecuteReader
+                            lstImportJobsList.Items.Clear()
                             While (reader.Read)
                                 ' Items are stored as "(JobNumber) JobName". GetAllV5Reports
                                 ' parses the number back out of this exact format.

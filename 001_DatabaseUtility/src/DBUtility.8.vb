@@ -427,7 +427,7 @@ Partial Public Class DBUtility
                     V6JobObject.PrinterName = V5JobObject.PrinterName
                     V6JobObject.PrinterPort = V5JobObject.PrinterPort
 
-                ElseIf V5JobObject.OutputTo = 2 Then
+                ElseIf V5JobObject.OutputTo = 2 Or V5JobObject.OutputTo = 4 Or V5JobObject.OutputTo = 6 Then
 
                     ' E-mail
                     lstImportDetails.Items.Add("Adding Job type 'Email' ")
@@ -473,7 +473,7 @@ Partial Public Class DBUtility
                         Next
                     End If
 
-                ElseIf V5JobObject.OutputTo = 4 Then
+                ElseIf V5JobObject.OutputTo = 5 Then
 
                     ' FTP
                     lstImportDetails.Items.Add("Adding Job type 'FTP' ")
@@ -680,7 +680,7 @@ Partial Public Class DBUtility
             ExportObj.IDNum = BelrotroSettings.GetNextExportNumber
             ExportObj.ItemIdNum = ItemInfo.IDNum
 
-            If V5JobObject.OutputTo = 2 Then
+            If V5JobObject.OutputTo = 2 Or V5JobObject.OutputTo = 4 Or V5JobObject.OutputTo = 6 Then
 
                 'Sort out email attachment info.  
                 'Only need to do this if email type job.
