@@ -373,12 +373,27 @@ Public Class UtilityTests
 
     <Fact>
     Public Sub AVersion5DatabaseIsUpgradedToPatch15AndItsJobsImported()
+        Dim Form As DBUtility = UpgradeAndImport("Version5Patch13.sql")
+        Assert.Equal("5.0", Form.txtVersionNum.Text.Trim)
+    End Sub
+
+    <Fact>
+    Public Sub AVersion4DatabaseIsUpgradedToVersion5Patch15AndItsJobsImported()
+        Dim Form As DBUtility = UpgradeAndImport("Version4Level46.sql")
+        Assert.Equal("5.0", Form.txtVersionNum.Text.Trim)
+    End Sub
+
+    ''' <summary>
+    ''' The Import tab on an old database that the test makes from Script: Connect, Find, Start Conversion (which
+    ''' offers the upgrade to version 5 patch 15 first), the upgrade, and its OK going on to the import of all jobs.
+    ''' </summary>
+    Private Function UpgradeAndImport(ByVal Script As String) As DBUtility
         Dim V6 As String = NewName()
         Dim Form As DBUtility = FormOn(V6)
         Assert.True(Dal(Form).AddNewRegistration(FenvaRel.SDL.ClientLevels.Master))
         Dim V5 As String = NewName()
         Execute("master", "create database [" & V5 & "]")
-        For Each Batch As String In Regex.Split(File.ReadAllText(Path.Combine(Db.Root, "tests", "Version5Patch13.sql")), "^GO", RegexOptions.IgnoreCase Or RegexOptions.Multiline)
+        For Each Batch As String In Regex.Split(File.ReadAllText(Path.Combine(Db.Root, "tests", Script)), "^GO", RegexOptions.IgnoreCase Or RegexOptions.Multiline)
             If Batch.Trim <> "" Then Execute(V5, Batch)
         Next
         ' Version 5 kept the FTP password encrypted, as V5Encryption.Main decrypts it.
@@ -392,9 +407,7 @@ Public Class UtilityTests
             Assert.Equal("Disconnect", Form.cmdImportConnect.Text)
             Form.txtImportDatabaseName.Text = V5
             Raise(Form, "cmdFindDB_Click", Form.cmdFindDB)
-            Assert.Equal("13", Form.txtPatchNum.Text)
-            Assert.Equal({"(1) Daily orders", "(2) Weekly stock"}, Form.lstImportJobsList.Items.Cast(Of String).ToArray)
-            Form.optImportAllJobs.Checked = True
+            Assert.True(Form.cmdStartConversion.Enabled)
             ' Below patch 15 the conversion offers the upgrade first; its OK goes on to the import.
             Raise(Form, "cmdStartConversion_Click", Form.cmdStartConversion)
             Assert.True(Showing(Form.grpVer5PatchUpgrade))
@@ -404,7 +417,7 @@ Public Class UtilityTests
         Assert.Contains("Import Completed", Answers.Said)
         Assert.Equal(15, CInt(Scalar(V5, "select PatchLevel from DBInfo")))
         Assert.Equal("15", Form.txtPatchNum.Text)
-        Assert.Equal(2, Form.lstImportJobsList.Items.Count)
+        Assert.Equal({"(1) Daily orders", "(2) Weekly stock"}, Form.lstImportJobsList.Items.Cast(Of String).ToArray)
         ' Version 6 now holds a group per job: a daily PDF to a file with its parameter, a weekly PDF to the FTP server.
         Dim Daily As Integer = CInt(Scalar(V6, "select ProGrpIDNum from Syrotor_ProGrp where Name = 'Daily orders(1)'"))
         Dim Weekly As Integer = CInt(Scalar(V6, "select ProGrpIDNum from Syrotor_ProGrp where Name = 'Weekly stock(2)'"))
@@ -412,12 +425,12 @@ Public Class UtilityTests
         Assert.Equal("C:\Exports\", CStr(Scalar(V6, "select FileLocation from Syrotor_ProGrp_Job where ProGrpIDNum = " & Daily)).Trim)
         Assert.Equal("North", CStr(Scalar(V6, "select p.DescreteValue from Syrotor_ProGrp_Item_Parameter p, Syrotor_ProGrp_Item i, Syrotor_ProGrp_Job j where p.ItemIDNum = i.ItemIDNum and i.JobIDNum = j.JobIDNum and j.ProGrpIDNum = " & Daily)).Trim)
         Assert.Equal(CInt(FenvaRel.SDL.ExportType.FTP), CInt(Scalar(V6, "select ExportType from Syrotor_ProGrp_Job where ProGrpIDNum = " & Weekly)))
-        Dim FtpID As Short = CShort(Scalar(V6, "select FTPIDNum from Syrotor_ProGrp_Job where ProGrpIDNum = " & Weekly))
-        Dim Ftp As FenvaRel.SDL.FTPServer = Dal(Form).GetFTPServerDetails(FtpID)
+        Dim Ftp As FenvaRel.SDL.FTPServer = Dal(Form).GetFTPServerDetails(CShort(Scalar(V6, "select FTPIDNum from Syrotor_ProGrp_Job where ProGrpIDNum = " & Weekly)))
         Assert.Equal("127.0.0.1", Ftp.ServerName)
         Assert.Equal("ftp-pass", Ftp.Password)
         Assert.Equal(2, CInt(Scalar(V6, "select count(*) from Syrotor_RPT where RPTGrpIDNum = (select RPTGrpIDNum from Syrotor_RPT_Group where GRPName = 'V5 Imported Reports')")))
-    End Sub
+        Return Form
+    End Function
 
     <Fact>
     Public Sub ResetToTrialRewritesTheRegistrationAsExpired()
