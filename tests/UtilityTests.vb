@@ -28,7 +28,7 @@ Public Class UtilityTests
     End Function
 
     Private Shared Function Query(ByVal Database As String, ByVal Sql As String) As DataTable
-        Using Connection As New SqlConnection("server=" & TestDatabase.ServerName & ";database=" & Database & ";user=sa;password=" & TestDatabase.Password)
+        Using Connection As New SqlConnection("server=" & Server & ";database=" & Database & ";user=sa;password=" & TestDatabase.Password)
             Dim Table As New DataTable
             Using Adapter As New SqlDataAdapter(Sql, Connection)
                 Adapter.Fill(Table)
@@ -87,7 +87,7 @@ Public Class UtilityTests
     End Function
 
     Private Shared Sub Execute(ByVal Database As String, ByVal Sql As String)
-        Using Connection As New SqlConnection("server=" & TestDatabase.ServerName & ";database=" & Database & ";user=sa;password=" & TestDatabase.Password)
+        Using Connection As New SqlConnection("server=" & Server & ";database=" & Database & ";user=sa;password=" & TestDatabase.Password)
             Connection.Open()
             Using Command As New SqlCommand(Sql, Connection)
                 Command.ExecuteNonQuery()
@@ -96,9 +96,13 @@ Public Class UtilityTests
     End Sub
 
     ''' <summary>A form started on a new database that its own start created, with the standard tables.</summary>
+    Private Shared ReadOnly Server As String = TestDatabase.ServerName & ";Connect Timeout=3"
+
     Private Function StartedForm(ByVal Database As String) As DBUtility
         Dim Form As DBUtility = NewForm()
-        Dim Said As List(Of String) = ChangeSettings(Form, TestDatabase.ServerName, Database, "Do you wish to create it?", DialogResult.Yes, "create all the standard tables", DialogResult.Yes)
+        ' The server box takes connection keywords too: a short timeout keeps SqlClient from retrying the login to
+        ' the missing database for its usual 15 seconds.
+        Dim Said As List(Of String) = ChangeSettings(Form, Server, Database, "Do you wish to create it?", DialogResult.Yes, "create all the standard tables", DialogResult.Yes)
         Assert.Contains("Connected to database successfully!", Said)
         Return Form
     End Function
@@ -157,18 +161,17 @@ Public Class UtilityTests
         Dim Check As New FenvaRel.DAL
         Assert.True(Check.LoadPublicSettings())
         Assert.Equal(Database, Check.clsCurrentSoftwareSettings.DBName)
-        Assert.Equal(TestDatabase.ServerName, Check.clsCurrentSoftwareSettings.DBServerName)
+        Assert.Equal(Server, Check.clsCurrentSoftwareSettings.DBServerName)
     End Sub
 
     <Fact>
     Public Sub StartUpStopsWhereTheServerOrTheDatabaseIsMissing()
         Dim Form As DBUtility = NewForm()
-        ' The server box takes connection keywords too: these only keep SqlClient from waiting and retrying.
-        Dim Said As List(Of String) = ChangeSettings(Form, "127.0.0.1,1;Connect Timeout=2;ConnectRetryCount=0", NewName())
+        Dim Said As List(Of String) = ChangeSettings(Form, "127.0.0.1,1;Connect Timeout=2", NewName())
         Assert.Contains("Connection to the server could not be made.  Please correct by pressing the change button.", Said)
         Assert.True(Showing(Form.lblConnFailed))
         Dim Database As String = NewName()
-        Said = ChangeSettings(Form, TestDatabase.ServerName, Database, "Do you wish to create it?", DialogResult.No)
+        Said = ChangeSettings(Form, Server, Database, "Do you wish to create it?", DialogResult.No)
         Assert.Contains("Connection to the specified database could not be made.  Please correct by pressing the change button", Said)
         Assert.True(Showing(Form.lblDBFailed))
         Assert.Throws(Of SqlException)(Sub() Query(Database, "select 1"))
