@@ -28,7 +28,7 @@ Public Class UtilityTests
     End Function
 
     Private Shared Function Query(ByVal Database As String, ByVal Sql As String) As DataTable
-        Using Connection As New SqlConnection("server=" & TestDatabase.ServerName & ";database=" & Database & ";user=sa;password=" & TestDatabase.Password)
+        Using Connection As New SqlConnection("server=" & Server & ";database=" & Database & ";user=sa;password=" & TestDatabase.Password)
             Dim Table As New DataTable
             Using Adapter As New SqlDataAdapter(Sql, Connection)
                 Adapter.Fill(Table)
@@ -87,7 +87,7 @@ Public Class UtilityTests
     End Function
 
     Private Shared Sub Execute(ByVal Database As String, ByVal Sql As String)
-        Using Connection As New SqlConnection("server=" & TestDatabase.ServerName & ";database=" & Database & ";user=sa;password=" & TestDatabase.Password)
+        Using Connection As New SqlConnection("server=" & Server & ";database=" & Database & ";user=sa;password=" & TestDatabase.Password)
             Connection.Open()
             Using Command As New SqlCommand(Sql, Connection)
                 Command.ExecuteNonQuery()
@@ -96,9 +96,13 @@ Public Class UtilityTests
     End Sub
 
     ''' <summary>A form started on a new database that its own start created, with the standard tables.</summary>
+    Private Shared ReadOnly Server As String = TestDatabase.ServerName & ";Connect Timeout=3"
+
     Private Function StartedForm(ByVal Database As String) As DBUtility
         Dim Form As DBUtility = NewForm()
-        Dim Said As List(Of String) = ChangeSettings(Form, TestDatabase.ServerName, Database, "Do you wish to create it?", DialogResult.Yes, "create all the standard tables", DialogResult.Yes)
+        ' The server box takes connection keywords too: a short timeout keeps SqlClient from retrying the login to
+        ' the missing database for its usual 15 seconds.
+        Dim Said As List(Of String) = ChangeSettings(Form, Server, Database, "Do you wish to create it?", DialogResult.Yes, "create all the standard tables", DialogResult.Yes)
         Assert.Contains("Connected to database successfully!", Said)
         Return Form
     End Function
@@ -157,18 +161,17 @@ Public Class UtilityTests
         Dim Check As New FenvaRel.DAL
         Assert.True(Check.LoadPublicSettings())
         Assert.Equal(Database, Check.clsCurrentSoftwareSettings.DBName)
-        Assert.Equal(TestDatabase.ServerName, Check.clsCurrentSoftwareSettings.DBServerName)
+        Assert.Equal(Server, Check.clsCurrentSoftwareSettings.DBServerName)
     End Sub
 
     <Fact>
     Public Sub StartUpStopsWhereTheServerOrTheDatabaseIsMissing()
         Dim Form As DBUtility = NewForm()
-        ' The server box takes connection keywords too: these only keep SqlClient from waiting and retrying.
-        Dim Said As List(Of String) = ChangeSettings(Form, "127.0.0.1,1;Connect Timeout=2;ConnectRetryCount=0", NewName())
+        Dim Said As List(Of String) = ChangeSettings(Form, "127.0.0.1,1;Connect Timeout=2", NewName())
         Assert.Contains("Connection to the server could not be made.  Please correct by pressing the change button.", Said)
         Assert.True(Showing(Form.lblConnFailed))
         Dim Database As String = NewName()
-        Said = ChangeSettings(Form, TestDatabase.ServerName, Database, "Do you wish to create it?", DialogResult.No)
+        Said = ChangeSettings(Form, Server, Database, "Do you wish to create it?", DialogResult.No)
         Assert.Contains("Connection to the specified database could not be made.  Please correct by pressing the change button", Said)
         Assert.True(Showing(Form.lblDBFailed))
         Assert.Throws(Of SqlException)(Sub() Query(Database, "select 1"))
@@ -370,6 +373,67 @@ Public Class UtilityTests
         Assert.Equal(0, CInt(Scalar(Database, "select count(*) from Syrotor_RPT_User")))
         Assert.Equal(0, CInt(Scalar(Database, "select count(SecPDFEmailIDNum) from Syrotor_ProGrp_Item_Export")))
     End Sub
+
+    <Fact>
+    Public Sub AVersion5DatabaseIsUpgradedToPatch15AndItsJobsImported()
+        Dim Form As DBUtility = UpgradeAndImport("Version5Patch13.sql")
+        Assert.Equal("5.0", Form.txtVersionNum.Text.Trim)
+    End Sub
+
+    <Fact>
+    Public Sub AVersion4DatabaseIsUpgradedToVersion5Patch15AndItsJobsImported()
+        Dim Form As DBUtility = UpgradeAndImport("Version4Level46.sql")
+        Assert.Equal("5.0", Form.txtVersionNum.Text.Trim)
+    End Sub
+
+    ''' <summary>
+    ''' The Import tab on an old database that the test makes from Script: Connect, Find, Start Conversion (which
+    ''' offers the upgrade to version 5 patch 15 first), the upgrade, and its OK going on to the import of all jobs.
+    ''' </summary>
+    Private Function UpgradeAndImport(ByVal Script As String) As DBUtility
+        Dim V6 As String = NewName()
+        Dim Form As DBUtility = FormOn(V6)
+        Assert.True(Dal(Form).AddNewRegistration(FenvaRel.SDL.ClientLevels.Master))
+        Dim V5 As String = NewName()
+        Execute("master", "create database [" & V5 & "]")
+        For Each Batch As String In Regex.Split(File.ReadAllText(Path.Combine(Db.Root, "tests", Script)), "^GO", RegexOptions.IgnoreCase Or RegexOptions.Multiline)
+            If Batch.Trim <> "" Then Execute(V5, Batch)
+        Next
+        ' Version 5 kept the FTP password encrypted, as V5Encryption.Main decrypts it.
+        Execute(V5, "update FTP set PW = '" & Dal(Form).EncryptData("ftp-pass", "<V5_ENCRYPTION_KEY>") & "'")
+        Dim Answers As New Replies(Form, "Click OK to start the import process.", DialogResult.OK)
+        Using Answers
+            Form.txtImportSQLServer.Text = TestDatabase.ServerName
+            Form.txtImportUser.Text = "sa"
+            Form.txtImportPassword.Text = TestDatabase.Password
+            Raise(Form, "cmdImportConnect_Click", Form.cmdImportConnect)
+            Assert.Equal("Disconnect", Form.cmdImportConnect.Text)
+            Form.txtImportDatabaseName.Text = V5
+            Raise(Form, "cmdFindDB_Click", Form.cmdFindDB)
+            Assert.True(Form.cmdStartConversion.Enabled)
+            ' Below patch 15 the conversion offers the upgrade first; its OK goes on to the import.
+            Raise(Form, "cmdStartConversion_Click", Form.cmdStartConversion)
+            Assert.True(Showing(Form.grpVer5PatchUpgrade))
+            Raise(Form, "btnVer5Upgrade_Click", Form.btnVer5Upgrade)
+            Raise(Form, "btnVer5UpgradeStart_Click", Form.btnVer5UpgradeStart)
+        End Using
+        Assert.Contains("Import Completed", Answers.Said)
+        Assert.Equal(15, CInt(Scalar(V5, "select PatchLevel from DBInfo")))
+        Assert.Equal("15", Form.txtPatchNum.Text)
+        Assert.Equal({"(1) Daily orders", "(2) Weekly stock"}, Form.lstImportJobsList.Items.Cast(Of String).ToArray)
+        ' Version 6 now holds a group per job: a daily PDF to a file with its parameter, a weekly PDF to the FTP server.
+        Dim Daily As Integer = CInt(Scalar(V6, "select ProGrpIDNum from Syrotor_ProGrp where Name = 'Daily orders(1)'"))
+        Dim Weekly As Integer = CInt(Scalar(V6, "select ProGrpIDNum from Syrotor_ProGrp where Name = 'Weekly stock(2)'"))
+        Assert.Equal(CInt(FenvaRel.SDL.ExportType.File), CInt(Scalar(V6, "select ExportType from Syrotor_ProGrp_Job where ProGrpIDNum = " & Daily)))
+        Assert.Equal("C:\Exports\", CStr(Scalar(V6, "select FileLocation from Syrotor_ProGrp_Job where ProGrpIDNum = " & Daily)).Trim)
+        Assert.Equal("North", CStr(Scalar(V6, "select p.DescreteValue from Syrotor_ProGrp_Item_Parameter p, Syrotor_ProGrp_Item i, Syrotor_ProGrp_Job j where p.ItemIDNum = i.ItemIDNum and i.JobIDNum = j.JobIDNum and j.ProGrpIDNum = " & Daily)).Trim)
+        Assert.Equal(CInt(FenvaRel.SDL.ExportType.FTP), CInt(Scalar(V6, "select ExportType from Syrotor_ProGrp_Job where ProGrpIDNum = " & Weekly)))
+        Dim Ftp As FenvaRel.SDL.FTPServer = Dal(Form).GetFTPServerDetails(CShort(Scalar(V6, "select FTPIDNum from Syrotor_ProGrp_Job where ProGrpIDNum = " & Weekly)))
+        Assert.Equal("127.0.0.1", Ftp.ServerName)
+        Assert.Equal("ftp-pass", Ftp.Password)
+        Assert.Equal(2, CInt(Scalar(V6, "select count(*) from Syrotor_RPT where RPTGrpIDNum = (select RPTGrpIDNum from Syrotor_RPT_Group where GRPName = 'V5 Imported Reports')")))
+        Return Form
+    End Function
 
     <Fact>
     Public Sub ResetToTrialRewritesTheRegistrationAsExpired()
