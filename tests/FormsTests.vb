@@ -211,6 +211,7 @@ Public Class FormsTests
                 Dim Sources As ComboBox = Ctl(Of ComboBox)(Form, "cmbMDDSNList")
                 Sources.SelectedIndex = Sources.Items.Cast(Of Object).ToList.FindIndex(Function(Item) CStr(Item).StartsWith("ReportData "))
                 Ctl(Of TextBox)(Form, "txtMDautoUID").Text = "sa"
+                Ctl(Of TextBox)(Form, "txtMDautoPassword").Text = TestDatabase.Password
                 Raise(Form, "cmdMDautoConnect_Click")
                 Assert.Equal("Disconnect", Ctl(Of Button)(Form, "cmdMDautoConnect").Text)
                 If Manual Then
