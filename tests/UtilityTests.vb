@@ -355,7 +355,7 @@ Public Class UtilityTests
         Assert.Equal(CInt(FenvaRel.SDL.ClientLevels.MasterClient).ToString, Type)
     End Sub
 
-    <Fact(Skip:="The SQL Server stand-in doesn't yet take patch 1's 'varchar(50) NOT NULL CONSTRAINT [PK_..] PRIMARY KEY CLUSTERED ([Value])' (CREATE TABLE Syrotor_Lookup_Group_Status); with that it passes.")>
+    <Fact>
     Public Sub AVersion6DatabaseAtPatch1IsUpgradedToPatch4()
         Dim Database As String = NewName()
         Dim Form As DBUtility = FormOn(Database, "Version6Patch1.sql")

@@ -961,7 +961,13 @@ class Session:
         name, i = qualified(st, 2)
         j = match(st, i)
         cols, cons, seeds = [], [], []
-        for item in split_commas(st[i + 1:j]):
+        items = []
+        for item in split_commas(st[i + 1:j]):          # a table constraint may follow a column with no comma
+            k = [kw(t) for t in item]
+            at = next((n for n in range(1, len(item) - 1) if k[n] == 'CONSTRAINT' and k[n + 2] in ('PRIMARY', 'UNIQUE')
+                       and any(t[1] == '(' for t in item[n:])), None)
+            items += [item[:at], item[at:]] if at else [item]
+        for item in items:
             if kw(item[0]) in ('CONSTRAINT', 'PRIMARY', 'UNIQUE', 'FOREIGN', 'CHECK'):
                 cons.append(self.constraint(item, params))
             else:
