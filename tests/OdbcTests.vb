@@ -44,7 +44,9 @@ Public Class OdbcTests
         Assert.True(D.Dal.AddNewRegistration(SDL.ClientLevels.Master))
         Assert.True(D.Dal.AddUpdateRPTGroup(New SDL.RPTGroup With {.GrpName = "Tests", .Description = "test reports"}))
 
-        ' The customer data the DSN reads: three recipients, two of them in the North.
+        ' The customer data the DSN reads: three recipients, two of them in the North. Pooled connections
+        ' of other tests to an earlier OdbcData are closed first, so that none writes to the dropped one.
+        SqlConnection.ClearAllPools()
         Using Master As New SqlConnection("server=" & TestDatabase.ServerName & ";user=sa;password=" & TestDatabase.Password)
             Master.Open()
             Try
