@@ -137,8 +137,9 @@ Public Class DistributionTests
     End Function
 
     ''' <summary>Runs the job now, as the desktop program's Run Job does: its own export folder, then DoJobNumber.</summary>
-    Private Shared Function RunJob(ByVal Job As SDL.JobDetail) As Boolean
+    Private Shared Function RunJob(ByVal Job As SDL.JobDetail, Optional ByVal Errors As List(Of String) = Nothing) As Boolean
         Dim Engine As New TallaBexClass(False, False)
+        If Errors IsNot Nothing Then AddHandler Engine.ErrorHasHappened, Sub(Title, Message, Stack, Halt) Errors.Add(Title)
         Assert.True(Engine.SetMasterExportPath("RNJ" & Job.IDNum & "_" & Data.Token))
         Dim Result As Boolean = Engine.DoJobNumber(New SDL.ProcessGroup With {.IDNum = Job.ProGrpIDNum}, Job, False)
         Engine.CloseReportDocument()
@@ -203,9 +204,10 @@ Public Class DistributionTests
         Return CInt(Db.Scalar("DistributionTests", "select count(*) from Syrotor_Config_Events where IDNum = " & Job.IDNum & " and Description = '" & Description & "'"))
     End Function
 
-    Private Shared Function FilesIn(ByVal Folder As String) As String()
+    ''' <summary>This run's files in Folder named FileName(Name, ...).</summary>
+    Private Shared Function FilesIn(ByVal Folder As String, ByVal Name As String) As String()
         If Not Directory.Exists(Folder) Then Return {}
-        Return Directory.GetFiles(Folder).Select(Function(F) Path.GetFileName(F)).Where(Function(F) F.Contains(Data.Token)).OrderBy(Function(F) F, StringComparer.Ordinal).ToArray()
+        Return Directory.GetFiles(Folder, Name & "-" & Data.Token & ".*").Select(Function(F) Path.GetFileName(F)).OrderBy(Function(F) F, StringComparer.Ordinal).ToArray()
     End Function
 
     <Fact>
@@ -230,6 +232,268 @@ Public Class DistributionTests
         Assert.Equal({FileName("Sales", "pdf"), FileName("Sales", "txt")}, AttachmentNames(Message))
         Assert.StartsWith("%PDF", System.Text.Encoding.ASCII.GetString(AttachmentBytes(Message, FileName("Sales", "pdf"))))
         Assert.Contains("Sales " & Data.Token, System.Text.Encoding.UTF8.GetString(AttachmentBytes(Message, FileName("Sales", "txt"))))
+    End Sub
+
+    <Fact>
+    Public Sub EmbeddedEmailJobSendsTheHtmlExportAsTheBody()
+        Dim Job As SDL.JobDetail = Store(NewJob("Embedded", SDL.ExportType.EmbeddedEmail), Data.SalesRpt, FileName("Sales", "htm"), FileName("Sales", "pdf"))
+        Assert.True(RunJob(Job))
+        Dim Message As MimeMessage = MailsTo(Address("Embedded")).Single()
+        Assert.Equal("Embedded reports      ( Trial of Belrotro Report Manager V6 )", Message.Subject)
+        Assert.Contains("Sales " & Data.Token, Message.HtmlBody)
+        Assert.Equal({FileName("Sales", "pdf")}, AttachmentNames(Message))
+    End Sub
+
+    <Fact>
+    Public Sub FolderAndEmailJobCopiesTheFilesAndSendsANotice()
+        Dim Job As SDL.JobDetail = Store(NewJob("Folder", SDL.ExportType.FileEmail), Data.SalesRpt, FileName("Sales", "pdf"), FileName("Sales", "csv"))
+        Assert.True(RunJob(Job))
+        Assert.Equal({FileName("Sales", "csv"), FileName("Sales", "pdf")}, FilesIn(Job.FileLocation, "Sales"))
+        Dim Message As MimeMessage = MailsTo(Address("Folder")).Single()
+        Assert.Equal("Folder reports", Message.Subject)
+        Assert.Contains("Your Folder reports." & vbLf & vbLf & "This is a trial version of Belrotro Report Manager V6.", Message.TextBody.Replace(vbCrLf, vbLf))
+        Assert.Empty(Message.Attachments)
+    End Sub
+
+    <Fact>
+    Public Sub FtpJobUploadsTheFiles()
+        Dim Job As SDL.JobDetail = NewJob("Ftp", SDL.ExportType.FTP)
+        Job.FTPIDNum = Data.Ftp
+        Job = Store(Job, Data.SalesRpt, FileName("Ftp", "pdf"), FileName("Ftp", "txt"))
+        Chilkat.Ftp2.UnlockAnswer = True
+        Try
+            Assert.True(RunJob(Job))
+        Finally
+            Chilkat.Ftp2.UnlockAnswer = False
+        End Try
+        Assert.Equal({FileName("Ftp", "pdf"), FileName("Ftp", "txt")}, FilesIn(Path.Combine(ServersDir, "ftp"), "Ftp"))
+        Assert.StartsWith("%PDF", File.ReadAllText(Path.Combine(ServersDir, "ftp", FileName("Ftp", "pdf"))))
+    End Sub
+
+    <Fact>
+    Public Sub FtpsJobUploadsTheFilesOverTls()
+        Dim Job As SDL.JobDetail = NewJob("Ftps", SDL.ExportType.FTP)
+        Job.FTPIDNum = Data.Ftps
+        Job = Store(Job, Data.SalesRpt, FileName("Ftps", "pdf"))
+        Chilkat.Ftp2.UnlockAnswer = True
+        Try
+            Assert.True(RunJob(Job))
+        Finally
+            Chilkat.Ftp2.UnlockAnswer = False
+        End Try
+        Assert.Equal({FileName("Ftps", "pdf")}, FilesIn(Path.Combine(ServersDir, "ftp"), "Ftps"))
+    End Sub
+
+    <Fact>
+    Public Sub SftpJobUploadsTheFiles()
+        Dim Job As SDL.JobDetail = NewJob("Sftp", SDL.ExportType.FTP)
+        Job.FTPIDNum = Data.Sftp
+        Job = Store(Job, Data.SalesRpt, FileName("Sftp", "pdf"), FileName("Sftp", "txt"))
+        Chilkat.SFtp.UnlockAnswer = True
+        Try
+            Assert.True(RunJob(Job))
+        Finally
+            Chilkat.SFtp.UnlockAnswer = False
+        End Try
+        Assert.Equal({FileName("Sftp", "pdf"), FileName("Sftp", "txt")}, FilesIn(Path.Combine(ServersDir, "sftp"), "Sftp"))
+        Assert.Contains("Sales " & Data.Token, File.ReadAllText(Path.Combine(ServersDir, "sftp", FileName("Sftp", "txt"))))
+    End Sub
+
+    <Fact>
+    Public Sub FtpAndEmailJobUploadsAndMailsTheFiles()
+        Dim Job As SDL.JobDetail = NewJob("FtpMail", SDL.ExportType.FTPEmail)
+        Job.FTPIDNum = Data.Ftp
+        Job = Store(Job, Data.SalesRpt, FileName("FtpMail", "pdf"))
+        Chilkat.Ftp2.UnlockAnswer = True
+        Try
+            Assert.True(RunJob(Job))
+        Finally
+            Chilkat.Ftp2.UnlockAnswer = False
+        End Try
+        Assert.Equal({FileName("FtpMail", "pdf")}, FilesIn(Path.Combine(ServersDir, "ftp"), "FtpMail"))
+        Assert.Equal({FileName("FtpMail", "pdf")}, AttachmentNames(MailsTo(Address("FtpMail")).Single()))
+    End Sub
+
+    <Fact>
+    Public Sub PrinterJobPrintsToThePdfPrinter()
+        Dim Folder As String = Path.Combine(ServersDir, "printer")
+        Dim Before As String() = Directory.GetFiles(Folder)
+        Dim Job As SDL.JobDetail = NewJob("Printer", SDL.ExportType.Printer)
+        Job.PrinterName = "PDF"
+        Job = Store(Job, Data.StockRpt)
+        Assert.True(RunJob(Job))
+        Dim Printed As String() = {}
+        Dim Waited As Integer = 0
+        Do Until Printed.Length > 0 OrElse Waited > 20000
+            Threading.Thread.Sleep(200)
+            Waited += 200
+            Printed = Directory.GetFiles(Folder).Except(Before).Where(Function(F) Not F.EndsWith(".part")).ToArray()
+        Loop
+        Assert.Single(Printed)
+        Assert.StartsWith("%PDF", File.ReadAllText(Printed(0)))
+    End Sub
+
+    <Fact>
+    Public Sub EncryptedJobMailsItsFilesInAPasswordProtectedZip()
+        Dim Job As SDL.JobDetail = NewJob("Zip", SDL.ExportType.Email)
+        Job.Encrypt = SDL.EncryptAttachments.Enabled
+        Job.AttachmentType = SDL.AttachmentType.AttachZip
+        Job.PasswordType = SDL.PasswordType.UsePassword
+        Job.Password = "zip-secret"
+        Job = Store(Job, Data.SalesRpt, FileName("Zip", "pdf"), FileName("Zip", "txt"))
+        Assert.True(RunJob(Job))
+        Dim Message As MimeMessage = MailsTo(Address("Zip")).Single()
+        Assert.Equal({"Attachment.zip"}, AttachmentNames(Message))
+        Dim Entries As Dictionary(Of String, String) = Unzip(AttachmentBytes(Message, "Attachment.zip"), "zip-secret")
+        Assert.Equal({FileName("Zip", "pdf"), FileName("Zip", "txt")}, Entries.Keys.OrderBy(Function(N) N, StringComparer.Ordinal).ToArray())
+        Assert.Contains("Sales " & Data.Token, Entries(FileName("Zip", "txt")))
+    End Sub
+
+    <Fact>
+    Public Sub EncryptedJobMailsASelfExtractingArchiveAndItsPassword()
+        Dim Job As SDL.JobDetail = NewJob("Exe", SDL.ExportType.Email)
+        Job.Encrypt = SDL.EncryptAttachments.Enabled
+        Job.AttachmentType = SDL.AttachmentType.AttachEXE
+        Job.PasswordType = SDL.PasswordType.SendPassword
+        Job.Password = "exe-secret"
+        Job = Store(Job, Data.SalesRpt, FileName("Exe", "txt"))
+        Assert.True(RunJob(Job))
+        Dim Messages As List(Of MimeMessage) = MailsTo(Address("Exe"), 2)
+        Assert.Equal(2, Messages.Count)
+        Dim Notice As MimeMessage = Messages.Single(Function(M) M.Subject = "Email notice")
+        Assert.Contains("exe-secret", Notice.TextBody)
+        Dim Message As MimeMessage = Messages.Single(Function(M) M.Subject = "Exe reports")
+        Assert.Equal({"Attachment.exe"}, AttachmentNames(Message))
+        Dim Exe As Byte() = AttachmentBytes(Message, "Attachment.exe")
+        Assert.Equal("MZ", System.Text.Encoding.ASCII.GetString(Exe, 0, 2))
+        Assert.Contains("Sales " & Data.Token, Unzip(Exe, "exe-secret")(FileName("Exe", "txt")))
+    End Sub
+
+    <Fact>
+    Public Sub BulkJobMailsTheExportsOfEveryItemTogether()
+        Dim Job As SDL.JobDetail = NewJob("Bulk", SDL.ExportType.Email)
+        Job.JobType = SDL.JobType.Bulk
+        Job = Store(Job, Data.SalesRpt, FileName("BulkSales", "pdf"))
+        AddItem(Job, Data.StockRpt, {FileName("BulkStock", "csv")})
+        AddItem(Job, Data.SalesRpt, {FileName("BulkSales", "txt")})
+        Assert.True(RunJob(Job))
+        Assert.Equal({FileName("BulkSales", "pdf"), FileName("BulkSales", "txt"), FileName("BulkStock", "csv")}, AttachmentNames(MailsTo(Address("Bulk")).Single()))
+    End Sub
+
+    <Fact>
+    Public Sub FailedGroupSendsTheErrorNotice()
+        Dim Job As SDL.JobDetail = NewJob("Failing", SDL.ExportType.FTP)
+        Job.FTPIDNum = Data.RefusedFtp
+        Job = Store(Job, Data.SalesRpt, FileName("Failing", "txt"))
+        Chilkat.Ftp2.UnlockAnswer = True
+        Try
+            Assert.False(RunGroup(Job))
+        Finally
+            Chilkat.Ftp2.UnlockAnswer = False
+        End Try
+        Dim Notices As List(Of MimeMessage) = MailsTo(Address("Errors"), 3).Where(Function(M) M.TextBody.Contains("(" & Job.IDNum & ")") OrElse M.TextBody.Contains("Failing " & Data.Token)).ToList()
+        Assert.All(Notices, Sub(M) Assert.Equal("Belrotro Report Manager V6 error notice!", M.Subject))
+        Assert.Contains(Notices, Function(M) M.TextBody.Contains("A fatal error occurred in Job :Failing (" & Job.IDNum & ")"))
+        Assert.Contains(Notices, Function(M) M.TextBody.Contains("A fatal error occurred in Process Group :Failing " & Data.Token & " (" & Job.ProGrpIDNum & ")"))
+        Assert.Empty(FilesIn(Path.Combine(ServersDir, "ftp"), "Failing"))
+    End Sub
+
+    <Fact>
+    Public Sub JobFailsWhenTheServerRefuses()
+        Dim Errors As New List(Of String)
+        Dim Mail As SDL.JobDetail = NewJob("RefusedMail", SDL.ExportType.Email)
+        Mail.EmailIDNum = Data.RefusedMail
+        Assert.False(RunJob(Store(Mail, Data.SalesRpt, FileName("RefusedMail", "txt")), Errors))
+        Assert.Equal({"Error sending job to email ID:3350.1"}, Errors)
+
+        Dim Ftp As SDL.JobDetail = NewJob("RefusedFtp", SDL.ExportType.FTP)
+        Ftp.FTPIDNum = Data.RefusedFtp
+        Ftp = Store(Ftp, Data.SalesRpt, FileName("RefusedFtp", "txt"))
+        Dim Sftp As SDL.JobDetail = NewJob("RefusedSftp", SDL.ExportType.FTP)
+        Sftp.FTPIDNum = Data.RefusedSftp
+        Sftp = Store(Sftp, Data.SalesRpt, FileName("RefusedSftp", "txt"))
+        Chilkat.Ftp2.UnlockAnswer = True
+        Chilkat.SFtp.UnlockAnswer = True
+        Try
+            Assert.False(RunJob(Ftp))
+            Assert.False(RunJob(Sftp))
+        Finally
+            Chilkat.Ftp2.UnlockAnswer = False
+            Chilkat.SFtp.UnlockAnswer = False
+        End Try
+        Assert.Equal(1, Logged(Sftp, "Error connecting to FTP server"))
+        Assert.Empty(MailsTo(Address("RefusedMail")))
+    End Sub
+
+    <Fact>
+    Public Sub JobFailsOnAWrongPassword()
+        Dim Errors As New List(Of String)
+        Dim Mail As SDL.JobDetail = NewJob("WrongMail", SDL.ExportType.Email)
+        Mail.EmailIDNum = Data.WrongPasswordMail
+        Assert.False(RunJob(Store(Mail, Data.SalesRpt, FileName("WrongMail", "txt")), Errors))
+        Assert.Equal({"Error sending job to email ID:3350.1"}, Errors)
+        Assert.Empty(MailsTo(Address("WrongMail")))
+
+        Dim Ftp As SDL.JobDetail = NewJob("WrongFtp", SDL.ExportType.FTP)
+        Ftp.FTPIDNum = Data.WrongPasswordFtp
+        Ftp = Store(Ftp, Data.SalesRpt, FileName("WrongFtp", "txt"))
+        Dim Sftp As SDL.JobDetail = NewJob("WrongSftp", SDL.ExportType.FTP)
+        Sftp.FTPIDNum = Data.WrongPasswordSftp
+        Sftp = Store(Sftp, Data.SalesRpt, FileName("WrongSftp", "txt"))
+        Chilkat.Ftp2.UnlockAnswer = True
+        Chilkat.SFtp.UnlockAnswer = True
+        Try
+            Assert.False(RunJob(Ftp))
+            Assert.False(RunJob(Sftp))
+        Finally
+            Chilkat.Ftp2.UnlockAnswer = False
+            Chilkat.SFtp.UnlockAnswer = False
+        End Try
+        Assert.Equal(1, Logged(Sftp, "Error authenticating password"))
+        Assert.Empty(FilesIn(Path.Combine(ServersDir, "ftp"), "WrongFtp"))
+        Assert.Empty(FilesIn(Path.Combine(ServersDir, "sftp"), "WrongSftp"))
+    End Sub
+
+    <Fact>
+    Public Sub FtpJobStopsWhileTheComponentIsLocked()
+        Dim Job As SDL.JobDetail = NewJob("Locked", SDL.ExportType.FTP)
+        Job.FTPIDNum = Data.Ftp
+        Assert.False(RunJob(Store(Job, Data.SalesRpt, FileName("Locked", "txt"))))
+        Assert.Empty(FilesIn(Path.Combine(ServersDir, "ftp"), "Locked"))
+    End Sub
+
+    <Fact>
+    Public Sub SecureTransfersAndZipNeedTheEncryptionModule()
+        Dim Ftps As SDL.JobDetail = NewJob("UnlicensedFtps", SDL.ExportType.FTP)
+        Ftps.FTPIDNum = Data.Ftps
+        Ftps = Store(Ftps, Data.SalesRpt, FileName("UnlicensedFtps", "txt"))
+        Dim Sftp As SDL.JobDetail = NewJob("UnlicensedSftp", SDL.ExportType.FTP)
+        Sftp.FTPIDNum = Data.Sftp
+        Sftp = Store(Sftp, Data.SalesRpt, FileName("UnlicensedSftp", "txt"))
+        Dim Zip As SDL.JobDetail = NewJob("UnlicensedZip", SDL.ExportType.Email)
+        Zip.Encrypt = SDL.EncryptAttachments.Enabled
+        Zip.PasswordType = SDL.PasswordType.UsePassword
+        Zip.Password = "zip-secret"
+        Zip = Store(Zip, Data.SalesRpt, FileName("UnlicensedZip", "txt"))
+        ' A trial of 0 days: the product still runs today, its Encryption module's trial does not.
+        Chilkat.Ftp2.UnlockAnswer = True
+        Chilkat.SFtp.UnlockAnswer = True
+        Try
+            Db.Register(Data.Dal, 0)
+            Assert.False(RunJob(Ftps))
+            Assert.False(RunJob(Sftp))
+            Assert.True(RunJob(Zip))
+        Finally
+            Chilkat.Ftp2.UnlockAnswer = False
+            Chilkat.SFtp.UnlockAnswer = False
+            Db.Register(Data.Dal, 31)
+        End Try
+        Assert.Equal(1, Logged(Ftps, "Encryption module is required."))
+        Assert.Equal(1, Logged(Sftp, "Encryption module is required."))
+        Assert.Empty(FilesIn(Path.Combine(ServersDir, "ftp"), "UnlicensedFtps"))
+        Assert.Empty(FilesIn(Path.Combine(ServersDir, "sftp"), "UnlicensedSftp"))
+        ' The job goes out without the zip it asked for.
+        Assert.Equal({FileName("UnlicensedZip", "txt")}, AttachmentNames(MailsTo(Address("UnlicensedZip")).Single()))
     End Sub
 
 End Class

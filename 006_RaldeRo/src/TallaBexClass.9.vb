@@ -320,12 +320,15 @@ Partial Public Class TallaBexClass
                         Next
                     Else
                         If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ErrorID, "Error changing to remote DIR.", FTP.LastErrorText)
+                        Return False
                     End If
                 Else
                     If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ErrorID, "Error connecting to server.", FTP.LastErrorText)
+                    Return False
                 End If
             Else
                 If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ErrorID, "Error unlocking FTP.", FTP.LastErrorText)
+                Return False
             End If
             ' LastErrorText holds Chilkat's session log, so it is written at Full level even after
             ' a successful run.
