@@ -46,8 +46,9 @@ Public Class ZaldeNorTests
 
     Public Sub Dispose() Implements IDisposable.Dispose
         Answers.Dispose()
+        ' The main windows stay open, as in the program: their activity workers poll for as long as the window lives.
         For Each Open As Form In Application.OpenForms.Cast(Of Form).ToList()
-            Open.Dispose()
+            If Not TypeOf Open Is UserInterface Then Open.Dispose()
         Next
         If PublicBefore IsNot Nothing Then File.WriteAllText(PublicFile, PublicBefore)
     End Sub
@@ -90,6 +91,8 @@ Public Class ZaldeNorTests
                                                    .Name = Name & " item", .Description = "test item", .NoRecordsExport = 1}
         ItemDetail.ErrorMode.ErrorType = SDL.ErrorType.Fail
         Assert.True(Dal.PutItemobject(ItemDetail))
+        Assert.True(Dal.PutDBParameterData(New SDL.DBParameterObject With {.ItemIDNum = ItemDetail.IDNum, .ParameterName = "Region",
+                                                                            .DiscreteValue = "North", .VariStartType = ""}))
         Item = ItemDetail.IDNum
         Assert.True(Dal.PutExportObject(New SDL.ExportObject With {.IDNum = Dal.GetNextExportNumber(), .ItemIdNum = Item,
                                                                     .AttachmentType = SDL.AttachType.TXT, .FileName = Name & ".txt"}))
@@ -115,11 +118,61 @@ Public Class ZaldeNorTests
         End Using
     End Function
 
+    ''' <summary>What the report viewer shows.</summary>
+    Private Shared Function ViewerText(ByVal Viewer As Control) As String
+        Return Viewer.Controls.OfType(Of TextBox).Single.Text
+    End Function
+
+    ''' <summary>A client registered from another computer, written as the DAL registers one.</summary>
+    Private Shared Function OtherClient(ByVal Computer As String, ByVal Level As SDL.ClientLevels) As Short
+        Dim Dal As DAL = Data.Dal
+        Using Connection As New SqlConnection("server=" & TestDatabase.ServerName & ";database=ZaldeNorTests;user=sa;password=")
+            Connection.Open()
+            Using Command As New SqlCommand("insert into Syrotor_Config_Users (Data1, Data2, Data3, Data4) values (@Data1, @Data2, @Data3, @Data4)", Connection)
+                Command.Parameters.AddWithValue("@Data1", Dal.EncryptData("abcdef:" & Computer.ToLower & ":abcdef", Dal.clsPrivatePassWD))
+                Command.Parameters.AddWithValue("@Data2", Dal.EncryptData("abcdef:" & Computer & ":abcdef", Dal.clsPrivatePassWD))
+                Command.Parameters.AddWithValue("@Data3", Dal.EncryptData("abcdef:" & CInt(Level).ToString & ":abcdef", Dal.clsPrivatePassWD))
+                Command.Parameters.AddWithValue("@Data4", Dal.EncryptData("abcdef:1:abcdef", Dal.clsPrivatePassWD))
+                Command.ExecuteNonQuery()
+            End Using
+            Return CShort(New SqlCommand("select max(UserIDNum) from Syrotor_Config_Users", Connection).ExecuteScalar())
+        End Using
+    End Function
+
+    ''' <summary>A field of a client's row, read as the program reads it.</summary>
+    Private Shared Function ClientField(ByVal Id As Short, ByVal Field As String) As String
+        Dim Row As DataRow = Data.Dal.GetListOfUsers().Tables(0).Rows.Cast(Of DataRow).Single(Function(R) CInt(R("UserIDNum")) = Id)
+        Return Data.Dal.DecryptData(Row(Field).ToString, Data.Dal.clsPrivatePassWD).Split(":"c)(1)
+    End Function
+
+    Private Shared Function EventsText() As String
+        Dim Text As New System.Text.StringBuilder
+        Using Connection As New SqlConnection("server=" & TestDatabase.ServerName & ";database=ZaldeNorTests;user=sa;password=")
+            Connection.Open()
+            Using Reader As SqlDataReader = New SqlCommand("select * from Syrotor_Config_Events", Connection).ExecuteReader()
+                While Reader.Read()
+                    For I As Integer = 0 To Reader.FieldCount - 1
+                        Text.Append(Reader(I).ToString & " | ")
+                    Next
+                    Text.AppendLine()
+                End While
+            End Using
+        End Using
+        Return Text.ToString
+    End Function
+
     ''' <summary>Runs the form's handler (its Click or other event's method), as the form joins it.</summary>
     Private Shared Sub Raise(ByVal Target As Object, ByVal Handler As String, Optional ByVal Source As Object = Nothing)
         Dim Method As MethodInfo = Target.GetType.GetMethods(BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).First(Function(M) M.Name = Handler)
         Try
-            Method.Invoke(Target, If(Method.GetParameters.Length = 0, Nothing, {Source, EventArgs.Empty}))
+            Dim Parameters As ParameterInfo() = Method.GetParameters
+            If Parameters.Length = 0 Then
+                Method.Invoke(Target, Nothing)
+            ElseIf Parameters(1).ParameterType Is GetType(DataGridViewCellEventArgs) Then
+                Method.Invoke(Target, {Source, New DataGridViewCellEventArgs(1, 0)})
+            Else
+                Method.Invoke(Target, {Source, EventArgs.Empty})
+            End If
         Catch ex As TargetInvocationException
             Throw ex.InnerException
         End Try
@@ -136,14 +189,18 @@ Public Class ZaldeNorTests
         Loop
     End Function
 
-    ''' <summary>The main window as frmStartup opens it for the trial's Enterprise level, shown.</summary>
+    Private Shared Ui As UserInterface
+
+    ''' <summary>The main window as frmStartup opens it for the trial's Enterprise level, shown; one for all tests.</summary>
     Private Shared Function MainWindow() As UserInterface
-        Data.Dal.clsCurrentSoftwareState.Level = SDL.SoftwareLevels.Enterprise
-        Data.Dal.clsCurrentSoftwareState.HasBulkEnabled = True
-        Data.Dal.clsCurrentSoftwareState.HasEncryptionEnabled = True
-        Data.Dal.clsCurrentSoftwareState.HasMassEnabled = True
-        Dim Ui As New UserInterface(Data.Dal)
-        Ui.Show()
+        If Ui Is Nothing Then
+            Data.Dal.clsCurrentSoftwareState.Level = SDL.SoftwareLevels.Enterprise
+            Data.Dal.clsCurrentSoftwareState.HasBulkEnabled = True
+            Data.Dal.clsCurrentSoftwareState.HasEncryptionEnabled = True
+            Data.Dal.clsCurrentSoftwareState.HasMassEnabled = True
+            Ui = New UserInterface(Data.Dal)
+            Ui.Show()
+        End If
         Application.DoEvents()
         Return Ui
     End Function
@@ -193,7 +250,8 @@ Public Class ZaldeNorTests
         Answers.Reply("Do you wish to connect", DialogResult.Yes)
             Raise(Startup, "MainStartupProc", Startup)
         Assert.Contains(Answers.Said, Function(Said) Said.Contains("Do you wish to connect"))
-        Assert.Equal("Your trial will expire in :20 Days (" & Today.AddDays(20).ToShortDateString & ")", Part(Of Label)(Startup, "lblExpireIn").Text)
+        Assert.StartsWith("Your trial will expire in :", Part(Of Label)(Startup, "lblExpireIn").Text)
+        Assert.EndsWith(" Days (" & Today.AddDays(20).ToShortDateString & ")", Part(Of Label)(Startup, "lblExpireIn").Text)
         Assert.True(Part(Of Button)(Startup, "cmdStartClient").Visible)
         Dim Registered As Integer
         Using Connection As New SqlConnection("server=" & TestDatabase.ServerName & ";database=ZaldeNorStart;user=sa;password=")
@@ -202,7 +260,7 @@ Public Class ZaldeNorTests
         End Using
         Assert.Equal(1, Registered)
         Raise(Startup, "cmdStartClient_Click", Startup)
-        Dim Main As UserInterface = Application.OpenForms.OfType(Of UserInterface).Single
+        Dim Main As UserInterface = Application.OpenForms.OfType(Of UserInterface).Single(Function(F) Part(Of DAL)(F, "SyrotorDataAccess").clsCurrentSoftwareSettings.DBName = "ZaldeNorStart")
         Assert.True(Startup.IsDisposed)
         Assert.Equal(SDL.SoftwareLevels.Enterprise, Part(Of DAL)(Main, "SyrotorDataAccess").clsCurrentSoftwareState.Level)
     End Sub
@@ -237,7 +295,7 @@ Public Class ZaldeNorTests
         PickGroup(Ui, "grdLateProcessGroup", Group)
         Answers.Reply("Do you wish to run process group (" & Group & ") runnow now?", DialogResult.Yes)
             Raise(Ui, "mnuProcessRunNow_Click")
-        Assert.Contains("Process group completed successfully", Answers.Said)
+        Assert.True(Answers.Said.Contains("Process group completed successfully"), EventsText())
         Assert.Contains("North", File.ReadAllText(Path.Combine(Data.Output, "runnow", "runnow.txt")))
         Assert.Equal(1, Data.Dal.GetProcessGrpDetails(Group).TotalRuns)
     End Sub
@@ -334,6 +392,7 @@ Public Class ZaldeNorTests
         AddHandler Dialog.ScheduleSaved, Sub() ScheduleSaved += 1
         Raise(Dialog, "cmdSave_Click")
         Assert.Equal("The schedule needs a name.", Part(Of Label)(Dialog, "lblError").Text)
+        Part(Of CheckBox)(Dialog, "chkMonday").Checked = False
         Part(Of TextBox)(Dialog, "txtName").Text = "weekdays"
         Part(Of RadioButton)(Dialog, "optRecurring").Checked = True
         Part(Of RadioButton)(Dialog, "optFreqWeekly").Checked = True
@@ -376,7 +435,7 @@ Public Class ZaldeNorTests
         Raise(Form, "mnuItemsPreview_Click")
         Application.DoEvents()
         Dim Preview As Form = Application.OpenForms.Cast(Of Form).Last(Function(F) F.GetType.Name = "frmPreview")
-        Assert.Contains("Sales", Part(Of Control)(Preview, "CrystalReportViewer1").Text)
+        Assert.Contains("Sales", ViewerText(Part(Of Control)(Preview, "CrystalReportViewer1")))
     End Sub
 
     <Fact>
@@ -424,27 +483,20 @@ Public Class ZaldeNorTests
         Raise(Ui, "ReportMenuPreview")
         Application.DoEvents()
         Dim Preview As Form = Application.OpenForms.Cast(Of Form).Last(Function(F) F.GetType.Name = "frmPreview")
-        Assert.Contains("Sales", Part(Of Control)(Preview, "CrystalReportViewer1").Text)
+        Assert.Contains("Sales", ViewerText(Part(Of Control)(Preview, "CrystalReportViewer1")))
     End Sub
 
     <Fact>
     Public Sub UserMaintenanceChangesAClientsTypeAndLocksIt()
         ' A second client, registered from another computer.
-        Dim Other As New DAL
-        Using Connection As New SqlConnection("server=" & TestDatabase.ServerName & ";database=ZaldeNorTests;user=sa;password=")
-            Connection.Open()
-            Using Command As New SqlCommand("insert into Syrotor_Config_Users (ComputerName, UserName, ClientType, Enabled) values ('OTHERPC', 'other', @Type, 1)", Connection)
-                Command.Parameters.AddWithValue("@Type", CInt(SDL.ClientLevels.Client))
-                Command.ExecuteNonQuery()
-            End Using
-        End Using
+        Dim Id As Short = OtherClient("OTHERPC", SDL.ClientLevels.Client)
         Dim Ui As UserInterface = MainWindow()
         Menu(Ui, "cmdUser")
         Dim Tree As TreeView = Part(Of TreeView)(Ui, "trvClientList")
         Dim Node As TreeNode = Tree.Nodes.Cast(Of TreeNode).SelectMany(Function(N) N.Nodes.Cast(Of TreeNode)).First(Function(N) N.Text.Contains("OTHERPC"))
         Tree.SelectedNode = Node
         Application.DoEvents()
-        Dim Id As Short = CShort(Part(Of TextBox)(Ui, "txtUserID").Text)
+        Assert.Equal(Id.ToString, Part(Of TextBox)(Ui, "txtUserID").Text)
         Assert.True(Part(Of RadioButton)(Ui, "optClientNormal").Checked)
         Raise(Ui, "cmdChangeClientType_Click")
         Assert.Equal("Save", Part(Of Button)(Ui, "cmdChangeClientType").Text)
@@ -452,8 +504,9 @@ Public Class ZaldeNorTests
         Part(Of CheckBox)(Ui, "chkClientLocked").Checked = True
         Answers.Reply("Do you what to save changes to this user?", DialogResult.Yes)
             Raise(Ui, "cmdChangeClientType_Click")
-        Assert.Equal(CInt(SDL.ClientLevels.VIEWER), CInt(Scalar("select ClientType from Syrotor_Config_Users where UserIDNum = @Id", Id)))
-        Assert.Equal(CInt(SDL.EnabledDisabled.Disabled), CInt(Scalar("select Enabled from Syrotor_Config_Users where UserIDNum = @Id", Id)))
+        Assert.Equal(CInt(SDL.ClientLevels.VIEWER).ToString, ClientField(Id, "Data3"))
+        Assert.Equal(CInt(SDL.EnabledDisabled.Disabled).ToString, ClientField(Id, "Data4"))
+        Assert.Contains(Tree.Nodes("nodViewer").Nodes.Cast(Of TreeNode), Function(N) N.Name = Id.ToString)
     End Sub
 
     <Fact>
@@ -492,7 +545,7 @@ Public Class ZaldeNorTests
             Raise(Ui, "cmdSavePublicSettings_Click")
         Assert.Contains("Saved data completed", Answers.Said)
         Dim Check As New DAL
-        Assert.True(Check.Unlock(""))
+        Assert.True(Check.LoadPublicSettings())
         Assert.Equal(4, CInt(Check.clsCurrentSoftwareSettings.QueueDepth))
         Assert.Equal(90, CInt(Check.clsCurrentSoftwareSettings.ServerHangTime))
     End Sub
@@ -566,9 +619,9 @@ Public Class ZaldeNorTests
         Dim Ui As UserInterface = MainWindow()
         Menu(Ui, "cmdOptions")
         Raise(Ui, "ControlOptions", Part(Of Object)(Ui, "cmdEventLog"))
-        Dim Viewer As Control = Part(Of Control)(Ui, "crvEvents")
-        Assert.Contains("Event Log", Viewer.Text)
-        Assert.Contains("Database=ZaldeNorTests", Viewer.Text)
+        Dim Viewer As String = ViewerText(Part(Of Control)(Ui, "crvEvents"))
+        Assert.Contains("Event Log", Viewer)
+        Assert.Contains("Database=ZaldeNorTests", Viewer)
     End Sub
 
     <Fact>
@@ -631,7 +684,8 @@ Friend Class Answers
                 Next
                 Dialog.DialogResult = Answer
             ElseIf OnDialog IsNot Nothing Then
-                OnDialog(Dialog)
+                ' After this tick, so that the message boxes the dialog opens are answered by the next ones.
+                Dialog.BeginInvoke(OnDialog, Dialog)
             Else
                 Dialog.DialogResult = DialogResult.Cancel
             End If

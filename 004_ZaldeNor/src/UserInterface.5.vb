@@ -299,10 +299,11 @@ Partial Public Class UserInterface
     ''' disabled by a failed Start, Pause, Continue or Stop.
     ''' </summary>
     Private Sub wrkActivity_Progress(ByVal sender As Object, ByVal e As System.ComponentModel.ProgressChangedEventArgs) Handles wrkActivity.ProgressChanged
-        ' ServiceController caches Status until Refresh is called, so without this the buttons
-        ' would show a stale state.
-        ServiceController1.Refresh()
         Try
+            ' ServiceController caches Status until Refresh is called, so without this the buttons
+            ' would show a stale state. Where no service manager answers (Mono), Refresh throws
+            ' and the catch below leaves the buttons as they are.
+            ServiceController1.Refresh()
             'APPLYING SERVICE CONTROL BUTTON SETTINGS AND STATUS TOP LEFT
             Select Case ServiceController1.Status
                 Case ServiceControllerStatus.Running
