@@ -512,15 +512,7 @@ Public Class ZaldeNorTests
     <Fact>
     Public Sub TransferGivesAClientsGroupsToAnotherUser()
         Dim Group As Short = NewGroup("handover")
-        Dim NewOwner As Integer
-        Using Connection As New SqlConnection("server=" & TestDatabase.ServerName & ";database=ZaldeNorTests;user=sa;password=")
-            Connection.Open()
-            Using Command As New SqlCommand("insert into Syrotor_Config_Users (ComputerName, UserName, ClientType, Enabled) values ('HEIRPC', 'heir', @Type, 1)", Connection)
-                Command.Parameters.AddWithValue("@Type", CInt(SDL.ClientLevels.MasterClient))
-                Command.ExecuteNonQuery()
-            End Using
-            NewOwner = CInt(New SqlCommand("select max(UserIDNum) from Syrotor_Config_Users", Connection).ExecuteScalar())
-        End Using
+        Dim NewOwner As Integer = OtherClient("HEIRPC", SDL.ClientLevels.MasterClient)
         Dim Ui As UserInterface = MainWindow()
         Menu(Ui, "cmdUser")
         Dim Tree As TreeView = Part(Of TreeView)(Ui, "trvClientList")
