@@ -1,7 +1,7 @@
 ' 004 ZaldeNor's jobs, run through its forms' own handlers as the program joins them: frmStartup, the main window
 ' UserInterface, frmProcessGroup with its Schedule dialog (Form2), frmTranfer and frmMoveItem. The forms are made in
 ' the test with a DAL of a database made by the shared TestDatabase fixture (Windows Forms under Mono needs the X
-' server that .ci/test starts); the message boxes and dialogs they open are answered by Answers below.
+' server that .ci/test starts); the message boxes and dialogs they open are answered by Answers (FormsTests.vb).
 Imports System.Data.SqlClient
 Imports System.IO
 Imports System.Reflection
@@ -27,7 +27,7 @@ Public Class ZaldeNorTests
     Private ReadOnly PublicFile As String = Path.Combine(Environment.GetEnvironmentVariable("ALLUSERSPROFILE"), "Example Software", "Settings", "Syrotor_RMv6.ini")
     Private ReadOnly PublicBefore As String
     ''' <summary>Answers every message box the forms show during the test (a DAL error shows one too).</summary>
-    Private ReadOnly Answers As New Answers()
+    Private Answers As New Answers()
 
     Public Sub New(ByVal Db As TestDatabase)
         Me.Db = Db
@@ -109,7 +109,7 @@ Public Class ZaldeNorTests
     End Function
 
     Private Shared Function Scalar(ByVal Sql As String, ByVal Id As Integer) As Object
-        Using Connection As New SqlConnection("server=" & TestDatabase.ServerName & ";database=ZaldeNorTests;user=sa;password=")
+        Using Connection As New SqlConnection("server=" & TestDatabase.ServerName & ";database=ZaldeNorTests;user=sa;password=" & TestDatabase.Password)
             Connection.Open()
             Using Command As New SqlCommand(Sql, Connection)
                 Command.Parameters.AddWithValue("@Id", Id)
@@ -117,6 +117,12 @@ Public Class ZaldeNorTests
             End Using
         End Using
     End Function
+
+    ''' <summary>Gives the next message boxes these answers (the forms tests' Answers).</summary>
+    Private Sub Reply(ParamArray ByVal PiecesAndAnswers() As Object)
+        Answers.Dispose()
+        Answers = New Answers(PiecesAndAnswers)
+    End Sub
 
     ''' <summary>What the report viewer shows.</summary>
     Private Shared Function ViewerText(ByVal Viewer As Control) As String
@@ -126,7 +132,7 @@ Public Class ZaldeNorTests
     ''' <summary>A client registered from another computer, written as the DAL registers one.</summary>
     Private Shared Function OtherClient(ByVal Computer As String, ByVal Level As SDL.ClientLevels) As Short
         Dim Dal As DAL = Data.Dal
-        Using Connection As New SqlConnection("server=" & TestDatabase.ServerName & ";database=ZaldeNorTests;user=sa;password=")
+        Using Connection As New SqlConnection("server=" & TestDatabase.ServerName & ";database=ZaldeNorTests;user=sa;password=" & TestDatabase.Password)
             Connection.Open()
             Using Command As New SqlCommand("insert into Syrotor_Config_Users (Data1, Data2, Data3, Data4) values (@Data1, @Data2, @Data3, @Data4)", Connection)
                 Command.Parameters.AddWithValue("@Data1", Dal.EncryptData("abcdef:" & Computer.ToLower & ":abcdef", Dal.clsPrivatePassWD))
@@ -147,7 +153,7 @@ Public Class ZaldeNorTests
 
     Private Shared Function EventsText() As String
         Dim Text As New System.Text.StringBuilder
-        Using Connection As New SqlConnection("server=" & TestDatabase.ServerName & ";database=ZaldeNorTests;user=sa;password=")
+        Using Connection As New SqlConnection("server=" & TestDatabase.ServerName & ";database=ZaldeNorTests;user=sa;password=" & TestDatabase.Password)
             Connection.Open()
             Using Reader As SqlDataReader = New SqlCommand("select * from Syrotor_Config_Events", Connection).ExecuteReader()
                 While Reader.Read()
@@ -238,7 +244,7 @@ Public Class ZaldeNorTests
         Dim Dal As DAL = Db.Create("ZaldeNorStart", 20)
         If Not Dal.HasUserInfo() Then Assert.True(Dal.CreateUserInfo(False))
         ' The database is at the patch level of the program that runs: here the test host.
-        Using Connection As New SqlConnection("server=" & TestDatabase.ServerName & ";database=ZaldeNorStart;user=sa;password=")
+        Using Connection As New SqlConnection("server=" & TestDatabase.ServerName & ";database=ZaldeNorStart;user=sa;password=" & TestDatabase.Password)
             Connection.Open()
             Using Command As New SqlCommand("update Syrotor_Config set PatchLevel = @PatchLevel", Connection)
                 Command.Parameters.AddWithValue("@PatchLevel", New Microsoft.VisualBasic.ApplicationServices.ApplicationBase().Info.Version.Minor)
@@ -247,14 +253,14 @@ Public Class ZaldeNorTests
         End Using
         Dim Startup As New frmStartup
         Startup.Show()
-        Answers.Reply("Do you wish to connect", DialogResult.Yes)
+        Reply("Do you wish to connect", DialogResult.Yes)
             Raise(Startup, "MainStartupProc", Startup)
         Assert.Contains(Answers.Said, Function(Said) Said.Contains("Do you wish to connect"))
         Assert.StartsWith("Your trial will expire in :", Part(Of Label)(Startup, "lblExpireIn").Text)
         Assert.EndsWith(" Days (" & Today.AddDays(20).ToShortDateString & ")", Part(Of Label)(Startup, "lblExpireIn").Text)
         Assert.True(Part(Of Button)(Startup, "cmdStartClient").Visible)
         Dim Registered As Integer
-        Using Connection As New SqlConnection("server=" & TestDatabase.ServerName & ";database=ZaldeNorStart;user=sa;password=")
+        Using Connection As New SqlConnection("server=" & TestDatabase.ServerName & ";database=ZaldeNorStart;user=sa;password=" & TestDatabase.Password)
             Connection.Open()
             Registered = CInt(New SqlCommand("select count(*) from Syrotor_Config_Users", Connection).ExecuteScalar())
         End Using
@@ -293,7 +299,7 @@ Public Class ZaldeNorTests
         Dim Ui As UserInterface = MainWindow()
         Menu(Ui, "cmdSchedule")
         PickGroup(Ui, "grdLateProcessGroup", Group)
-        Answers.Reply("Do you wish to run process group (" & Group & ") runnow now?", DialogResult.Yes)
+        Reply("Do you wish to run process group (" & Group & ") runnow now?", DialogResult.Yes)
             Raise(Ui, "mnuProcessRunNow_Click")
         Assert.True(Answers.Said.Contains("Process group completed successfully"), EventsText())
         Assert.Contains("North", File.ReadAllText(Path.Combine(Data.Output, "runnow", "runnow.txt")))
@@ -306,7 +312,7 @@ Public Class ZaldeNorTests
         Dim Ui As UserInterface = MainWindow()
         Menu(Ui, "cmdSchedule")
         PickGroup(Ui, "grdLateProcessGroup", Group)
-        Answers.Reply("Do you wish the service module to run process group", DialogResult.Yes)
+        Reply("Do you wish the service module to run process group", DialogResult.Yes)
             Raise(Ui, "mnuProcessRunNowService_Click")
         Assert.Contains(Answers.Said, Function(Said) Said.StartsWith("Run Now flag has been set!"))
         Assert.Equal(1, CInt(Scalar("select RunNow from Syrotor_ProGrp where ProGrpIDNum = @Id", Group)))
@@ -335,7 +341,7 @@ Public Class ZaldeNorTests
         Assert.Equal(SDL.GroupStatus.Normal, Data.Dal.GetProcessGrpDetails(Group).Status)
 
         PickGroup(Ui, "grdProcessGroup", Group)
-        Answers.Reply("Do you wish to delete process group (" & Group & ")", DialogResult.Yes)
+        Reply("Do you wish to delete process group (" & Group & ")", DialogResult.Yes)
             Raise(Ui, "mnuProcessDelete_Click")
         Assert.Contains("Delete Successful", Answers.Said)
         Assert.DoesNotContain(CInt(Group), GridIds(Ui, "grdProcessGroup"))
@@ -348,7 +354,7 @@ Public Class ZaldeNorTests
         Dim Ui As UserInterface = MainWindow()
         Menu(Ui, "cmdSchedule")
         PickGroup(Ui, "grdLateProcessGroup", Group)
-        Answers.Reply("Do you wish to delete process group", DialogResult.No)
+        Reply("Do you wish to delete process group", DialogResult.No)
             Raise(Ui, "mnuProcessDelete_Click")
         Assert.Equal(1, CInt(Scalar("select count(*) from Syrotor_ProGrp where ProGrpIDNum = @Id", Group)))
     End Sub
@@ -425,7 +431,7 @@ Public Class ZaldeNorTests
         Assert.Equal({CInt(Job)}, GridIds(Form, "grdJobs"))
         Jobs.CurrentCell = Jobs.Rows(0).Cells(1)
         Jobs.Rows(0).Selected = True
-        Answers.Reply("Do you wish to process job :" & Job & "?", DialogResult.Yes)
+        Reply("Do you wish to process job :" & Job & "?", DialogResult.Yes)
             Raise(Form, "mnuJobsRunNow_Click")
         Assert.Contains("Job completed successfully", Answers.Said)
         Assert.True(File.Exists(Path.Combine(Data.Output, "onejob", "onejob.txt")))
@@ -450,7 +456,7 @@ Public Class ZaldeNorTests
         Raise(Form, "grdJobs_CellContentClick", Part(Of DataGridView)(Form, "grdJobs"))
         Part(Of DataGridView)(Form, "grdReportItems").Rows(0).Selected = True
         ' The item goes to the other group's job: the dialog lists the groups, then that group's jobs.
-        Answers.Reply("Do you wish to transfer report item", DialogResult.Yes, "Do you wish to move report item", DialogResult.Yes)
+        Reply("Do you wish to transfer report item", DialogResult.Yes, "Do you wish to move report item", DialogResult.Yes)
         Answers.OnDialog = Sub(Dialog As Form)
                               Dim Groups As ComboBox = Part(Of ComboBox)(Dialog, "cmbProcessGroupList")
                               Groups.SelectedValue = CInt(Other)
@@ -461,7 +467,7 @@ Public Class ZaldeNorTests
         Assert.Contains("Move completed!", Answers.Said)
         Assert.Equal(OtherJob, Data.Dal.GetItemObject(Item).JobIDNum)
 
-        Answers.Reply("Do you wish to transfer job", DialogResult.Yes, "Do you wish to move job", DialogResult.Yes)
+        Reply("Do you wish to transfer job", DialogResult.Yes, "Do you wish to move job", DialogResult.Yes)
         Answers.OnDialog = Sub(Dialog As Form)
                                 Part(Of ComboBox)(Dialog, "cmbProcessGroupList").SelectedValue = CInt(Other)
                                 Part(Of Button)(Dialog, "OK_Button").PerformClick()
@@ -502,7 +508,7 @@ Public Class ZaldeNorTests
         Assert.Equal("Save", Part(Of Button)(Ui, "cmdChangeClientType").Text)
         Part(Of RadioButton)(Ui, "optClientViewer").Checked = True
         Part(Of CheckBox)(Ui, "chkClientLocked").Checked = True
-        Answers.Reply("Do you what to save changes to this user?", DialogResult.Yes)
+        Reply("Do you what to save changes to this user?", DialogResult.Yes)
             Raise(Ui, "cmdChangeClientType_Click")
         Assert.Equal(CInt(SDL.ClientLevels.VIEWER).ToString, ClientField(Id, "Data3"))
         Assert.Equal(CInt(SDL.EnabledDisabled.Disabled).ToString, ClientField(Id, "Data4"))
@@ -520,7 +526,7 @@ Public Class ZaldeNorTests
         Application.DoEvents()
         Dim Users As ComboBox = Part(Of ComboBox)(Ui, "cmbCurrentUsers")
         Users.Text = Users.Items.Cast(Of Object).Select(Function(U) Users.GetItemText(U)).First(Function(U) U.StartsWith("(" & NewOwner & ")"))
-        Answers.Reply("Do you wish to transfer all process groups to user :" & NewOwner, DialogResult.Yes)
+        Reply("Do you wish to transfer all process groups to user :" & NewOwner, DialogResult.Yes)
             Raise(Ui, "cmdTransfer_Click")
         Assert.Equal(NewOwner, CInt(Scalar("select UserIDNum from Syrotor_ProGrp where ProGrpIDNum = @Id", Group)))
         ' Groups go back, so the other tests' groups stay this client's.
@@ -632,60 +638,6 @@ Public Class ZaldeNorTests
         Dim Periods As DataTable = Data.Dal.GetAllCustPeriods().Tables(0)
         Assert.Equal(Before + 1, Periods.Rows.Count)
         Assert.Equal(Before + 1, Part(Of DataGridView)(Ui, "grdCustomPeriod").Rows.Count)
-    End Sub
-
-End Class
-
-''' <summary>
-''' Answers the message boxes that a handler shows while it runs (the first answer whose piece the text holds, else
-''' OK), keeping their texts in Said; other modal dialogs go to OnDialog, or are cancelled.
-''' </summary>
-Friend Class Answers
-    Implements IDisposable
-
-    Private ReadOnly Replies As New List(Of KeyValuePair(Of String, DialogResult))
-    Private ReadOnly Seen As New HashSet(Of Form)
-    Private WithEvents Ticker As New Timer With {.Interval = 30}
-    Public ReadOnly Said As New List(Of String)
-    Public OnDialog As Action(Of Form)
-
-    Public Sub New(ParamArray ByVal PiecesAndAnswers() As Object)
-        For I As Integer = 0 To PiecesAndAnswers.Length - 1 Step 2
-            Replies.Add(New KeyValuePair(Of String, DialogResult)(CStr(PiecesAndAnswers(I)), CType(PiecesAndAnswers(I + 1), DialogResult)))
-        Next
-        Ticker.Start()
-    End Sub
-
-    Public Sub Reply(ParamArray ByVal PiecesAndAnswers() As Object)
-        For I As Integer = 0 To PiecesAndAnswers.Length - 1 Step 2
-            Replies.Insert(0, New KeyValuePair(Of String, DialogResult)(CStr(PiecesAndAnswers(I)), CType(PiecesAndAnswers(I + 1), DialogResult)))
-        Next
-    End Sub
-
-    Private Sub Ticker_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Ticker.Tick
-        For Each Dialog As Form In Application.OpenForms.Cast(Of Form).ToList()
-            If Not Dialog.Modal OrElse Not Dialog.Visible OrElse Seen.Contains(Dialog) Then Continue For
-            Seen.Add(Dialog)
-            Dim TextField As FieldInfo = Dialog.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
-            If TextField IsNot Nothing Then
-                Dim Text As String = CStr(TextField.GetValue(Dialog))
-                Said.Add(Text)
-                Dim Answer As DialogResult = DialogResult.OK
-                For Each Pair As KeyValuePair(Of String, DialogResult) In Replies
-                    If Text.Contains(Pair.Key) Then Answer = Pair.Value : Exit For
-                Next
-                Dialog.DialogResult = Answer
-            ElseIf OnDialog IsNot Nothing Then
-                ' After this tick, so that the message boxes the dialog opens are answered by the next ones.
-                Dialog.BeginInvoke(OnDialog, Dialog)
-            Else
-                Dialog.DialogResult = DialogResult.Cancel
-            End If
-        Next
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Ticker.Stop()
     End Sub
 
 End Class
