@@ -45,8 +45,8 @@ Public Class DistributionTests
         D.Dal = Db.Create("DistributionTests", 31)
         Assert.True(D.Dal.AddNewRegistration(SDL.ClientLevels.Master))
         Assert.True(D.Dal.AddUpdateRPTGroup(New SDL.RPTGroup With {.GrpName = "Tests", .Description = "test reports"}))
-        D.SalesRpt = NewReport(D.Dal, Path.Combine(D.Folder, "Sales.rpt"), "Sales " & D.Token)
-        D.StockRpt = NewReport(D.Dal, Path.Combine(D.Folder, "Stock.rpt"), "Stock " & D.Token)
+        D.SalesRpt = TestDatabase.NewReport(D.Dal, Path.Combine(D.Folder, "Sales.rpt"), {"[report]", "name = Sales " & D.Token, "records = 2"})
+        D.StockRpt = TestDatabase.NewReport(D.Dal, Path.Combine(D.Folder, "Stock.rpt"), {"[report]", "name = Stock " & D.Token, "records = 2"})
 
         ' Mail through the sink with the test user; the error notices go to an address of their own.
         D.Mail = NewMailAccount(D.Dal, "2525", "rmtest-pass", "reports@example.test")
@@ -64,14 +64,6 @@ Public Class DistributionTests
         D.RefusedSftp = NewFtpServer(D.Dal, "2220", SDL.ServerSecurity.SFTP, "rmtest-pass")
         D.WrongPasswordSftp = NewFtpServer(D.Dal, "2222", SDL.ServerSecurity.SFTP, "not-the-password")
         Return D
-    End Function
-
-    Private Shared Function NewReport(ByVal Dal As DAL, ByVal FileName As String, ByVal Name As String) As Short
-        File.WriteAllLines(FileName, {"[report]", "name = " & Name, "records = 2"})
-        Dim Rpt As New SDL.Report With {.IDNum = Dal.GetNextRptNumber(), .Path = FileName, .PublicPath = FileName,
-                                        .Name = Path.GetFileNameWithoutExtension(FileName), .Description = "test report", .RPTGrpIDNum = 1}
-        Assert.True(Dal.PutRptMain(Rpt))
-        Return Rpt.IDNum
     End Function
 
     Private Shared Function NewMailAccount(ByVal Dal As DAL, ByVal Port As String, ByVal Password As String, ByVal Reply As String) As Short

@@ -55,9 +55,9 @@ Public Class EngineTests
             "[connection]", "server = linesserver", "database = Lines", "user = reader"})
         Dim StockPath As String = Path.Combine(D.Folder, "reports", "Stock.rpt")
         File.WriteAllLines(StockPath, {"[report]", "name = Stock", "records = 2"})
-        D.SalesRpt = NewReport(D.Dal, D.SalesPath)
-        D.StockRpt = NewReport(D.Dal, StockPath)
-        D.MissingRpt = NewReport(D.Dal, Path.Combine(D.Folder, "reports", "Gone.rpt"))
+        D.SalesRpt = TestDatabase.NewReport(D.Dal, D.SalesPath)
+        D.StockRpt = TestDatabase.NewReport(D.Dal, StockPath)
+        D.MissingRpt = TestDatabase.NewReport(D.Dal, Path.Combine(D.Folder, "reports", "Gone.rpt"))
 
         ' One group, one job of two items, every export format between them, with the archive copy.
         D.FullGroup = NewGroup(D.Dal, "Every format")
@@ -93,13 +93,6 @@ Public Class EngineTests
         AltJob.AltAppLocation = Script
         D.Dal.PutJobObject(AltJob)
         Return D
-    End Function
-
-    Private Shared Function NewReport(ByVal Dal As DAL, ByVal FileName As String) As Short
-        Dim Rpt As New SDL.Report With {.IDNum = Dal.GetNextRptNumber(), .Path = FileName, .PublicPath = FileName,
-                                        .Name = Path.GetFileNameWithoutExtension(FileName), .Description = "test report", .RPTGrpIDNum = 1}
-        Assert.True(Dal.PutRptMain(Rpt))
-        Return Rpt.IDNum
     End Function
 
     Private Shared Function NewGroup(ByVal Dal As DAL, ByVal Name As String) As Short

@@ -74,7 +74,7 @@ Public Class OdbcTests
             Next
         End Using
 
-        D.StatementRpt = NewReport(D.Dal, Path.Combine(D.Folder, "reports", "Statement.rpt"), {
+        D.StatementRpt = TestDatabase.NewReport(D.Dal, Path.Combine(D.Folder, "reports", "Statement.rpt"), {
             "[report]", "name = Statement", "records = 1",
             "[parameter]", "name = Customer", "prompt = Which customer?", "type = String", "default = Nobody"})
         Assert.True(D.Dal.AddUpdateEmailAccount(New SDL.EmailAccount With {.Description = "sink", .ServerName = "127.0.0.1", .PortNum = "2525",
@@ -82,14 +82,6 @@ Public Class OdbcTests
                                                                            .UserName = "rmtest", .Password = "rmtest-pass", .UseSSLTSL = 0}))
         D.MailAccount = D.Dal.FindLastEmailAdded()
         Return D
-    End Function
-
-    Private Shared Function NewReport(ByVal Dal As DAL, ByVal FileName As String, ByVal Lines As String()) As Short
-        File.WriteAllLines(FileName, Lines)
-        Dim Rpt As New SDL.Report With {.IDNum = Dal.GetNextRptNumber(), .Path = FileName, .PublicPath = FileName,
-                                        .Name = Path.GetFileNameWithoutExtension(FileName), .Description = "test report", .RPTGrpIDNum = 1}
-        Assert.True(Dal.PutRptMain(Rpt))
-        Return Rpt.IDNum
     End Function
 
     ''' <summary>A group of one job: files to out\Name, mail to the record's address (%md2%) through the sink.</summary>

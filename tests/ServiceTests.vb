@@ -27,17 +27,10 @@ Public Class ServiceTests
         ' This computer as a client (groups belong to a user row) and a report group for the report.
         Assert.True(Dal.AddNewRegistration(SDL.ClientLevels.Master))
         Assert.True(Dal.AddUpdateRPTGroup(New SDL.RPTGroup With {.GrpName = "Service", .Description = "service reports"}))
-        Report = NewReport(Path.Combine(Folder, "Stock.rpt"))
+        Report = TestDatabase.NewReport(Dal, Path.Combine(Folder, "Stock.rpt"))
         File.WriteAllLines(Path.Combine(Folder, "Stock.rpt"), {"[Report]", "Name=Stock", "Records=2"})
         Service = New Service1
     End Sub
-
-    Private Function NewReport(ByVal FileName As String) As Short
-        Dim Rpt As New SDL.Report With {.IDNum = Dal.GetNextRptNumber(), .Path = FileName, .PublicPath = FileName,
-                                        .Name = Path.GetFileNameWithoutExtension(FileName), .Description = "service report", .RPTGrpIDNum = 1}
-        Assert.True(Dal.PutRptMain(Rpt))
-        Return Rpt.IDNum
-    End Function
 
     ''' <summary>
     ''' A process group of one job that exports report Rpt as a text file into its own folder, and a schedule every
@@ -232,7 +225,7 @@ Public Class ServiceTests
         ' A report definition that never loads: a named pipe that no one writes.
         Dim Pipe As String = Path.Combine(Folder, "Hang.rpt")
         Process.Start("mkfifo", """" & Pipe & """").WaitForExit()
-        Dim Group As Short = NewGroup(Date.Now.AddHours(10), NewReport(Pipe))
+        Dim Group As Short = NewGroup(Date.Now.AddHours(10), TestDatabase.NewReport(Dal, Pipe))
         Dal.clsCurrentSoftwareSettings.ServerHangTime = 0
         Assert.True(Dal.PutPublicData())
         Connect()

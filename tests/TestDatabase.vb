@@ -118,6 +118,15 @@ Public Class TestDatabase
         If Not Dal.Unlock("") OrElse Not Dal.Connect(False) Then Throw New InvalidOperationException("The DAL did not unlock and connect.")
     End Sub
 
+    ''' <summary>Stores the report definition FileName (its Lines written first, when given) as a report of group 1.</summary>
+    Public Shared Function NewReport(ByVal Dal As DAL, ByVal FileName As String, Optional ByVal Lines As String() = Nothing) As Short
+        If Lines IsNot Nothing Then File.WriteAllLines(FileName, Lines)
+        Dim Rpt As New SDL.Report With {.IDNum = Dal.GetNextRptNumber(), .Path = FileName, .PublicPath = FileName,
+                                        .Name = Path.GetFileNameWithoutExtension(FileName), .Description = "test report", .RPTGrpIDNum = 1}
+        Assert.True(Dal.PutRptMain(Rpt))
+        Return Rpt.IDNum
+    End Function
+
     ''' <summary>The first value that Query gives in database Name, read on a connection of its own.</summary>
     Public Function Scalar(ByVal Name As String, ByVal Query As String) As Object
         Using Connection As New SqlConnection("server=" & ServerName & ";database=" & Name & ";user=sa;password=" & Password), Command As New SqlCommand(Query, Connection)
