@@ -10,8 +10,10 @@ export TEMP=$RUN_DIR/Temp
 export MONO_IOMAP=all
 export MONO_EVENTLOG_TYPE=local:$RUN_DIR/EventLog
 export DISPLAY=${DISPLAY:-:99}
+# Mono's file dialogs open on the desktop folder and stop on one that does not exist.
+export XDG_DESKTOP_DIR=$RUN_DIR/Desktop
 # The local SMTP/FTP/SFTP/printer servers (stubs/servers/start.sh) keep what they receive here, machine-wide.
 export SERVERS_DIR=${SERVERS_DIR:-/var/tmp/reportmanager-servers}
 # unixODBC's driver list and system DSNs (odbcinst.ini, odbc.ini; written by stubs/odbc/setup.sh) are the checkout's own.
 export ODBCSYSINI=$RUN_DIR/odbc
-mkdir -p "$COMMONPROGRAMFILES" "$APPDATA" "$ALLUSERSPROFILE" "$TEMP" "$RUN_DIR/EventLog" "$RUN_DIR/sql" "$ODBCSYSINI"
+mkdir -p "$COMMONPROGRAMFILES" "$APPDATA" "$ALLUSERSPROFILE" "$TEMP" "$RUN_DIR/EventLog" "$RUN_DIR/sql" "$XDG_DESKTOP_DIR" "$ODBCSYSINI"
