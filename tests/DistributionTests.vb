@@ -138,6 +138,18 @@ Public Class DistributionTests
         Return Result
     End Function
 
+    ''' <summary>Runs Run with the FTP and SFTP components unlocked, as a test's own call may, and locks them again.</summary>
+    Private Shared Function Unlocked(ByVal Run As Func(Of Boolean)) As Boolean
+        Chilkat.Ftp2.UnlockAnswer = True
+        Chilkat.SFtp.UnlockAnswer = True
+        Try
+            Return Run()
+        Finally
+            Chilkat.Ftp2.UnlockAnswer = False
+            Chilkat.SFtp.UnlockAnswer = False
+        End Try
+    End Function
+
     ''' <summary>Runs the job's whole group, as the service does.</summary>
     Private Shared Function RunGroup(ByVal Job As SDL.JobDetail) As Boolean
         Dim Engine As New TallaBexClass(False, False)
@@ -252,12 +264,7 @@ Public Class DistributionTests
         Dim Job As SDL.JobDetail = NewJob("Ftp", SDL.ExportType.FTP)
         Job.FTPIDNum = Data.Ftp
         Job = Store(Job, Data.SalesRpt, FileName("Ftp", "pdf"), FileName("Ftp", "txt"))
-        Chilkat.Ftp2.UnlockAnswer = True
-        Try
-            Assert.True(RunJob(Job))
-        Finally
-            Chilkat.Ftp2.UnlockAnswer = False
-        End Try
+        Assert.True(Unlocked(Function() RunJob(Job)))
         Assert.Equal({FileName("Ftp", "pdf"), FileName("Ftp", "txt")}, FilesIn(Path.Combine(ServersDir, "ftp"), "Ftp"))
         Assert.StartsWith("%PDF", File.ReadAllText(Path.Combine(ServersDir, "ftp", FileName("Ftp", "pdf"))))
     End Sub
@@ -267,12 +274,7 @@ Public Class DistributionTests
         Dim Job As SDL.JobDetail = NewJob("Ftps", SDL.ExportType.FTP)
         Job.FTPIDNum = Data.Ftps
         Job = Store(Job, Data.SalesRpt, FileName("Ftps", "pdf"))
-        Chilkat.Ftp2.UnlockAnswer = True
-        Try
-            Assert.True(RunJob(Job))
-        Finally
-            Chilkat.Ftp2.UnlockAnswer = False
-        End Try
+        Assert.True(Unlocked(Function() RunJob(Job)))
         Assert.Equal({FileName("Ftps", "pdf")}, FilesIn(Path.Combine(ServersDir, "ftp"), "Ftps"))
     End Sub
 
@@ -281,12 +283,7 @@ Public Class DistributionTests
         Dim Job As SDL.JobDetail = NewJob("Sftp", SDL.ExportType.FTP)
         Job.FTPIDNum = Data.Sftp
         Job = Store(Job, Data.SalesRpt, FileName("Sftp", "pdf"), FileName("Sftp", "txt"))
-        Chilkat.SFtp.UnlockAnswer = True
-        Try
-            Assert.True(RunJob(Job))
-        Finally
-            Chilkat.SFtp.UnlockAnswer = False
-        End Try
+        Assert.True(Unlocked(Function() RunJob(Job)))
         Assert.Equal({FileName("Sftp", "pdf"), FileName("Sftp", "txt")}, FilesIn(Path.Combine(ServersDir, "sftp"), "Sftp"))
         Assert.Contains("Sales " & Data.Token, File.ReadAllText(Path.Combine(ServersDir, "sftp", FileName("Sftp", "txt"))))
     End Sub
@@ -296,12 +293,7 @@ Public Class DistributionTests
         Dim Job As SDL.JobDetail = NewJob("FtpMail", SDL.ExportType.FTPEmail)
         Job.FTPIDNum = Data.Ftp
         Job = Store(Job, Data.SalesRpt, FileName("FtpMail", "pdf"))
-        Chilkat.Ftp2.UnlockAnswer = True
-        Try
-            Assert.True(RunJob(Job))
-        Finally
-            Chilkat.Ftp2.UnlockAnswer = False
-        End Try
+        Assert.True(Unlocked(Function() RunJob(Job)))
         Assert.Equal({FileName("FtpMail", "pdf")}, FilesIn(Path.Combine(ServersDir, "ftp"), "FtpMail"))
         Assert.Equal({FileName("FtpMail", "pdf")}, AttachmentNames(MailsTo(Address("FtpMail")).Single()))
     End Sub
@@ -378,12 +370,7 @@ Public Class DistributionTests
         Dim Job As SDL.JobDetail = NewJob("Failing", SDL.ExportType.FTP)
         Job.FTPIDNum = Data.RefusedFtp
         Job = Store(Job, Data.SalesRpt, FileName("Failing", "txt"))
-        Chilkat.Ftp2.UnlockAnswer = True
-        Try
-            Assert.False(RunGroup(Job))
-        Finally
-            Chilkat.Ftp2.UnlockAnswer = False
-        End Try
+        Assert.False(Unlocked(Function() RunGroup(Job)))
         Dim Notices As List(Of MimeMessage) = MailsTo(Address("Errors"), 3).Where(Function(M) M.TextBody.Contains("(" & Job.IDNum & ")") OrElse M.TextBody.Contains("Failing " & Data.Token)).ToList()
         Assert.All(Notices, Sub(M) Assert.Equal("Belrotro Report Manager V6 error notice!", M.Subject))
         Assert.Contains(Notices, Function(M) M.TextBody.Contains("A fatal error occurred in Job :Failing (" & Job.IDNum & ")"))
@@ -405,15 +392,8 @@ Public Class DistributionTests
         Dim Sftp As SDL.JobDetail = NewJob("RefusedSftp", SDL.ExportType.FTP)
         Sftp.FTPIDNum = Data.RefusedSftp
         Sftp = Store(Sftp, Data.SalesRpt, FileName("RefusedSftp", "txt"))
-        Chilkat.Ftp2.UnlockAnswer = True
-        Chilkat.SFtp.UnlockAnswer = True
-        Try
-            Assert.False(RunJob(Ftp))
-            Assert.False(RunJob(Sftp))
-        Finally
-            Chilkat.Ftp2.UnlockAnswer = False
-            Chilkat.SFtp.UnlockAnswer = False
-        End Try
+        Assert.False(Unlocked(Function() RunJob(Ftp)))
+        Assert.False(Unlocked(Function() RunJob(Sftp)))
         Assert.Equal(1, Logged(Sftp, "Error connecting to FTP server"))
         Assert.Empty(MailsTo(Address("RefusedMail")))
     End Sub
@@ -433,15 +413,8 @@ Public Class DistributionTests
         Dim Sftp As SDL.JobDetail = NewJob("WrongSftp", SDL.ExportType.FTP)
         Sftp.FTPIDNum = Data.WrongPasswordSftp
         Sftp = Store(Sftp, Data.SalesRpt, FileName("WrongSftp", "txt"))
-        Chilkat.Ftp2.UnlockAnswer = True
-        Chilkat.SFtp.UnlockAnswer = True
-        Try
-            Assert.False(RunJob(Ftp))
-            Assert.False(RunJob(Sftp))
-        Finally
-            Chilkat.Ftp2.UnlockAnswer = False
-            Chilkat.SFtp.UnlockAnswer = False
-        End Try
+        Assert.False(Unlocked(Function() RunJob(Ftp)))
+        Assert.False(Unlocked(Function() RunJob(Sftp)))
         Assert.Equal(1, Logged(Sftp, "Error authenticating password"))
         Assert.Empty(FilesIn(Path.Combine(ServersDir, "ftp"), "WrongFtp"))
         Assert.Empty(FilesIn(Path.Combine(ServersDir, "sftp"), "WrongSftp"))
