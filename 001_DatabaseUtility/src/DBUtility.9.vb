@@ -109,8 +109,6 @@ Partial Public Class DBUtility
                             TestParm.RType = TestParm.RType - 4
                             AllParmObjects(0).StoredValues(0).RangeEndType = SDL.RangeType.BoundInclusive
                         End If
-                        ' This assignment replaces the Inclusive start set by the 8 flag, so 10
-                        ' (8+2) leaves the start as Variable only.
                         If TestParm.RType >= 2 Then
                             TestParm.RType = TestParm.RType - 2
                             AllParmObjects(0).StoredValues(0).RangeStartType = SDL.RangeType.BoundInclusive

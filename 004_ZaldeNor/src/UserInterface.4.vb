@@ -390,7 +390,7 @@ Partial Public Class UserInterface
 
             'fix id visibility
             If chkShowGroupRecord.Checked = False Then
-                ' Column 0 is shrunk to one pixel rather than removed, because the double-click
+                ' Column 0 is shrunk to 5 pixels rather than removed, because the double-click
                 ' handler reads the group ID from column 0.
                 grdRptGroups.Columns(0).AutoSizeMode = DataGridViewAutoSizeColumnMode.None
                 grdRptGroups.Columns(0).Width = 5 ' Mono refuses a width under MinimumWidth (5)

@@ -133,7 +133,7 @@ Public Class frmProcessGroup
             If chkShowIDs.Checked = False Then
 
                 ' Column 0 holds the record ID that the edit, delete and move handlers read. When
-                ' IDs are hidden, the column is squeezed to 1 pixel rather than removed.
+                ' IDs are hidden, the column is squeezed to 5 pixels rather than removed.
                 grdSchedules.Columns(0).AutoSizeMode = DataGridViewAutoSizeColumnMode.None
                 grdSchedules.Columns(0).Width = 5 ' Mono refuses a width under MinimumWidth (5)
                 grdSchedules.Columns(0).Resizable = DataGridViewTriState.False

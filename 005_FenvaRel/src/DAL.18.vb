@@ -29,8 +29,6 @@ Partial Public Class DAL
     ''' </summary>
     Public Function Connect(ByVal LoadLocalUserSettings As Boolean) As Boolean
 
-        Dim CallID As Int16 = 1000
-
         If LoadPublicSettings() = False Then
             RaiseEvent ErrorHasHappened("Error loading the database settings ID:521", "The public settings file could not be read.", "", False)
             Return False
@@ -41,7 +39,6 @@ Partial Public Class DAL
             End With
             clsSQLConn1.Open()
             clsSQLCommand1 = New SqlCommand("", clsSQLConn1)
-            clsSQLCommand1.CommandTimeout = 30
             clsSQLCommand2 = New SqlCommand("", clsSQLConn1)
             clsConnected = True
         Catch ex As Exception
@@ -54,7 +51,6 @@ Partial Public Class DAL
             Return False
         End If
         If LoadLocalUserSettings = True Then LoadUserSettitngs()
-        LogEvent(0, "DAL", CallID, "Connected to " & clsCurrentSoftwareSettings.DBName)
         Return True
 
     End Function

@@ -330,7 +330,7 @@ Partial Public Class TallaBexClass
                 If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ErrorID, "Error unlocking FTP.", FTP.LastErrorText)
                 Return False
             End If
-            ' LastErrorText holds Chilkat's session log, so it is written at Full level even after
+            ' LastErrorText holds Chilkat's session log, so it is written at OMG level even after
             ' a successful run.
             If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ErrorID, "FTP log info", FTP.LastErrorText)
             FTP.Disconnect()
@@ -433,7 +433,7 @@ Partial Public Class TallaBexClass
     ''' <summary>
     ''' Uploads one file under its own name into the session's current remote directory. It returns
     ''' False when the session is not connected, and the only log entry in that case is the
-    ''' connection state written at Full level.
+    ''' connection state written at OMG level.
     ''' </summary>
     Private Function PutFtpFile(ByRef FTP As Chilkat.Ftp2, ByVal FileName As IO.FileInfo) As Boolean
         Dim ErrorID As Short = 3385

@@ -617,12 +617,7 @@ class Session:
             elif k == 'raw':
                 out.append(t)
             elif k == 'var':
-                if t.startswith('@@'):
-                    out.append({'@@IDENTITY': 'last_insert_rowid()', '@@ROWCOUNT': 'changes()', '@@SPID': str(self.spid),
-                                '@@TRANCOUNT': str(self.trancount), '@@ERROR': '0',
-                                '@@VERSION': qstr('Microsoft SQL Server stand-in (SQLite %s)' % sqlite3.sqlite_version)}
-                               .get(t.upper()) or 'NULL')
-                elif t[1:].lower() in params:
+                if t[1:].lower() in params:
                     out.append(Param('@' + t[1:].lower()))
                 else:
                     raise TSQLError(137, 'Must declare the scalar variable "%s".' % t)
