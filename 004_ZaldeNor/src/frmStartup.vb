@@ -72,7 +72,7 @@ Public Class frmStartup
                     MessageBox.Show("A database upgraded is required because of a mismatch in patch levels." & _
                     vbLf & "    Current software patch level: " & My.Application.Info.Version.Minor.ToString & vbLf & _
                     "    Current database patch level: " & dbconfig.PatchLevel.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
-                    Shell(System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location) & "\Database Utility.exe", AppWinStyle.MinimizedFocus)
+                    Shell(System.IO.Path.Combine(System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location), "Database Utility.exe"), AppWinStyle.MinimizedFocus)
                     End
                 End If
                 barLoadStatus.Value = 6
@@ -122,17 +122,17 @@ Public Class frmStartup
                 Else
                     MessageBox.Show("Error registering or connecting user into database.", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error) : End
                 End If
-            Case FenvaRel.SDL.ClientLevels.Locked
+            Case FenvaRel.SDL.ClientStatus.IDLocked
                 MessageBox.Show("This client ID is locked." & vbLf & "Please see your system administrator.", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End
-            Case FenvaRel.SDL.ClientLevels.CreatedNew
+            Case FenvaRel.SDL.ClientStatus.NewClient
                 ' StartClient is called again here, and the welcome is shown only if the resulting
                 ' level equals the requested mode.
                 SyrotorDataAccess.StartClient(ClientMode)
                 If SyrotorDataAccess.clsCurrentSoftwareState.ClientLevel = ClientMode Then
                     MessageBox.Show("Welcome new user to Belrotro Report Manager!", "New User", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End If
-            Case FenvaRel.SDL.ClientLevels.NotFound
+            Case FenvaRel.SDL.ClientStatus.NotRegistered
                 If MessageBox.Show("Do you wish to connect to Belrotro Report Manager?", "New User", MessageBoxButtons.YesNo, MessageBoxIcon.Warning) = Windows.Forms.DialogResult.Yes Then
                     If SyrotorDataAccess.AddNewRegistration(ClientMode) = True Then
                         If SyrotorDataAccess.ClientRegistration(ClientMode) = False Then
