@@ -12,6 +12,8 @@ export MONO_EVENTLOG_TYPE=local:$RUN_DIR/EventLog
 export DISPLAY=${DISPLAY:-:99}
 # Mono's file dialogs open on the desktop folder and stop on one that does not exist.
 export XDG_DESKTOP_DIR=$RUN_DIR/Desktop
+# Mono's X input method crashed on Enter in a multi-line text box (SIGSEGV in Xutf8LookupString): it is not used.
+export MONO_WINFORMS_XIM_STYLE=disabled
 # The local SMTP/FTP/SFTP/printer servers (stubs/servers/start.sh) keep what they receive here, machine-wide.
 export SERVERS_DIR=${SERVERS_DIR:-/var/tmp/reportmanager-servers}
 # unixODBC's driver list and system DSNs (odbcinst.ini, odbc.ini; written by stubs/odbc/setup.sh) are the checkout's own.

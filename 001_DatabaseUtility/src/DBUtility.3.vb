@@ -398,6 +398,7 @@ Partial Public Class DBUtility
                 connCreateTheDB.Open()
                 cmdCreateTheDB.ExecuteNonQuery()
                 connCreateTheDB.Close()
+                SqlClient.SqlConnection.ClearAllPools()
                 Return True
             Catch ex As Exception
                 MessageBox.Show("Error creating database: " & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)

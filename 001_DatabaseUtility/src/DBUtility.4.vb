@@ -175,6 +175,7 @@ Partial Public Class DBUtility
             Dim oCommand As New SqlCommand("update Syrotor_Config set GlobalEncryptionKey = @GlobalEncryptionKey", oConnection)
             oCommand.Parameters.AddWithValue("@GlobalEncryptionKey", BelrotroSettings.GenerateSalt(20))
             oCommand.ExecuteNonQuery()
+            BelrotroSettings.clsCurrentSoftwareSettings.GlobalCypherKey = CStr(oCommand.Parameters("@GlobalEncryptionKey").Value)
 
             oConnection.Close()
 
@@ -538,7 +539,7 @@ Partial Public Class DBUtility
                                 aDapter = New SqlDataAdapter(oCommand)
                                 lDataset = New DataSet
                                 aDapter.Fill(lDataset, 0)
-                                grdResults.DataSource = lDataset.Tables(0)
+                                If lDataset.Tables.Count > 0 Then grdResults.DataSource = lDataset.Tables(0)
                             End If
 
 

@@ -177,8 +177,8 @@ Partial Public Class Form2
     End Sub
 
     ''' <summary>
-    ''' Saves the schedule with its next run time; a new one gets the next schedule number. A
-    ''' schedule needs a name and, when weekly, a day.
+    ''' Saves the schedule with its next run time, then recalculates the group's schedules; a new
+    ''' one gets the next schedule number. A schedule needs a name and, when weekly, a day.
     ''' </summary>
     Private Sub cmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSave.Click
         ReadSchedule()
@@ -199,10 +199,12 @@ Partial Public Class Form2
         If cls_Schedule.IDNum = 0 Then
             cls_Schedule.IDNum = SyrotorDataAccess.GetNextSchedIDNumber()
             Saved = cls_Schedule.IDNum <> 0 AndAlso SyrotorDataAccess.PutSchedule(cls_Schedule)
+            If Not Saved Then cls_Schedule.IDNum = 0
         Else
             Saved = SyrotorDataAccess.UpdateSchedule(cls_Schedule)
         End If
         If Saved Then
+            SyrotorDataAccess.CalculateAllSchedules(cls_Schedule.ProGrpIDNum)
             RaiseEvent ScheduleSaved()
             DialogResult = System.Windows.Forms.DialogResult.OK
         End If

@@ -600,9 +600,9 @@ Partial Public Class Items
 
                 If (chkShowIDs.Checked = False) Then
                     grdExports.Columns(0).AutoSizeMode = DataGridViewAutoSizeColumnMode.None
-                    ' Column 0 holds the IDs. It is shrunk to 1 pixel and locked rather than
+                    ' Column 0 holds the IDs. It is shrunk to 5 pixels and locked rather than
                     ' removed, so it stays in the bound table.
-                    grdExports.Columns(0).Width = 1
+                    grdExports.Columns(0).Width = 5 ' Mono refuses a width under MinimumWidth (5)
                     grdExports.Columns(0).Resizable = DataGridViewTriState.False
                 Else
                     grdExports.Columns(0).AutoSizeMode = DataGridViewAutoSizeColumnMode.DisplayedCells

@@ -249,9 +249,9 @@ Partial Public Class Job
 
                 If chkShowIDs.Checked = False Then
                     grdItems.Columns(0).AutoSizeMode = DataGridViewAutoSizeColumnMode.None
-                    ' A width of 1 hides the ID column but keeps it in the grid. RefreshExportGrid
+                    ' A width of 5 hides the ID column but keeps it in the grid. RefreshExportGrid
                     ' still reads the item ID from Cells(0).
-                    grdItems.Columns(0).Width = 1
+                    grdItems.Columns(0).Width = 5 ' Mono refuses a width under MinimumWidth (5)
                     grdItems.Columns(0).Resizable = DataGridViewTriState.False
                 Else
                     grdItems.Columns(0).AutoSizeMode = DataGridViewAutoSizeColumnMode.DisplayedCells
@@ -284,7 +284,7 @@ Partial Public Class Job
 
                     If chkShowIDs.Checked = False Then
                         grdExports.Columns(0).AutoSizeMode = DataGridViewAutoSizeColumnMode.None
-                        grdExports.Columns(0).Width = 1
+                        grdExports.Columns(0).Width = 5
                         grdExports.Columns(0).Resizable = DataGridViewTriState.False
                     Else
                         grdExports.Columns(0).AutoSizeMode = DataGridViewAutoSizeColumnMode.DisplayedCells
