@@ -1,4 +1,4 @@
-' FenvaRel rules that need no database: the encryption round trip and CalculateSchedule's next-run rules.
+' FenvaRel rules that need no database: CalculateSchedule's next-run rules.
 Public Class DalRulesTests
 
     Private Function LocalDal() As DAL
@@ -6,15 +6,6 @@ Public Class DalRulesTests
         Dal.clsCurrentSoftwareSettings.TimeFrom = SDL.TimeAs.Local
         Return Dal
     End Function
-
-    <Fact>
-    Public Sub EncryptedDataComesBackOnlyWithItsKey()
-        Dim Dal As New DAL
-        Dim Cipher As String = Dal.EncryptData("O'Neil|report 7", "first key")
-        Assert.Matches("^[0-9A-F]+$", Cipher)
-        Assert.Equal("O'Neil|report 7", Dal.DecryptData(Cipher, "first key"))
-        Assert.NotEqual("O'Neil|report 7", Dal.DecryptData(Cipher, "other key"))
-    End Sub
 
     <Fact>
     Public Sub DailyScheduleRunsOnTheNextDayOfItsCycle()

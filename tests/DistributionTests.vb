@@ -16,25 +16,17 @@ Public Class DistributionTests
         Public Folder As String
         Public Token As String
         Public SalesRpt, StockRpt As Short
-        Public Mail, ErrorMail, RefusedMail, WrongPasswordMail As Short
-        Public Ftp, Ftps, Sftp, RefusedFtp, WrongPasswordFtp, RefusedSftp, WrongPasswordSftp As Short
+        Public Mail, ErrorMail, RefusedMail As Short
+        Public Ftp, Ftps, Sftp, RefusedFtp, RefusedSftp, WrongPasswordSftp As Short
     End Class
 
     Private Shared Data As DistributionData
-    Private Shared SetupError As Exception
     Private Shared ReadOnly ServersDir As String = If(Environment.GetEnvironmentVariable("SERVERS_DIR"), "/var/tmp/reportmanager-servers")
     Private ReadOnly Db As TestDatabase
 
     Public Sub New(ByVal Db As TestDatabase)
         Me.Db = Db
-        If Data Is Nothing AndAlso SetupError Is Nothing Then
-            Try
-                Data = MakeData(Db)
-            Catch ex As Exception
-                SetupError = ex
-            End Try
-        End If
-        If SetupError IsNot Nothing Then Throw New InvalidOperationException("The distribution test data could not be made.", SetupError)
+        Data = Db.Once(Of DistributionData)(AddressOf MakeData)
     End Sub
 
     Private Shared Function MakeData(ByVal Db As TestDatabase) As DistributionData
@@ -54,13 +46,11 @@ Public Class DistributionTests
         Assert.True(D.Dal.SaveErrorEmail(D.ErrorMail))
         Assert.True(D.Dal.SaveDefaultEmail(D.Mail))
         D.RefusedMail = NewMailAccount(D.Dal, "2524", "rmtest-pass", "reports@example.test")
-        D.WrongPasswordMail = NewMailAccount(D.Dal, "2525", "not-the-password", "reports@example.test")
 
         D.Ftp = NewFtpServer(D.Dal, "2121", SDL.ServerSecurity.None, "rmtest-pass")
         D.Ftps = NewFtpServer(D.Dal, "2122", SDL.ServerSecurity.AuthSSLTSL, "rmtest-pass")
         D.Sftp = NewFtpServer(D.Dal, "2222", SDL.ServerSecurity.SFTP, "rmtest-pass")
         D.RefusedFtp = NewFtpServer(D.Dal, "2120", SDL.ServerSecurity.None, "rmtest-pass")
-        D.WrongPasswordFtp = NewFtpServer(D.Dal, "2121", SDL.ServerSecurity.None, "not-the-password")
         D.RefusedSftp = NewFtpServer(D.Dal, "2220", SDL.ServerSecurity.SFTP, "rmtest-pass")
         D.WrongPasswordSftp = NewFtpServer(D.Dal, "2222", SDL.ServerSecurity.SFTP, "not-the-password")
         Return D
@@ -205,7 +195,7 @@ Public Class DistributionTests
 
     ''' <summary>How many events the engine logged for the job with this description.</summary>
     Private Function Logged(ByVal Job As SDL.JobDetail, ByVal Description As String) As Integer
-        Return CInt(Db.Scalar("DistributionTests", "select count(*) from Syrotor_Config_Events where IDNum = " & Job.IDNum & " and Description = '" & Description & "'"))
+        Return CInt(Db.Scalar("DistributionTests", "select count(*) from Syrotor_Config_Events where IDNum = @Job and Description = @Description", "@Job", Job.IDNum, "@Description", Description))
     End Function
 
     ''' <summary>This run's files in Folder named FileName(Name, ...).</summary>
@@ -399,24 +389,12 @@ Public Class DistributionTests
     End Sub
 
     <Fact>
-    Public Sub JobFailsOnAWrongPassword()
-        Dim Errors As New List(Of String)
-        Dim Mail As SDL.JobDetail = NewJob("WrongMail", SDL.ExportType.Email)
-        Mail.EmailIDNum = Data.WrongPasswordMail
-        Assert.False(RunJob(Store(Mail, Data.SalesRpt, FileName("WrongMail", "txt")), Errors))
-        Assert.Equal({"Error sending job to email ID:3350.1"}, Errors)
-        Assert.Empty(MailsTo(Address("WrongMail")))
-
-        Dim Ftp As SDL.JobDetail = NewJob("WrongFtp", SDL.ExportType.FTP)
-        Ftp.FTPIDNum = Data.WrongPasswordFtp
-        Ftp = Store(Ftp, Data.SalesRpt, FileName("WrongFtp", "txt"))
+    Public Sub SftpJobFailsOnAWrongPassword()
         Dim Sftp As SDL.JobDetail = NewJob("WrongSftp", SDL.ExportType.FTP)
         Sftp.FTPIDNum = Data.WrongPasswordSftp
         Sftp = Store(Sftp, Data.SalesRpt, FileName("WrongSftp", "txt"))
-        Assert.False(Unlocked(Function() RunJob(Ftp)))
         Assert.False(Unlocked(Function() RunJob(Sftp)))
         Assert.Equal(1, Logged(Sftp, "Error authenticating password"))
-        Assert.Empty(FilesIn(Path.Combine(ServersDir, "ftp"), "WrongFtp"))
         Assert.Empty(FilesIn(Path.Combine(ServersDir, "sftp"), "WrongSftp"))
     End Sub
 

@@ -20,19 +20,11 @@ Public Class EngineTests
     End Class
 
     Private Shared Data As EngineData
-    Private Shared SetupError As Exception
     Private ReadOnly Db As TestDatabase
 
     Public Sub New(ByVal Db As TestDatabase)
         Me.Db = Db
-        If Data Is Nothing AndAlso SetupError Is Nothing Then
-            Try
-                Data = MakeData(Db)
-            Catch ex As Exception
-                SetupError = ex
-            End Try
-        End If
-        If SetupError IsNot Nothing Then Throw New InvalidOperationException("The engine's test data could not be made.", SetupError)
+        Data = Db.Once(Of EngineData)(AddressOf MakeData)
     End Sub
 
     Private Shared Function MakeData(ByVal Db As TestDatabase) As EngineData

@@ -1,10 +1,10 @@
 ' 004 ZaldeNor's Job, Items, Export, ReportGroup and ReportObject forms, made with a DAL connected to a database from
 ' TestDatabase and driven through the methods behind their buttons and options, as the forms join them. The forms
-' need the X server that .ci/test starts; their message boxes and dialogs are answered by Answers below. The data
-' sources are the DSNs of stubs/odbc/setup.sh (ReportData: FreeTDS to TestDatabase's stand-in, database OdbcData).
+' need the X server that .ci/test starts; their message boxes and dialogs are answered by Answers (TestDatabase.vb).
+' The data sources are the DSNs of stubs/odbc/setup.sh (ReportData: FreeTDS to TestDatabase's stand-in, database
+' OdbcData).
 Imports System.Data.SqlClient
 Imports System.IO
-Imports System.Reflection
 Imports System.Windows.Forms
 Imports ZaldeNor
 
@@ -19,19 +19,11 @@ Public Class FormsTests
     End Class
 
     Private Shared Data As FormsData
-    Private Shared SetupError As Exception
     Private ReadOnly Db As TestDatabase
 
     Public Sub New(ByVal Db As TestDatabase)
         Me.Db = Db
-        If Data Is Nothing AndAlso SetupError Is Nothing Then
-            Try
-                Data = MakeData(Db)
-            Catch ex As Exception
-                SetupError = ex
-            End Try
-        End If
-        If SetupError IsNot Nothing Then Throw New InvalidOperationException("The forms' test data could not be made.", SetupError)
+        Data = Db.Once(Of FormsData)(AddressOf MakeData)
         ' Other tests point the machine's settings files elsewhere; the engine that Items and ReportObject make reads
         ' them, so they are pointed back here, with a fresh trial.
         Assert.True(Data.Dal.PutPublicData())
@@ -68,24 +60,6 @@ Public Class FormsTests
 
 #Region "Helpers"
 
-    ''' <summary>A control or field of a form (the designer's WithEvents fields are properties).</summary>
-    Private Shared Function Ctl(Of T)(ByVal Form As Object, ByVal Name As String) As T
-        Dim Flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance
-        Dim Prop As PropertyInfo = Form.GetType.GetProperty(Name, Flags)
-        If Prop IsNot Nothing Then Return CType(Prop.GetValue(Form), T)
-        Return CType(Form.GetType.GetField(Name, Flags).GetValue(Form), T)
-    End Function
-
-    ''' <summary>Runs a form's handler as its control's event does (sender and empty arguments, or none).</summary>
-    Private Shared Sub Raise(ByVal Form As Object, ByVal Handler As String, Optional ByVal Sender As Object = Nothing)
-        Dim Method As MethodInfo = Form.GetType.GetMethod(Handler, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance)
-        Try
-            Method.Invoke(Form, If(Method.GetParameters.Length = 2, {Sender, EventArgs.Empty}, Nothing))
-        Catch ex As TargetInvocationException
-            Throw ex.InnerException
-        End Try
-    End Sub
-
     Private Shared Function Shown(Of T As Form)(ByVal Form As T) As T
         Form.Show()
         For I As Integer = 1 To 10
@@ -96,7 +70,7 @@ Public Class FormsTests
 
     ''' <summary>Closes a form without its "save this record?" question.</summary>
     Private Shared Sub Quit(ByVal Form As Form)
-        Ctl(Of CheckBox)(Form, "chkNewRecord").Checked = False
+        Part(Of CheckBox)(Form, "chkNewRecord").Checked = False
         Form.Close()
         Form.Dispose()
     End Sub
@@ -128,11 +102,7 @@ Public Class FormsTests
         For Each Statement As String In {"create database [OdbcData]", "create table FormsRecipients (Id int, Email nvarchar(100), Region nvarchar(20))",
                                          "insert into FormsRecipients values (1, 'ann@example.test', 'North')"}
             Try
-                Using Connection As New SqlConnection("server=" & TestDatabase.ServerName & ";database=" & If(Statement.StartsWith("create database"), "master", "OdbcData") & ";user=sa;password=" & TestDatabase.Password),
-                      Command As New SqlCommand(Statement, Connection)
-                    Connection.Open()
-                    Command.ExecuteNonQuery()
-                End Using
+                TestDatabase.Scalar(If(Statement.StartsWith("create database"), "master", "OdbcData"), Statement)
             Catch ex As SqlException
                 ' Already there from an earlier test.
             End Try
@@ -158,22 +128,22 @@ Public Class FormsTests
         Using New Answers
             Dim Form As Job = Shown(New Job(Data.Dal, Data.Group, 0))
             Dim Id As Short = Form.JobIDNum
-            Ctl(Of TextBox)(Form, "txtName").Text = Type & " " & Destination
-            Dim TypeOption As RadioButton = Ctl(Of RadioButton)(Form, "optType" & Type)
+            Part(Of TextBox)(Form, "txtName").Text = Type & " " & Destination
+            Dim TypeOption As RadioButton = Part(Of RadioButton)(Form, "optType" & Type)
             Assert.True(TypeOption.Enabled)
             TypeOption.PerformClick()
             If Type = "Alt" Then
-                Ctl(Of TextBox)(Form, "txtAltCommand").Text = "/bin/true"
+                Part(Of TextBox)(Form, "txtAltCommand").Text = "/bin/true"
             Else
-                Ctl(Of RadioButton)(Form, "opt" & Destination).Checked = True
-                If Destination = "Printer" Then Ctl(Of ComboBox)(Form, "cmbPrinters").SelectedItem = "PDF"
-                If Destination.StartsWith("File") Then Ctl(Of TextBox)(Form, "txtFileLocation").Text = Data.Folder
-                If Destination.StartsWith("FTP") Then Ctl(Of ComboBox)(Form, "cmbFTP").SelectedIndex = 0
+                Part(Of RadioButton)(Form, "opt" & Destination).Checked = True
+                If Destination = "Printer" Then Part(Of ComboBox)(Form, "cmbPrinters").SelectedItem = "PDF"
+                If Destination.StartsWith("File") Then Part(Of TextBox)(Form, "txtFileLocation").Text = Data.Folder
+                If Destination.StartsWith("FTP") Then Part(Of ComboBox)(Form, "cmbFTP").SelectedIndex = 0
                 If Destination.Contains("Email") Then
-                    Ctl(Of TextBox)(Form, "txtEmailTo").Text = "to@example.test"
-                    Ctl(Of ComboBox)(Form, "cmbEmailAccount").SelectedIndex = 0
+                    Part(Of TextBox)(Form, "txtEmailTo").Text = "to@example.test"
+                    Part(Of ComboBox)(Form, "cmbEmailAccount").SelectedIndex = 0
                 End If
-                If Type = "Mass" Then Ctl(Of ComboBox)(Form, "cmbMDDSNList").SelectedIndex = 0
+                If Type = "Mass" Then Part(Of ComboBox)(Form, "cmbMDDSNList").SelectedIndex = 0
             End If
             Raise(Form, "cmdSave_Click")
             Quit(Form)
@@ -193,8 +163,8 @@ Public Class FormsTests
 
             ' Opened again, the form shows what was saved.
             Dim Again As Job = Shown(New Job(Data.Dal, Data.Group, Id))
-            Assert.True(Ctl(Of RadioButton)(Again, "optType" & Type).Checked)
-            If Type <> "Alt" Then Assert.True(Ctl(Of RadioButton)(Again, "opt" & Destination).Checked)
+            Assert.True(Part(Of RadioButton)(Again, "optType" & Type).Checked)
+            If Type <> "Alt" Then Assert.True(Part(Of RadioButton)(Again, "opt" & Destination).Checked)
             Quit(Again)
         End Using
     End Sub
@@ -205,26 +175,26 @@ Public Class FormsTests
         Using New Answers("manually enter the table name?", DialogResult.Yes)
             For Each Manual As Boolean In {True, False}
                 Dim Form As Job = Shown(New Job(Data.Dal, Data.Group, 0))
-                Ctl(Of RadioButton)(Form, "optTypeMass").PerformClick()
-                Dim Pages As TabControl = Ctl(Of TabControl)(Form, "tabJob")
+                Part(Of RadioButton)(Form, "optTypeMass").PerformClick()
+                Dim Pages As TabControl = Part(Of TabControl)(Form, "tabJob")
                 Pages.SelectedTab = Pages.TabPages.Cast(Of TabPage).First(Function(Page) Page.Name = "Mass")
-                Dim Sources As ComboBox = Ctl(Of ComboBox)(Form, "cmbMDDSNList")
+                Dim Sources As ComboBox = Part(Of ComboBox)(Form, "cmbMDDSNList")
                 Sources.SelectedIndex = Sources.Items.Cast(Of Object).ToList.FindIndex(Function(Item) CStr(Item).StartsWith("ReportData "))
-                Ctl(Of TextBox)(Form, "txtMDautoUID").Text = "sa"
-                Ctl(Of TextBox)(Form, "txtMDautoPassword").Text = TestDatabase.Password
+                Part(Of TextBox)(Form, "txtMDautoUID").Text = "sa"
+                Part(Of TextBox)(Form, "txtMDautoPassword").Text = TestDatabase.Password
                 Raise(Form, "cmdMDautoConnect_Click")
-                Assert.Equal("Disconnect", Ctl(Of Button)(Form, "cmdMDautoConnect").Text)
+                Assert.Equal("Disconnect", Part(Of Button)(Form, "cmdMDautoConnect").Text)
                 If Manual Then
-                    Ctl(Of TabControl)(Form, "tabMDMaster").SelectedTab = Ctl(Of TabPage)(Form, "tabMDMasterManual")
-                    Ctl(Of TextBox)(Form, "txtMDCurrentSQL").Text = "SELECT Id, Email FROM FormsRecipients"
+                    Part(Of TabControl)(Form, "tabMDMaster").SelectedTab = Part(Of TabPage)(Form, "tabMDMasterManual")
+                    Part(Of TextBox)(Form, "txtMDCurrentSQL").Text = "SELECT Id, Email FROM FormsRecipients"
                     Raise(Form, "cmdMDmanualExecuteSQL_Click")
-                    Assert.Equal(1, Ctl(Of DataGridView)(Form, "grdMDmanualPreview").Rows.Cast(Of DataGridViewRow).Count(Function(Row) Not Row.IsNewRow))
-                    Ctl(Of ComboBox)(Form, "cmbMDmanVarLink1").Text = "Email"
+                    Assert.Equal(1, Part(Of DataGridView)(Form, "grdMDmanualPreview").Rows.Cast(Of DataGridViewRow).Count(Function(Row) Not Row.IsNewRow))
+                    Part(Of ComboBox)(Form, "cmbMDmanVarLink1").Text = "Email"
                 Else
-                    Ctl(Of TextBox)(Form, "txtMDManualTableName").Text = "FormsRecipients"
+                    Part(Of TextBox)(Form, "txtMDManualTableName").Text = "FormsRecipients"
                     Raise(Form, "cmbMDautoTables_SelectedIndexChanged")
-                    Assert.Contains("Email", Ctl(Of ComboBox)(Form, "cmbMDVarLink1").Items.Cast(Of Object).Select(Function(Item) CStr(Item)))
-                    Ctl(Of ComboBox)(Form, "cmbMDVarLink1").Text = "Email"
+                    Assert.Contains("Email", Part(Of ComboBox)(Form, "cmbMDVarLink1").Items.Cast(Of Object).Select(Function(Item) CStr(Item)))
+                    Part(Of ComboBox)(Form, "cmbMDVarLink1").Text = "Email"
                 End If
                 Raise(Form, "cmdSave_Click")
                 Dim Options As SDL.MassDistributionOptions = Data.Dal.GetMassDistribution(Form.JobIDNum)
@@ -248,16 +218,16 @@ Public Class FormsTests
         Dim Said As New Answers
         Using Said
             Dim Form As Job = Shown(New Job(Data.Dal, Data.Group, 0))
-            Ctl(Of RadioButton)(Form, "optTypeMass").PerformClick()
-            Ctl(Of ComboBox)(Form, "cmbMDDSNList").SelectedIndex = -1
+            Part(Of RadioButton)(Form, "optTypeMass").PerformClick()
+            Part(Of ComboBox)(Form, "cmbMDDSNList").SelectedIndex = -1
             Raise(Form, "cmdMDautoConnect_Click")
-            Assert.Equal("Connect", Ctl(Of Button)(Form, "cmdMDautoConnect").Text)
+            Assert.Equal("Connect", Part(Of Button)(Form, "cmdMDautoConnect").Text)
             Quit(Form)
 
             Dim Item As Items = Shown(New Items(Data.Dal, Data.Group, NewJob(SDL.JobType.Normal, SDL.ExportType.Email), False, False, 0, True, True))
-            Ctl(Of ComboBox)(Item, "cmbDSNList").SelectedIndex = -1
+            Part(Of ComboBox)(Item, "cmbDSNList").SelectedIndex = -1
             Raise(Item, "cmdImportConnect_Click")
-            Assert.Equal("Connect", Ctl(Of Button)(Item, "cmdImportConnect").Text)
+            Assert.Equal("Connect", Part(Of Button)(Item, "cmdImportConnect").Text)
             Quit(Item)
         End Using
         Assert.Equal(2, Said.Said.Where(Function(Text) Text = "You must select a DSN name before you connect.").Count)
@@ -268,7 +238,7 @@ Public Class FormsTests
         Dim Said As New Answers
         Using Said
             Dim Form As Job = Shown(New Job(Data.Dal, Data.Group, 0))
-            Ctl(Of TextBox)(Form, "txtName").Text = New String("x"c, 25)
+            Part(Of TextBox)(Form, "txtName").Text = New String("x"c, 25)
             Raise(Form, "cmdSave_Click")
             Assert.Equal("", Data.Dal.GetJobDetailDetails(Form.JobIDNum).Name)
             Quit(Form)
@@ -284,7 +254,7 @@ Public Class FormsTests
         Using New Answers("Do you want to save this Item?", DialogResult.No)
             Dim Form As Job = Shown(New Job(Data.Dal, Data.Group, Id))
             Raise(Form, "mnuItemAdd_Click")
-            Assert.True(Ctl(Of RadioButton)(Form, "optTypeBulk").Checked)
+            Assert.True(Part(Of RadioButton)(Form, "optTypeBulk").Checked)
             Quit(Form)
         End Using
         Assert.Equal(1, Data.Dal.GetAllItems(Id).Tables(0).Rows.Count)
@@ -294,13 +264,13 @@ Public Class FormsTests
         Dim Said As New Answers
         Try
             Dim Form As Job = Shown(New Job(Data.Dal, Data.Group, Id))
-            Assert.False(Ctl(Of RadioButton)(Form, "optTypeBulk").Enabled)
-            Assert.False(Ctl(Of RadioButton)(Form, "optTypeMass").Enabled)
-            Assert.False(Ctl(Of CheckBox)(Form, "chkEnableEncryption").Enabled)
+            Assert.False(Part(Of RadioButton)(Form, "optTypeBulk").Enabled)
+            Assert.False(Part(Of RadioButton)(Form, "optTypeMass").Enabled)
+            Assert.False(Part(Of CheckBox)(Form, "chkEnableEncryption").Enabled)
             Raise(Form, "mnuItemAdd_Click")
             Quit(Form)
             Dim Export As New Export(Data.Dal, Data.Group, Id, 0, 0)
-            Assert.False(Ctl(Of RadioButton)(Export, "optAttachSecurePDF").Enabled)
+            Assert.False(Part(Of RadioButton)(Export, "optAttachSecurePDF").Enabled)
             Export.Dispose()
         Finally
             Said.Dispose()
@@ -320,35 +290,35 @@ Public Class FormsTests
         Dim ItemId As Short
         Using Answers As New Answers
             Dim Form As Items = Shown(New Items(Data.Dal, Data.Group, Job, False, False, 0, True, True))
-            ItemId = Ctl(Of Short)(Form, "cls_ItemIDNum")
-            Ctl(Of TextBox)(Form, "txtName").Text = "Sales item"
-            Dim Reports As ComboBox = Ctl(Of ComboBox)(Form, "cmbReportList")
+            ItemId = Part(Of Short)(Form, "cls_ItemIDNum")
+            Part(Of TextBox)(Form, "txtName").Text = "Sales item"
+            Dim Reports As ComboBox = Part(Of ComboBox)(Form, "cmbReportList")
             Reports.SelectedIndex = Reports.Items.Cast(Of DataRowView).ToList.FindIndex(Function(Row) CShort(Row("ID No")) = Report)
             Raise(Form, "cmbReportList_SelectedIndexChanged")
-            Dim Parameters As ListBox = Ctl(Of ListBox)(Form, "lstParmsList")
+            Dim Parameters As ListBox = Part(Of ListBox)(Form, "lstParmsList")
             Assert.Equal({"Region", "Period", "Minimum"}, Parameters.Items.Cast(Of String).ToArray)
 
             Parameters.SelectedItem = "Region"
-            Assert.Equal("Discrete", Ctl(Of TextBox)(Form, "txtPrompType").Text)
-            Assert.Equal({"North", "South"}, Ctl(Of ComboBox)(Form, "cmbCurrentValue1").Items.Cast(Of Object).Select(Function(Value) CStr(Value)).ToArray)
-            Ctl(Of ComboBox)(Form, "cmbCurrentValue1").Text = "North"
+            Assert.Equal("Discrete", Part(Of TextBox)(Form, "txtPrompType").Text)
+            Assert.Equal({"North", "South"}, Part(Of ComboBox)(Form, "cmbCurrentValue1").Items.Cast(Of Object).Select(Function(Value) CStr(Value)).ToArray)
+            Part(Of ComboBox)(Form, "cmbCurrentValue1").Text = "North"
             Raise(Form, "cmdAddParm_Click")
             Parameters.SelectedItem = "Period"
-            Assert.Equal("Range", Ctl(Of TextBox)(Form, "txtPrompType").Text)
-            Ctl(Of ComboBox)(Form, "cmbCurrentValue1").Text = "2024-01-01"
-            Ctl(Of ComboBox)(Form, "cmbCurrentValue2").Text = "2024-03-31"
+            Assert.Equal("Range", Part(Of TextBox)(Form, "txtPrompType").Text)
+            Part(Of ComboBox)(Form, "cmbCurrentValue1").Text = "2024-01-01"
+            Part(Of ComboBox)(Form, "cmbCurrentValue2").Text = "2024-03-31"
             Raise(Form, "cmdAddParm_Click")
             Parameters.SelectedItem = "Minimum"
-            Ctl(Of ComboBox)(Form, "cmbCurrentValue1").Text = "250"
+            Part(Of ComboBox)(Form, "cmbCurrentValue1").Text = "250"
             Raise(Form, "cmdAddParm_Click")
 
             ' The export through the Export form, as the Add button opens it.
             Answers.OnDialog = Sub(Dialog As Form)
-                                   Ctl(Of RadioButton)(Dialog, "optAttachXLS").Checked = True
+                                   Part(Of RadioButton)(Dialog, "optAttachXLS").Checked = True
                                    Raise(Dialog, "cmdSave_Click")
                                End Sub
             Raise(Form, "cmdAddExport_Click")
-            Assert.Equal(1, Ctl(Of DataGridView)(Form, "grdExports").Rows.Count)
+            Assert.Equal(1, Part(Of DataGridView)(Form, "grdExports").Rows.Count)
             Raise(Form, "cmdSavetoDatabase")
             Quit(Form)
             Assert.Empty(Answers.Said)
@@ -366,14 +336,14 @@ Public Class FormsTests
         ' Opened again: the values are back, and the export is edited through its menu.
         Using Answers As New Answers
             Dim Form As Items = Shown(New Items(Data.Dal, Data.Group, Job, False, False, ItemId, True, True))
-            Ctl(Of ListBox)(Form, "lstParmsList").SelectedItem = "Region"
-            Assert.Equal("North", CStr(Ctl(Of DataGridView)(Form, "grdParameters").Rows(0).Cells(0).Value))
-            Ctl(Of DataGridView)(Form, "grdExports").Rows(0).Selected = True
+            Part(Of ListBox)(Form, "lstParmsList").SelectedItem = "Region"
+            Assert.Equal("North", CStr(Part(Of DataGridView)(Form, "grdParameters").Rows(0).Cells(0).Value))
+            Part(Of DataGridView)(Form, "grdExports").Rows(0).Selected = True
             Answers.OnDialog = Sub(Dialog As Form)
-                                   Ctl(Of RadioButton)(Dialog, "optAttachCSV").Checked = True
+                                   Part(Of RadioButton)(Dialog, "optAttachCSV").Checked = True
                                    Raise(Dialog, "cmdSave_Click")
                                End Sub
-            Ctl(Of ToolStripMenuItem)(Form, "mnuExportEdit").PerformClick()
+            Part(Of ToolStripMenuItem)(Form, "mnuExportEdit").PerformClick()
             Quit(Form)
             Assert.Empty(Answers.Said)
         End Using
@@ -393,16 +363,16 @@ Public Class FormsTests
     Public Sub ExportOfEachFormatIsStoredAndLoadedBack(ByVal Format As String, ByVal Extension As String)
         Dim Item As Short = NewItem(NewJob(SDL.JobType.Normal, SDL.ExportType.Email))
         Dim Form As Export = Shown(New Export(Data.Dal, Data.Group, 0, Item, 0))
-        Dim Id As Short = Ctl(Of Short)(Form, "CLS_ExportIDNum")
-        Ctl(Of RadioButton)(Form, "optAttach" & Format).Checked = True
-        If Format = "CSV" Then Ctl(Of CheckBox)(Form, "chkSeparatorTab").Checked = True
+        Dim Id As Short = Part(Of Short)(Form, "CLS_ExportIDNum")
+        Part(Of RadioButton)(Form, "optAttach" & Format).Checked = True
+        If Format = "CSV" Then Part(Of CheckBox)(Form, "chkSeparatorTab").Checked = True
         Raise(Form, "cmdApply_Click")
         Quit(Form)
         Dim Saved As SDL.ExportObject = Data.Dal.GetExportObject(Id)
         Assert.Equal("Attachment." & Extension, Saved.FileName)
         If Format = "CSV" Then Assert.Equal(11, CInt(Saved.Separator))
         Dim Again As Export = Shown(New Export(Data.Dal, Data.Group, 0, Item, Id))
-        Assert.True(Ctl(Of RadioButton)(Again, "optAttach" & Format).Checked)
+        Assert.True(Part(Of RadioButton)(Again, "optAttach" & Format).Checked)
         Quit(Again)
     End Sub
 
@@ -410,13 +380,13 @@ Public Class FormsTests
     Public Sub SecurePdfPasswordsAreStoredEncrypted()
         Dim Item As Short = NewItem(NewJob(SDL.JobType.Normal, SDL.ExportType.Email))
         Dim Form As Export = Shown(New Export(Data.Dal, Data.Group, 0, Item, 0))
-        Dim Id As Short = Ctl(Of Short)(Form, "CLS_ExportIDNum")
-        Assert.True(Ctl(Of RadioButton)(Form, "optAttachSecurePDF").Enabled)
-        Ctl(Of RadioButton)(Form, "optAttachSecurePDF").Checked = True
-        Ctl(Of RadioButton)(Form, "optSecureUserMaster").Checked = True
-        Ctl(Of TextBox)(Form, "txtSecureMasterPassword").Text = "master-pw"
-        Ctl(Of RadioButton)(Form, "optSecureUserUser").Checked = True
-        Ctl(Of TextBox)(Form, "txtSecureUserPassword").Text = "user-pw"
+        Dim Id As Short = Part(Of Short)(Form, "CLS_ExportIDNum")
+        Assert.True(Part(Of RadioButton)(Form, "optAttachSecurePDF").Enabled)
+        Part(Of RadioButton)(Form, "optAttachSecurePDF").Checked = True
+        Part(Of RadioButton)(Form, "optSecureUserMaster").Checked = True
+        Part(Of TextBox)(Form, "txtSecureMasterPassword").Text = "master-pw"
+        Part(Of RadioButton)(Form, "optSecureUserUser").Checked = True
+        Part(Of TextBox)(Form, "txtSecureUserPassword").Text = "user-pw"
         Raise(Form, "cmdApply_Click")
         Quit(Form)
         Dim Saved As SDL.ExportObject = Data.Dal.GetExportObject(Id)
@@ -426,7 +396,7 @@ Public Class FormsTests
         Assert.Equal("master-pw", Data.Dal.DecryptData(Saved.MasterPassword, Key))
         Assert.Equal("user-pw", Data.Dal.DecryptData(Saved.UserPassword, Key))
         Dim Again As Export = Shown(New Export(Data.Dal, Data.Group, 0, Item, Id))
-        Assert.Equal("master-pw", Ctl(Of TextBox)(Again, "txtSecureMasterPassword").Text)
+        Assert.Equal("master-pw", Part(Of TextBox)(Again, "txtSecureMasterPassword").Text)
         Quit(Again)
     End Sub
 
@@ -448,11 +418,11 @@ Public Class FormsTests
     <Fact>
     Public Sub ReportGroupAppliedTwiceIsAddedOnceAndRenamed()
         Dim Form As ReportGroup = Shown(New ReportGroup(Data.Dal, 0))
-        Ctl(Of TextBox)(Form, "txtGroupName").Text = "Monthly"
-        Ctl(Of TextBox)(Form, "txtGroupDescription").Text = "month end"
+        Part(Of TextBox)(Form, "txtGroupName").Text = "Monthly"
+        Part(Of TextBox)(Form, "txtGroupDescription").Text = "month end"
         Raise(Form, "cmdApply_Click")
         Raise(Form, "cmdApply_Click")
-        Ctl(Of TextBox)(Form, "txtGroupName").Text = "Month end"
+        Part(Of TextBox)(Form, "txtGroupName").Text = "Month end"
         Raise(Form, "cmdSave_Click")
         Form.Dispose()
         Dim Names As List(Of String) = Data.Dal.GetAllRPTGroups.Tables(0).Rows.Cast(Of DataRow).Select(Function(Row) CStr(Row("Name"))).ToList
@@ -460,7 +430,7 @@ Public Class FormsTests
         Assert.Single(Names, "Month end")
         Dim Id As Short = CShort(Data.Dal.GetAllRPTGroups.Tables(0).Select("Name = 'Month end'")(0)("ID Num"))
         Dim Again As ReportGroup = Shown(New ReportGroup(Data.Dal, Id))
-        Assert.Equal("month end", Ctl(Of TextBox)(Again, "txtGroupDescription").Text)
+        Assert.Equal("month end", Part(Of TextBox)(Again, "txtGroupDescription").Text)
         Again.Dispose()
     End Sub
 
@@ -469,16 +439,16 @@ Public Class FormsTests
         Dim Id As Short
         Using New Answers With {.FilePath = Data.ReportFile}
             Dim Form As ReportObject = Shown(New ReportObject(Data.Dal, 0))
-            Id = Ctl(Of Short)(Form, "cls_RPTIDNum")
+            Id = Part(Of Short)(Form, "cls_RPTIDNum")
             Raise(Form, "Open_Report")
-            Assert.Equal("Sales", Ctl(Of TextBox)(Form, "txtReportName").Text)
-            Assert.Equal("Main Report", Ctl(Of TextBox)(Form, "txtConnSource").Text)
-            Assert.Equal("Sales", Ctl(Of TextBox)(Form, "txtConnDatabase").Text)
-            Ctl(Of TextBox)(Form, "txtConnPasswordDB").Text = "secret"
-            Raise(Form, "UpdateButtonStatus", Ctl(Of Button)(Form, "cmdNextConn"))
-            Assert.Equal("Sub Report", Ctl(Of TextBox)(Form, "txtConnSource").Text)
-            Assert.Equal("Lines", Ctl(Of TextBox)(Form, "txtConnDatabase").Text)
-            Assert.True(Ctl(Of CheckBox)(Form, "chkConnTrustedDB").Checked)
+            Assert.Equal("Sales", Part(Of TextBox)(Form, "txtReportName").Text)
+            Assert.Equal("Main Report", Part(Of TextBox)(Form, "txtConnSource").Text)
+            Assert.Equal("Sales", Part(Of TextBox)(Form, "txtConnDatabase").Text)
+            Part(Of TextBox)(Form, "txtConnPasswordDB").Text = "secret"
+            Raise(Form, "UpdateButtonStatus", Part(Of Button)(Form, "cmdNextConn"))
+            Assert.Equal("Sub Report", Part(Of TextBox)(Form, "txtConnSource").Text)
+            Assert.Equal("Lines", Part(Of TextBox)(Form, "txtConnDatabase").Text)
+            Assert.True(Part(Of CheckBox)(Form, "chkConnTrustedDB").Checked)
             Raise(Form, "cmdSave_Click")
             Form.Dispose()
         End Using
@@ -494,10 +464,10 @@ Public Class FormsTests
         Dim Said As New Answers("Do you want to save this Item?", DialogResult.No)
         Using Said
             Dim Form As ReportObject = Shown(New ReportObject(Data.Dal, 0))
-            Id = Ctl(Of Short)(Form, "cls_RPTIDNum")
-            Ctl(Of TextBox)(Form, "txtRPTLocation").Text = Path.Combine(Data.Folder, "missing.rpt")
+            Id = Part(Of Short)(Form, "cls_RPTIDNum")
+            Part(Of TextBox)(Form, "txtRPTLocation").Text = Path.Combine(Data.Folder, "missing.rpt")
             Raise(Form, "ScanRPT")
-            Assert.False(Ctl(Of Button)(Form, "cmdSave").Enabled)
+            Assert.False(Part(Of Button)(Form, "cmdSave").Enabled)
             Form.Close()
         End Using
         Assert.Equal({"File not found.", "Do you want to save this Item?"}, Said.Said.ToArray)
@@ -506,62 +476,5 @@ Public Class FormsTests
     End Sub
 
 #End Region
-
-End Class
-
-''' <summary>
-''' Answers the message boxes and dialogs that the forms open while a test runs, and keeps what each message box said.
-''' A message box whose text holds one of the given pieces gets that answer, any other gets OK; the file dialog gets
-''' FilePath; any other dialog is handed to OnDialog once, or else cancelled.
-''' </summary>
-Friend Class Answers
-    Implements IDisposable
-
-    Private ReadOnly Pieces As New List(Of KeyValuePair(Of String, DialogResult))
-    Private WithEvents Ticker As New Timer With {.Interval = 30}
-    Public ReadOnly Said As New List(Of String)
-    Public FilePath As String
-    Public OnDialog As Action(Of Form)
-
-    Public Sub New(ParamArray ByVal PiecesAndAnswers() As Object)
-        For I As Integer = 0 To PiecesAndAnswers.Length - 1 Step 2
-            Pieces.Add(New KeyValuePair(Of String, DialogResult)(CStr(PiecesAndAnswers(I)), CType(PiecesAndAnswers(I + 1), DialogResult)))
-        Next
-        Ticker.Start()
-    End Sub
-
-    Private Sub Ticker_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Ticker.Tick
-        Dim Flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
-        For Each Dialog As Form In Application.OpenForms.Cast(Of Form).ToList()
-            If Not Dialog.Modal OrElse Dialog.Tag Is Me Then Continue For
-            Dialog.Tag = Me
-            Dim TextField As FieldInfo = Dialog.GetType.GetField("msgbox_text", Flags)
-            Dim OwnerField As FieldInfo = Dialog.GetType.GetField("owner", Flags)
-            If TextField IsNot Nothing Then
-                Dim Text As String = CStr(TextField.GetValue(Dialog))
-                Said.Add(Text)
-                Dim Answer As DialogResult = DialogResult.OK
-                For Each Pair As KeyValuePair(Of String, DialogResult) In Pieces
-                    If Text.Contains(Pair.Key) Then Answer = Pair.Value : Exit For
-                Next
-                Dialog.DialogResult = Answer
-            ElseIf OwnerField IsNot Nothing AndAlso TypeOf OwnerField.GetValue(Dialog) Is FileDialog Then
-                Dim FileDialog As FileDialog = CType(OwnerField.GetValue(Dialog), FileDialog)
-                CType(GetType(FileDialog).GetField("fileNameComboBox", Flags).GetValue(FileDialog), Control).Text = FilePath
-                CType(GetType(FileDialog).GetField("openSaveButton", Flags).GetValue(FileDialog), Button).PerformClick()
-            ElseIf OnDialog IsNot Nothing Then
-                ' Run after this tick, so that message boxes the dialog opens are answered by later ticks.
-                Dim Handler As Action(Of Form) = OnDialog
-                OnDialog = Nothing
-                Dialog.BeginInvoke(Handler, Dialog)
-            Else
-                Dialog.BeginInvoke(New MethodInvoker(Sub() Dialog.DialogResult = DialogResult.Cancel))
-            End If
-        Next
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Ticker.Stop()
-    End Sub
 
 End Class

@@ -18,19 +18,11 @@ Public Class OdbcTests
     End Class
 
     Private Shared Data As OdbcData
-    Private Shared SetupError As Exception
     Private ReadOnly Db As TestDatabase
 
     Public Sub New(ByVal Db As TestDatabase)
         Me.Db = Db
-        If Data Is Nothing AndAlso SetupError Is Nothing Then
-            Try
-                Data = MakeData(Db)
-            Catch ex As Exception
-                SetupError = ex
-            End Try
-        End If
-        If SetupError IsNot Nothing Then Throw New InvalidOperationException("The ODBC test data could not be made.", SetupError)
+        Data = Db.Once(Of OdbcData)(AddressOf MakeData)
     End Sub
 
     Private Shared Function MakeData(ByVal Db As TestDatabase) As OdbcData
@@ -47,32 +39,16 @@ Public Class OdbcTests
         ' The customer data the DSN reads: three recipients, two of them in the North. Pooled connections
         ' of other tests to an earlier OdbcData are closed first, so that none writes to the dropped one.
         SqlConnection.ClearAllPools()
-        Using Master As New SqlConnection("server=" & TestDatabase.ServerName & ";user=sa;password=" & TestDatabase.Password)
-            Master.Open()
-            Try
-                Using Command As New SqlCommand("drop database [OdbcData]", Master)
-                    Command.ExecuteNonQuery()
-                End Using
-            Catch ex As SqlException
-            End Try
-            Using Command As New SqlCommand("create database [OdbcData]", Master)
-                Command.ExecuteNonQuery()
-            End Using
-        End Using
-        Using Customers As New SqlConnection("server=" & TestDatabase.ServerName & ";database=OdbcData;user=sa;password=" & TestDatabase.Password)
-            Customers.Open()
-            Using Command As New SqlCommand("create table Recipients (Id int identity(1,1) primary key, Name nvarchar(50), Email nvarchar(100), Region nvarchar(20))", Customers)
-                Command.ExecuteNonQuery()
-            End Using
-            For Each Row As String() In {({"Ann", "North"}), ({"Bob", "South"}), ({"Cid", "North"})}
-                Using Command As New SqlCommand("insert into Recipients (Name, Email, Region) values (@Name, @Email, @Region)", Customers)
-                    Command.Parameters.AddWithValue("@Name", Row(0))
-                    Command.Parameters.AddWithValue("@Email", Row(0).ToLower & "." & D.Token & "@example.test")
-                    Command.Parameters.AddWithValue("@Region", Row(1))
-                    Command.ExecuteNonQuery()
-                End Using
-            Next
-        End Using
+        Try
+            TestDatabase.Scalar("master", "drop database [OdbcData]")
+        Catch ex As SqlException
+        End Try
+        TestDatabase.Scalar("master", "create database [OdbcData]")
+        TestDatabase.Scalar("OdbcData", "create table Recipients (Id int identity(1,1) primary key, Name nvarchar(50), Email nvarchar(100), Region nvarchar(20))")
+        For Each Row As String() In {({"Ann", "North"}), ({"Bob", "South"}), ({"Cid", "North"})}
+            TestDatabase.Scalar("OdbcData", "insert into Recipients (Name, Email, Region) values (@Name, @Email, @Region)",
+                                "@Name", Row(0), "@Email", Row(0).ToLower & "." & D.Token & "@example.test", "@Region", Row(1))
+        Next
 
         D.StatementRpt = TestDatabase.NewReport(D.Dal, Path.Combine(D.Folder, "reports", "Statement.rpt"), {
             "[report]", "name = Statement", "records = 1",

@@ -27,7 +27,7 @@ Public Class RunNowTests
     End Sub
 
     Private Function RunNowFlag() As Integer
-        Return CInt(Db.Scalar(Name, "select count(*) from Syrotor_ProGrp where RunNow = 1 and ProGrpIDNum = " & GroupID))
+        Return CInt(Db.Scalar(Name, "select count(*) from Syrotor_ProGrp where RunNow = 1 and ProGrpIDNum = @Group", "@Group", GroupID))
     End Function
 
     <Fact>

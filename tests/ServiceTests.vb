@@ -67,12 +67,8 @@ Public Class ServiceTests
         Return File.Exists(Path.Combine(Output(Group), "Stock.txt"))
     End Function
 
-    Private Function Value(ByVal Query As String) As Object
-        Return Db.Scalar(Name, Query)
-    End Function
-
     Private Function NextRun(ByVal Group As Short) As Date
-        Return CDate(Value("select NextRunDate from Syrotor_ProGrp_Schedule where ProGrpIDNum = " & Group))
+        Return CDate(Db.Scalar(Name, "select NextRunDate from Syrotor_ProGrp_Schedule where ProGrpIDNum = @Group", "@Group", Group))
     End Function
 
     ''' <summary>Runs Service1's method Method (private or protected) with Args.</summary>
@@ -145,7 +141,7 @@ Public Class ServiceTests
         Assert.Equal(SDL.ClientLevels.Service, ServiceDal().clsCurrentSoftwareState.ClientLevel)
         Assert.True(Watcher.IsAlive)
         ' Its row: this computer at the Service level, beside the Master row of the programs.
-        Assert.Equal(2, CInt(Value("select count(*) from Syrotor_Config_Users")))
+        Assert.Equal(2, CInt(Db.Scalar(Name, "select count(*) from Syrotor_Config_Users")))
         Assert.True(Dal.StartClient(SDL.ClientLevels.Service))
         Assert.Equal(SDL.ClientLevels.Service, Dal.clsCurrentSoftwareState.ClientLevel)
         Assert.Equal(ServiceDal().clsCurrentSoftwareState.ClientIDNum, Dal.clsCurrentSoftwareState.ClientIDNum)
@@ -158,7 +154,7 @@ Public Class ServiceTests
         Assert.True(Dal.PutPublicData())
         Connect()
         Assert.True(NextRun(Late) > Date.Now)
-        Assert.True(CDate(Value("select NextRunDate from Syrotor_ProGrp where ProGrpIDNum = " & Late)) > Date.Now)
+        Assert.True(CDate(Db.Scalar(Name, "select NextRunDate from Syrotor_ProGrp where ProGrpIDNum = @Group", "@Group", Late)) > Date.Now)
         Assert.False(Exported(Late))
     End Sub
 
@@ -170,7 +166,7 @@ Public Class ServiceTests
         Connect()
         Assert.True(Exported(Late))
         Assert.True(NextRun(Late) > Date.Now)
-        Assert.Equal(1, CInt(Value("select NumberOfRuns from Syrotor_ProGrp where ProGrpIDNum = " & Late)))
+        Assert.Equal(1, CInt(Db.Scalar(Name, "select NumberOfRuns from Syrotor_ProGrp where ProGrpIDNum = @Group", "@Group", Late)))
     End Sub
 
     <Fact>
@@ -185,8 +181,8 @@ Public Class ServiceTests
         Dim Worker As Thread = CType(Member("CLS_ProcessGroupThreads"), Thread())(0)
         Assert.StartsWith(Due & "|", Worker.Name)
         Assert.True(NextRun(Due) > Date.Now)
-        Assert.Equal(0, CInt(Value("select Status from Syrotor_ProGrp_Schedule where ProGrpIDNum = " & Due)))
-        Assert.Equal(CInt(SDL.GroupStatus.Normal), CInt(Value("select Status from Syrotor_ProGrp where ProGrpIDNum = " & Due)))
+        Assert.Equal(0, CInt(Db.Scalar(Name, "select Status from Syrotor_ProGrp_Schedule where ProGrpIDNum = @Group", "@Group", Due)))
+        Assert.Equal(CInt(SDL.GroupStatus.Normal), CInt(Db.Scalar(Name, "select Status from Syrotor_ProGrp where ProGrpIDNum = @Group", "@Group", Due)))
         Assert.Equal(Date.MinValue, CDate(Member("CLS_CurrentLookBackTime")))
     End Sub
 
@@ -199,10 +195,10 @@ Public Class ServiceTests
         Using Program As Process = Process.Start(Start)
             Assert.True(Program.WaitForExit(60000), "RunNow did not end by itself")
         End Using
-        Assert.Equal(1, CInt(Value("select RunNow from Syrotor_ProGrp where ProGrpIDNum = " & Group)))
+        Assert.Equal(1, CInt(Db.Scalar(Name, "select RunNow from Syrotor_ProGrp where ProGrpIDNum = @Group", "@Group", Group)))
         Poll()
         Assert.True(Exported(Group))
-        Assert.Equal(0, CInt(Value("select RunNow from Syrotor_ProGrp where ProGrpIDNum = " & Group)))
+        Assert.Equal(0, CInt(Db.Scalar(Name, "select RunNow from Syrotor_ProGrp where ProGrpIDNum = @Group", "@Group", Group)))
         ' A run now leaves the schedule as it was.
         Assert.Equal(Scheduled, NextRun(Group))
     End Sub
@@ -242,7 +238,7 @@ Public Class ServiceTests
         Assert.True(Started)
         Dim Worker As Thread = CType(Member("CLS_ProcessGroupThreads"), Thread())(0)
         Assert.False(Worker.IsAlive)
-        Assert.Equal(1, CInt(Value("select count(*) from Syrotor_Config_Events where IDNum = " & Group & " and Module = 'SM' and Description = 'Hang time reached, aborting thread.'")))
+        Assert.Equal(1, CInt(Db.Scalar(Name, "select count(*) from Syrotor_Config_Events where IDNum = @Group and Module = 'SM' and Description = 'Hang time reached, aborting thread.'", "@Group", Group)))
         Assert.False(Exported(Group))
     End Sub
 
@@ -251,7 +247,7 @@ Public Class ServiceTests
         Connect(LeaveTimer:=True)
         Run("OnPause")
         Assert.False(ServiceTimer("MainTimer").Enabled)
-        Assert.Equal("Service paused", CStr(Value("select ProcessActivity from Syrotor_Config")))
+        Assert.Equal("Service paused", CStr(Db.Scalar(Name, "select ProcessActivity from Syrotor_Config")))
         Run("OnContinue")
         Assert.True(ServiceTimer("MainTimer").Enabled)
         ServiceTimer("MainTimer").Enabled = False
@@ -263,7 +259,7 @@ Public Class ServiceTests
         Run("OnStop")
         Assert.True(Watcher.Join(5000))
         Assert.False(ServiceTimer("MainTimer").Enabled)
-        Assert.Equal("Service stopped", CStr(Value("select ProcessActivity from Syrotor_Config")))
+        Assert.Equal("Service stopped", CStr(Db.Scalar(Name, "select ProcessActivity from Syrotor_Config")))
     End Sub
 
     <Fact>

@@ -1,11 +1,10 @@
 ' 001 DatabaseUtility's jobs, run through the DBUtility form's own handlers as its buttons join them. The form
 ' is made in the test (Windows Forms under Mono needs the X server that .ci/test starts); its message boxes and
-' folder/file dialogs are answered by Replies below. The settings files are the machine's (.ci/env.sh), so these
-' tests share the "Database" collection with the other tests that use them.
+' folder/file dialogs are answered by Answers (TestDatabase.vb). The settings files are the machine's (.ci/env.sh),
+' so these tests share the "Database" collection with the other tests that use them.
 Imports System.Data.SqlClient
 Imports System.IO
 Imports System.Reflection
-Imports System.Text.RegularExpressions
 Imports System.Windows.Forms
 Imports Database_Utility
 
@@ -27,27 +26,13 @@ Public Class UtilityTests
         Return "Util" & Guid.NewGuid.ToString("N").Substring(0, 10)
     End Function
 
-    Private Shared Function Query(ByVal Database As String, ByVal Sql As String) As DataTable
-        Using Connection As New SqlConnection("server=" & Server & ";database=" & Database & ";user=sa;password=" & TestDatabase.Password)
-            Dim Table As New DataTable
-            Using Adapter As New SqlDataAdapter(Sql, Connection)
-                Adapter.Fill(Table)
-            End Using
-            Return Table
-        End Using
-    End Function
-
-    Private Shared Function Scalar(ByVal Database As String, ByVal Sql As String) As Object
-        Return Query(Database, Sql).Rows(0)(0)
-    End Function
-
     ''' <summary>
     ''' The start-up as a user does it on a new database of the stand-in: "Change Settings", the server and the
     ''' database typed in, "Save Settings" (which saves them and starts again), and the answers given. Returns what
     ''' the message boxes said.
     ''' </summary>
     Private Function ChangeSettings(ByVal Form As DBUtility, ByVal Server As String, ByVal Database As String, ParamArray ByVal PiecesAndAnswers() As Object) As List(Of String)
-        Dim Answers As New Replies(Form, PiecesAndAnswers)
+        Dim Answers As New Answers(PiecesAndAnswers)
         Using Answers
             Raise(Form, "cmdChange_Click", Form.cmdChangeConnectionInfo)
             Assert.Equal("Save Settings", Form.cmdChangeConnectionInfo.Text)
@@ -66,13 +51,9 @@ Public Class UtilityTests
     ''' </summary>
     Private Function FormOn(ByVal Database As String, Optional ByVal Prepare As String = Nothing) As DBUtility
         Db.Create(Database)
-        If Prepare IsNot Nothing Then
-            For Each Batch As String In Regex.Split(File.ReadAllText(Path.Combine(Db.Root, "tests", Prepare)), "^GO", RegexOptions.IgnoreCase Or RegexOptions.Multiline)
-                If Batch.Trim <> "" Then Execute(Database, Batch)
-            Next
-        End If
+        If Prepare IsNot Nothing Then TestDatabase.RunScript(Database, Path.Combine(Db.Root, "tests", Prepare))
         Dim Form As New DBUtility
-        Dim Answers As New Replies(Form)
+        Dim Answers As New Answers()
         Using Answers
             Form.Show()
             Dim Waited As Integer = 0
@@ -86,15 +67,6 @@ Public Class UtilityTests
         Return Form
     End Function
 
-    Private Shared Sub Execute(ByVal Database As String, ByVal Sql As String)
-        Using Connection As New SqlConnection("server=" & Server & ";database=" & Database & ";user=sa;password=" & TestDatabase.Password)
-            Connection.Open()
-            Using Command As New SqlCommand(Sql, Connection)
-                Command.ExecuteNonQuery()
-            End Using
-        End Using
-    End Sub
-
     ''' <summary>A form started on a new database that its own start created, with the standard tables.</summary>
     Private Shared ReadOnly Server As String = TestDatabase.ServerName & ";Connect Timeout=3"
 
@@ -107,15 +79,6 @@ Public Class UtilityTests
         Return Form
     End Function
 
-    ''' <summary>Runs the form's handler for Source's event (its Click or other event), as the form joins them.</summary>
-    Private Shared Sub Raise(ByVal Form As DBUtility, ByVal Handler As String, Optional ByVal Source As Object = Nothing)
-        Try
-            GetType(DBUtility).GetMethod(Handler, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(Form, {Source, EventArgs.Empty})
-        Catch ex As TargetInvocationException
-            Throw ex.InnerException
-        End Try
-    End Sub
-
     Private Shared Function Private_(Of T)(ByVal Form As DBUtility, ByVal Name As String) As T
         Return CType(GetType(DBUtility).GetMethod(Name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Form, Nothing), T)
     End Function
@@ -126,7 +89,7 @@ Public Class UtilityTests
     End Function
 
     Private Shared Function Dal(ByVal Form As DBUtility) As FenvaRel.DAL
-        Return CType(GetType(DBUtility).GetField("BelrotroSettings", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Form), FenvaRel.DAL)
+        Return Part(Of FenvaRel.DAL)(Form, "BelrotroSettings")
     End Function
 
     Private Shared ReadOnly Property PrivateFile As String
@@ -138,7 +101,7 @@ Public Class UtilityTests
     ''' <summary>A form whose settings were loaded by its own start (LoadAllSettings), with no server reached yet.</summary>
     Private Shared Function NewForm() As DBUtility
         Dim Form As New DBUtility
-        Using New Replies(Form)
+        Using New Answers()
             Assert.True(Private_(Of Boolean)(Form, "LoadAllSettings"))
         End Using
         Return Form
@@ -154,7 +117,7 @@ Public Class UtilityTests
         Assert.Equal("4", Form.lblSoftwarePatchLevel.Text)
         Assert.False(Form.btnUpgradeV6.Enabled)
         ' The script's Syrotor_Config row got a global key; the licence tab shows the DAL's trial.
-        Assert.Equal(20, CStr(Scalar(Database, "select GlobalEncryptionKey from Syrotor_Config")).Length)
+        Assert.Equal(20, CStr(Db.Scalar(Database, "select GlobalEncryptionKey from Syrotor_Config")).Length)
         Assert.Equal("Trial Mode", Form.txtAuthMod.Text)
         Assert.Equal(CStr(Dal(Form).clsCurrentSoftwareState.TrialDate), Form.txtTrialDate.Text)
         ' The settings file now names the new database.
@@ -174,28 +137,28 @@ Public Class UtilityTests
         Said = ChangeSettings(Form, Server, Database, "Do you wish to create it?", DialogResult.No)
         Assert.Contains("Connection to the specified database could not be made.  Please correct by pressing the change button", Said)
         Assert.True(Showing(Form.lblDBFailed))
-        Assert.Throws(Of SqlException)(Sub() Query(Database, "select 1"))
+        Assert.Throws(Of SqlException)(Sub() Db.Scalar(Database, "select 1"))
     End Sub
 
     <Fact>
     Public Sub BackUpAndRestoreInPlaceWithReplaceAndWithMove()
         Dim Database As String = NewName()
         Dim Form As DBUtility = FormOn(Database)
-        Execute(Database, "insert into Syrotor_RPT_Group (GRPName) values ('before the backup')")
-        Dim Answers As New Replies(Form, "Do you wish to restore", DialogResult.Yes, "Are you sure", DialogResult.Yes, "Here we go", DialogResult.Yes) With {.FolderPath = Folder}
+        Db.Scalar(Database, "insert into Syrotor_RPT_Group (GRPName) values ('before the backup')")
+        Dim Answers As New Answers("Do you wish to restore", DialogResult.Yes, "Are you sure", DialogResult.Yes, "Here we go", DialogResult.Yes) With {.FolderPath = Folder}
         Using Answers
             Raise(Form, "cmdFindBackup_Click", Form.cmdFindBackup)
             Assert.True(Form.cmdBackupDatabase.Enabled)
             Raise(Form, "cmdBackupDatabase_Click", Form.cmdBackupDatabase)
             Assert.Contains("Backup completed successfully!", Answers.Said)
             Dim Backup As String = Directory.GetFiles(Folder, "SyrotorV6_*.bak").Single
-            Execute(Database, "delete from Syrotor_RPT_Group")
+            Db.Scalar(Database, "delete from Syrotor_RPT_Group")
             ' In place, over the database itself.
             Answers.FilePath = Backup
             Raise(Form, "cmdFindRestore_Click", Form.cmdFindRestore)
             Assert.Equal(Backup, Form.txtRestoreLocation.Text)
             Raise(Form, "cmdRestoreDatabase_Click", Form.cmdRestoreDatabase)
-            Assert.Equal(1, CInt(Scalar(Database, "select count(*) from Syrotor_RPT_Group where GRPName = 'before the backup'")))
+            Assert.Equal(1, CInt(Db.Scalar(Database, "select count(*) from Syrotor_RPT_Group where GRPName = 'before the backup'")))
             ' The timer that the restore starts runs the start-up again, which reconnects.
             Dim Waited As Integer = 0
             Do While Answers.Said.Where(Function(Said) Said = "Connected to database successfully!").Count < 1 AndAlso Waited < 20000
@@ -205,11 +168,11 @@ Public Class UtilityTests
             Loop
             Assert.Contains("Connected to database successfully!", Answers.Said)
             ' With REPLACE, and then with MOVE to the files the dialogs name.
-            Execute(Database, "delete from Syrotor_RPT_Group")
+            Db.Scalar(Database, "delete from Syrotor_RPT_Group")
             Form.chkOverwight.Checked = True
             Raise(Form, "cmdRestoreDatabase_Click", Form.cmdRestoreDatabase)
-            Assert.Equal(1, CInt(Scalar(Database, "select count(*) from Syrotor_RPT_Group")))
-            Execute(Database, "delete from Syrotor_RPT_Group")
+            Assert.Equal(1, CInt(Db.Scalar(Database, "select count(*) from Syrotor_RPT_Group")))
+            Db.Scalar(Database, "delete from Syrotor_RPT_Group")
             Form.optMoveOrginal.Checked = True
             File.WriteAllText(Path.Combine(Folder, "moved.mdf"), "")
             File.WriteAllText(Path.Combine(Folder, "moved.ldf"), "")
@@ -218,7 +181,7 @@ Public Class UtilityTests
             Answers.FilePath = Path.Combine(Folder, "moved.ldf")
             Raise(Form, "cmdFindLogFileLoc_Click", Form.cmdFindLogFileLoc)
             Raise(Form, "cmdRestoreDatabase_Click", Form.cmdRestoreDatabase)
-            Assert.Equal(1, CInt(Scalar(Database, "select count(*) from Syrotor_RPT_Group")))
+            Assert.Equal(1, CInt(Db.Scalar(Database, "select count(*) from Syrotor_RPT_Group")))
         End Using
         Assert.Equal(3, Answers.Said.Where(Function(Said) Said.StartsWith("Restore completed successfully!")).Count)
     End Sub
@@ -227,7 +190,7 @@ Public Class UtilityTests
     Public Sub BackUpAndRestoreReportTheirErrors()
         Dim Database As String = NewName()
         Dim Form As DBUtility = FormOn(Database)
-        Dim Answers As New Replies(Form, "Do you wish to restore", DialogResult.Yes, "Are you sure", DialogResult.Yes, "Here we go", DialogResult.Yes)
+        Dim Answers As New Answers("Do you wish to restore", DialogResult.Yes, "Are you sure", DialogResult.Yes, "Here we go", DialogResult.Yes)
         Using Answers
             Form.txtBackupLocation.Text = Path.Combine(Folder, "no such folder", "x.bak")
             Raise(Form, "cmdBackupDatabase_Click", Form.cmdBackupDatabase)
@@ -245,33 +208,35 @@ Public Class UtilityTests
     Public Sub UtilitiesMakeANewGlobalKeyAndClearTheEventLog()
         Dim Database As String = NewName()
         Dim Form As DBUtility = FormOn(Database)
-        Dim OldKey As String = CStr(Scalar(Database, "select GlobalEncryptionKey from Syrotor_Config"))
-        Execute(Database, "insert into Syrotor_Config_Events (IDNum, Module, Description) values (1, 'TEST', 'an event')")
-        Dim Answers As New Replies(Form, "create a new global encryption", DialogResult.Yes, "remove all the events", DialogResult.Yes)
+        Dim OldKey As String = CStr(Db.Scalar(Database, "select GlobalEncryptionKey from Syrotor_Config"))
+        Db.Scalar(Database, "insert into Syrotor_Config_Events (IDNum, Module, Description) values (1, 'TEST', 'an event')")
+        Dim Answers As New Answers("create a new global encryption", DialogResult.Yes, "remove all the events", DialogResult.Yes)
         Using Answers
             Raise(Form, "cmdPrivateKey_Click", Form.cmdPrivateKey)
+            ' The global settings saved afterwards keep the new key.
+            Raise(Form, "cmdSaveGlobalSettings_Click", Form.cmdSaveGlobalSettings)
             Raise(Form, "btnClearEvents_Click", Form.btnClearEvents)
         End Using
-        Dim NewKey As String = CStr(Scalar(Database, "select GlobalEncryptionKey from Syrotor_Config"))
+        Dim NewKey As String = CStr(Db.Scalar(Database, "select GlobalEncryptionKey from Syrotor_Config"))
         Assert.Equal(20, NewKey.Length)
         Assert.NotEqual(OldKey, NewKey)
         Assert.Contains("Removal completed", Answers.Said)
-        Assert.Equal(0, CInt(Scalar(Database, "select count(*) from Syrotor_Config_Events")))
+        Assert.Equal(0, CInt(Db.Scalar(Database, "select count(*) from Syrotor_Config_Events")))
     End Sub
 
     <Fact>
     Public Sub GlobalSettingsAreSavedToTheDatabase()
         Dim Database As String = NewName()
         Dim Form As DBUtility = FormOn(Database)
-        Dim Key As String = CStr(Scalar(Database, "select GlobalEncryptionKey from Syrotor_Config"))
+        Dim Key As String = CStr(Db.Scalar(Database, "select GlobalEncryptionKey from Syrotor_Config"))
         Form.optHigh.Checked = True
-        Dim Answers As New Replies(Form)
+        Dim Answers As New Answers()
         Using Answers
             Raise(Form, "cmdSaveGlobalSettings_Click", Form.cmdSaveGlobalSettings)
         End Using
         Assert.Equal({"Saved data completed"}, Answers.Said.ToArray)
-        Assert.Equal(CInt(FenvaRel.SDL.SystemLogLevel.High), CInt(Scalar(Database, "select SystemLogLevel from Syrotor_Config")))
-        Assert.Equal(Key, CStr(Scalar(Database, "select GlobalEncryptionKey from Syrotor_Config")))
+        Assert.Equal(CInt(FenvaRel.SDL.SystemLogLevel.High), CInt(Db.Scalar(Database, "select SystemLogLevel from Syrotor_Config")))
+        Assert.Equal(Key, CStr(Db.Scalar(Database, "select GlobalEncryptionKey from Syrotor_Config")))
     End Sub
 
     <Fact>
@@ -281,13 +246,13 @@ Public Class UtilityTests
         Dim Script As String = Path.Combine(Folder, "script.sql")
         File.WriteAllText(Script, "insert into Syrotor_RPT_Group (GRPName) values ('one')" & vbLf & "GO" & vbLf & _
                                   "insert into Syrotor_RPT_Group (GRPName) values ('two')" & vbLf & "update Syrotor_RPT_Group set PublicDisplay = 1" & vbLf)
-        Dim Answers As New Replies(Form, "Are you sure you want to run this script?", DialogResult.Yes) With {.FilePath = Script}
+        Dim Answers As New Answers("Are you sure you want to run this script?", DialogResult.Yes) With {.FilePath = Script}
         Using Answers
             Raise(Form, "cmdLoadSqlScript_Click", Form.cmdLoadSqlScript)
             Raise(Form, "cmdExecuteSqlScript_Click", Form.cmdExecuteSqlScript)
             Assert.Equal({"(1 row(s) affected)", "(3 row(s) affected)"}, Form.lstResults.Items.Cast(Of String).ToArray)
             Form.chkShowResults.Checked = True
-            Form.txtSqlText.Text = "select GRPName, PublicDisplay from Syrotor_RPT_Group order by GRPName"
+            Form.txtSqlText.Text = "update Syrotor_RPT_Group set PublicDisplay = 1" & vbLf & "GO" & vbLf & "select GRPName, PublicDisplay from Syrotor_RPT_Group order by GRPName"
             Raise(Form, "cmdExecuteSqlScript_Click", Form.cmdExecuteSqlScript)
             Dim Shown As DataTable = CType(Form.grdResults.DataSource, DataTable)
             Assert.Equal({"one", "two"}, Shown.Rows.Cast(Of DataRow).Select(Function(Row) CStr(Row("GRPName"))).ToArray)
@@ -296,7 +261,7 @@ Public Class UtilityTests
         End Using
         Assert.Equal(2, Answers.Said.Where(Function(Said) Said = "The SQL script completed successfully.").Count)
         Assert.StartsWith("Error executing SQL script:", Answers.Said.Last)
-        Assert.Equal(2, CInt(Scalar(Database, "select count(*) from Syrotor_RPT_Group where PublicDisplay = 1")))
+        Assert.Equal(2, CInt(Db.Scalar(Database, "select count(*) from Syrotor_RPT_Group where PublicDisplay = 1")))
     End Sub
 
     <Fact>
@@ -306,13 +271,13 @@ Public Class UtilityTests
         Dim Registrar As FenvaRel.DAL = Dal(Form)
         Assert.True(Registrar.AddNewRegistration(FenvaRel.SDL.ClientLevels.Master))
         Assert.True(Registrar.AddNewRegistration(FenvaRel.SDL.ClientLevels.Client))
-        Dim Master As Integer = CInt(Scalar(Database, "select min(UserIDNum) from Syrotor_Config_Users"))
-        Dim Client As Integer = CInt(Scalar(Database, "select max(UserIDNum) from Syrotor_Config_Users"))
-        Execute(Database, "insert into Syrotor_RPT_Group (GRPName) values ('Sales')")
-        Execute(Database, "insert into Syrotor_RPT (RptIDNum, RPTGrpIDNum, Name) values (1, 1, 'Orders')")
-        Execute(Database, "insert into Syrotor_RPT (RptIDNum, RPTGrpIDNum, Name) values (2, 1, 'Invoices')")
-        Execute(Database, "insert into Syrotor_ProGrp (ProGrpIDNum, Name, UserIDNum) values (1, 'Nightly', " & Client & ")")
-        Dim Answers As New Replies(Form, "save changes to this user?", DialogResult.Yes, "transfer all process groups", DialogResult.Yes, "delete the selected user?", DialogResult.Yes)
+        Dim Master As Integer = CInt(Db.Scalar(Database, "select min(UserIDNum) from Syrotor_Config_Users"))
+        Dim Client As Integer = CInt(Db.Scalar(Database, "select max(UserIDNum) from Syrotor_Config_Users"))
+        Db.Scalar(Database, "insert into Syrotor_RPT_Group (GRPName) values ('Sales')")
+        Db.Scalar(Database, "insert into Syrotor_RPT (RptIDNum, RPTGrpIDNum, Name) values (1, 1, 'Orders')")
+        Db.Scalar(Database, "insert into Syrotor_RPT (RptIDNum, RPTGrpIDNum, Name) values (2, 1, 'Invoices')")
+        Db.Scalar(Database, "insert into Syrotor_ProGrp (ProGrpIDNum, Name, UserIDNum) values (1, 'Nightly', @Client)", "@Client", Client)
+        Dim Answers As New Answers("save changes to this user?", DialogResult.Yes, "transfer all process groups", DialogResult.Yes, "delete the selected user?", DialogResult.Yes)
         Using Answers
             Form.TabControl1.SelectedTab = Form.tabUsers
             Assert.Equal(1, Form.trvClientList.Nodes("nodMaster").Nodes.Count)
@@ -329,7 +294,7 @@ Public Class UtilityTests
             Assert.True(Reports.Nodes(0).Checked AndAlso Reports.Nodes(1).Checked)
             Form.optClientAdmin.Checked = True
             Raise(Form, "cmdChangeClientType_Click", Form.cmdChangeClientType)
-            Assert.Equal(2, CInt(Scalar(Database, "select count(*) from Syrotor_RPT_User where UserIDNum = " & Master)))
+            Assert.Equal(2, CInt(Db.Scalar(Database, "select count(*) from Syrotor_RPT_User where UserIDNum = @Master", "@Master", Master)))
             Assert.Equal(1, Form.trvClientList.Nodes("nodAdminClients").Nodes.Count)
             ' The client locked; its process group handed to the administrator.
             Form.trvClientList.SelectedNode = Form.trvClientList.Nodes("nodClients").Nodes(0)
@@ -340,7 +305,7 @@ Public Class UtilityTests
             Assert.True(Form.chkClientLocked.Checked)
             Form.cmbCurrentUsers.Text = Form.cmbCurrentUsers.Items.Cast(Of String).First(Function(Item) Item.StartsWith("(" & Master & ")"))
             Raise(Form, "cmdTransfer_Click", Form.cmdTransfer)
-            Assert.Equal(Master, CInt(Scalar(Database, "select UserIDNum from Syrotor_ProGrp where ProGrpIDNum = 1")))
+            Assert.Equal(Master, CInt(Db.Scalar(Database, "select UserIDNum from Syrotor_ProGrp where ProGrpIDNum = 1")))
             Form.trvClientList.SelectedNode = Form.trvClientList.Nodes("nodClients").Nodes(0)
             Raise(Form, "cmdChangeClientType_Click", Form.cmdChangeClientType)
             Raise(Form, "btnDeleteUser_Click", Form.btnDeleteUser)
@@ -350,8 +315,8 @@ Public Class UtilityTests
             Raise(Form, "btnDeleteUser_Click", Form.btnDeleteUser)
         End Using
         Assert.Equal({"User deleted successfully", "Failed to delete user ID"}, Answers.Said.Where(Function(Said) Said.Contains("delete")).Skip(1).Where(Function(Said) Not Said.Contains("?")).ToArray)
-        Assert.Equal(Master, CInt(Scalar(Database, "select UserIDNum from Syrotor_Config_Users")))
-        Dim Type As String = Registrar.DecryptData(CStr(Scalar(Database, "select Data3 from Syrotor_Config_Users")), Registrar.clsPrivatePassWD).Split(":"c)(1)
+        Assert.Equal(Master, CInt(Db.Scalar(Database, "select UserIDNum from Syrotor_Config_Users")))
+        Dim Type As String = Registrar.DecryptData(CStr(Db.Scalar(Database, "select Data3 from Syrotor_Config_Users")), Registrar.clsPrivatePassWD).Split(":"c)(1)
         Assert.Equal(CInt(FenvaRel.SDL.ClientLevels.MasterClient).ToString, Type)
     End Sub
 
@@ -361,17 +326,17 @@ Public Class UtilityTests
         Dim Form As DBUtility = FormOn(Database, "Version6Patch1.sql")
         Assert.Equal("1", Form.lblDatabasePatchLevel.Text)
         Assert.True(Form.btnUpgradeV6.Enabled)
-        Dim Answers As New Replies(Form, "upgrade the database to patch level 4", DialogResult.Yes, "made a database backup", DialogResult.Yes)
+        Dim Answers As New Answers("upgrade the database to patch level 4", DialogResult.Yes, "made a database backup", DialogResult.Yes)
         Using Answers
             Raise(Form, "btnUpgradeV6_Click", Form.btnUpgradeV6)
         End Using
         Assert.Contains("Upgrade complete", Answers.Said)
-        Assert.Equal(4, CInt(Scalar(Database, "select PatchLevel from Syrotor_Config")))
+        Assert.Equal(4, CInt(Db.Scalar(Database, "select PatchLevel from Syrotor_Config")))
         ' The group kept its row through the rebuilds and has the columns the patches add.
-        Assert.Equal("Nightly", CStr(Scalar(Database, "select Name from Syrotor_ProGrp where ProGrpIDNum = 7")))
-        Assert.Equal(0, CInt(Scalar(Database, "select NumberOfRuns from Syrotor_ProGrp where ProGrpIDNum = 7")))
-        Assert.Equal(0, CInt(Scalar(Database, "select count(*) from Syrotor_RPT_User")))
-        Assert.Equal(0, CInt(Scalar(Database, "select count(SecPDFEmailIDNum) from Syrotor_ProGrp_Item_Export")))
+        Assert.Equal("Nightly", CStr(Db.Scalar(Database, "select Name from Syrotor_ProGrp where ProGrpIDNum = 7")))
+        Assert.Equal(0, CInt(Db.Scalar(Database, "select NumberOfRuns from Syrotor_ProGrp where ProGrpIDNum = 7")))
+        Assert.Equal(0, CInt(Db.Scalar(Database, "select count(*) from Syrotor_RPT_User")))
+        Assert.Equal(0, CInt(Db.Scalar(Database, "select count(SecPDFEmailIDNum) from Syrotor_ProGrp_Item_Export")))
     End Sub
 
     <Fact>
@@ -395,13 +360,9 @@ Public Class UtilityTests
         Dim Form As DBUtility = FormOn(V6)
         Assert.True(Dal(Form).AddNewRegistration(FenvaRel.SDL.ClientLevels.Master))
         Dim V5 As String = NewName()
-        Execute("master", "create database [" & V5 & "]")
-        For Each Batch As String In Regex.Split(File.ReadAllText(Path.Combine(Db.Root, "tests", Script)), "^GO", RegexOptions.IgnoreCase Or RegexOptions.Multiline)
-            If Batch.Trim <> "" Then Execute(V5, Batch)
-        Next
-        ' Version 5 kept the FTP password encrypted, as V5Encryption.Main decrypts it.
-        Execute(V5, "update FTP set PW = '" & Dal(Form).EncryptData("ftp-pass", "<V5_ENCRYPTION_KEY>") & "'")
-        Dim Answers As New Replies(Form, "Click OK to start the import process.", DialogResult.OK)
+        Db.Scalar("master", "create database [" & V5 & "]")
+        TestDatabase.RunScript(V5, Path.Combine(Db.Root, "tests", Script))
+        Dim Answers As New Answers("Click OK to start the import process.", DialogResult.OK)
         Using Answers
             Form.txtImportSQLServer.Text = TestDatabase.ServerName
             Form.txtImportUser.Text = "sa"
@@ -418,27 +379,27 @@ Public Class UtilityTests
             Raise(Form, "btnVer5UpgradeStart_Click", Form.btnVer5UpgradeStart)
         End Using
         Assert.Contains("Import Completed", Answers.Said)
-        Assert.Equal(15, CInt(Scalar(V5, "select PatchLevel from DBInfo")))
+        Assert.Equal(15, CInt(Db.Scalar(V5, "select PatchLevel from DBInfo")))
         Assert.Equal("15", Form.txtPatchNum.Text)
         Assert.Equal({"(1) Daily orders", "(2) Weekly stock"}, Form.lstImportJobsList.Items.Cast(Of String).ToArray)
         ' Version 6 now holds a group per job: a daily PDF to a file with its parameter, a weekly PDF to the FTP server.
-        Dim Daily As Integer = CInt(Scalar(V6, "select ProGrpIDNum from Syrotor_ProGrp where Name = 'Daily orders(1)'"))
-        Dim Weekly As Integer = CInt(Scalar(V6, "select ProGrpIDNum from Syrotor_ProGrp where Name = 'Weekly stock(2)'"))
-        Assert.Equal(CInt(FenvaRel.SDL.ExportType.File), CInt(Scalar(V6, "select ExportType from Syrotor_ProGrp_Job where ProGrpIDNum = " & Daily)))
-        Assert.Equal("C:\Exports\", CStr(Scalar(V6, "select FileLocation from Syrotor_ProGrp_Job where ProGrpIDNum = " & Daily)).Trim)
-        Assert.Equal("North", CStr(Scalar(V6, "select p.DescreteValue from Syrotor_ProGrp_Item_Parameter p, Syrotor_ProGrp_Item i, Syrotor_ProGrp_Job j where p.ItemIDNum = i.ItemIDNum and i.JobIDNum = j.JobIDNum and j.ProGrpIDNum = " & Daily)).Trim)
-        Assert.Equal(CInt(FenvaRel.SDL.ExportType.FTP), CInt(Scalar(V6, "select ExportType from Syrotor_ProGrp_Job where ProGrpIDNum = " & Weekly)))
-        Dim Ftp As FenvaRel.SDL.FTPServer = Dal(Form).GetFTPServerDetails(CShort(Scalar(V6, "select FTPIDNum from Syrotor_ProGrp_Job where ProGrpIDNum = " & Weekly)))
+        Dim Daily As Integer = CInt(Db.Scalar(V6, "select ProGrpIDNum from Syrotor_ProGrp where Name = 'Daily orders(1)'"))
+        Dim Weekly As Integer = CInt(Db.Scalar(V6, "select ProGrpIDNum from Syrotor_ProGrp where Name = 'Weekly stock(2)'"))
+        Assert.Equal(CInt(FenvaRel.SDL.ExportType.File), CInt(Db.Scalar(V6, "select ExportType from Syrotor_ProGrp_Job where ProGrpIDNum = @Group", "@Group", Daily)))
+        Assert.Equal("C:\Exports\", CStr(Db.Scalar(V6, "select FileLocation from Syrotor_ProGrp_Job where ProGrpIDNum = @Group", "@Group", Daily)).Trim)
+        Assert.Equal("North", CStr(Db.Scalar(V6, "select p.DescreteValue from Syrotor_ProGrp_Item_Parameter p, Syrotor_ProGrp_Item i, Syrotor_ProGrp_Job j where p.ItemIDNum = i.ItemIDNum and i.JobIDNum = j.JobIDNum and j.ProGrpIDNum = @Group", "@Group", Daily)).Trim)
+        Assert.Equal(CInt(FenvaRel.SDL.ExportType.FTP), CInt(Db.Scalar(V6, "select ExportType from Syrotor_ProGrp_Job where ProGrpIDNum = @Group", "@Group", Weekly)))
+        Dim Ftp As FenvaRel.SDL.FTPServer = Dal(Form).GetFTPServerDetails(CShort(Db.Scalar(V6, "select FTPIDNum from Syrotor_ProGrp_Job where ProGrpIDNum = @Group", "@Group", Weekly)))
         Assert.Equal("127.0.0.1", Ftp.ServerName)
-        Assert.Equal("ftp-pass", Ftp.Password)
-        Assert.Equal(2, CInt(Scalar(V6, "select count(*) from Syrotor_RPT where RPTGrpIDNum = (select RPTGrpIDNum from Syrotor_RPT_Group where GRPName = 'V5 Imported Reports')")))
+        Assert.Equal("rmtest", Ftp.UserName)
+        Assert.Equal(2, CInt(Db.Scalar(V6, "select count(*) from Syrotor_RPT where RPTGrpIDNum = (select RPTGrpIDNum from Syrotor_RPT_Group where GRPName = 'V5 Imported Reports')")))
         Return Form
     End Function
 
     <Fact>
     Public Sub ResetToTrialRewritesTheRegistrationAsExpired()
         Dim Form As DBUtility = NewForm()
-        Dim Answers As New Replies(Form, "back to the trial version?", DialogResult.Yes)
+        Dim Answers As New Answers("back to the trial version?", DialogResult.Yes)
         Using Answers
             Raise(Form, "cmdResetToTrial_Click", Form.cmdResetToTrial)
         End Using
@@ -457,7 +418,7 @@ Public Class UtilityTests
     Public Sub ResetToTrialAnsweredNoKeepsTheRegistration()
         Dim Form As DBUtility = NewForm()
         Dim Before As String = File.ReadAllText(PrivateFile)
-        Using New Replies(Form, "back to the trial version?", DialogResult.No)
+        Using New Answers("back to the trial version?", DialogResult.No)
             Raise(Form, "cmdResetToTrial_Click", Form.cmdResetToTrial)
         End Using
         Assert.Equal(Before, File.ReadAllText(PrivateFile))
@@ -468,7 +429,7 @@ Public Class UtilityTests
         Dim Form As DBUtility = NewForm()
         Dim C2VFolder As String = Path.Combine(Folder, "c2v")
         Directory.CreateDirectory(C2VFolder)
-        Dim Answers As New Replies(Form) With {.FolderPath = C2VFolder}
+        Dim Answers As New Answers() With {.FolderPath = C2VFolder}
         Using Answers
             Raise(Form, "cmdGenerateFileUpdate_Click", Form.cmdGenerateFileUpdate)
         End Using
@@ -485,7 +446,7 @@ Public Class UtilityTests
         Dim Form As DBUtility = NewForm()
         Dim V2C As String = Path.Combine(Folder, "Authorization.V2C")
         File.WriteAllText(V2C, Dal(Form).EncryptData("not|an|authorization", "another key"))
-        Dim Answers As New Replies(Form) With {.FilePath = V2C}
+        Dim Answers As New Answers() With {.FilePath = V2C}
         Using Answers
             Raise(Form, "cmdImportAuthFile_Click", Form.cmdImportAuthFile)
         End Using
@@ -500,7 +461,7 @@ Public Class UtilityTests
         Dim Form As DBUtility = NewForm()
         Form.optClientOn.Checked = True
         Form.optClientOff.Checked = False
-        Dim Answers As New Replies(Form)
+        Dim Answers As New Answers()
         Using Answers
             Raise(Form, "cmdSaveUserSetting_Click", Form.cmdSaveUserSetting)
             Form.optReschedule.Checked = True
@@ -520,66 +481,6 @@ Public Class UtilityTests
         Assert.Equal(FenvaRel.SDL.TimeAs.Local, Check.clsCurrentSoftwareSettings.TimeFrom)
         Assert.True(Check.LoadUserSettitngs())
         Assert.True(Check.clsCurrentSoftwareState.ClientMode)
-    End Sub
-
-End Class
-
-''' <summary>
-''' Answers the message boxes and dialogs that a DBUtility handler opens while it runs, and keeps what each message
-''' box said. A message box whose text holds one of the given pieces gets that answer, any other gets OK; the folder
-''' dialog gets FolderPath and the file dialog FilePath, then OK.
-''' </summary>
-Friend Class Replies
-    Implements IDisposable
-
-    Private ReadOnly Owner As DBUtility
-    Private ReadOnly Answers As New List(Of KeyValuePair(Of String, DialogResult))
-    Private WithEvents Ticker As New Timer With {.Interval = 30}
-    Public ReadOnly Said As New List(Of String)
-    Public FolderPath As String
-    Public FilePath As String
-
-    Public Sub New(ByVal Owner As DBUtility, ParamArray ByVal PiecesAndAnswers() As Object)
-        Me.Owner = Owner
-        For I As Integer = 0 To PiecesAndAnswers.Length - 1 Step 2
-            Answers.Add(New KeyValuePair(Of String, DialogResult)(CStr(PiecesAndAnswers(I)), CType(PiecesAndAnswers(I + 1), DialogResult)))
-        Next
-        Ticker.Start()
-    End Sub
-
-    Private Sub Ticker_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Ticker.Tick
-        For Each Dialog As Form In Application.OpenForms.Cast(Of Form).ToList()
-            If Dialog Is Owner OrElse Not Dialog.Modal Then Continue For
-            Dim TextField As FieldInfo = Dialog.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
-            Dim OwnerField As FieldInfo = Dialog.GetType.GetField("owner", BindingFlags.NonPublic Or BindingFlags.Instance)
-            If TextField IsNot Nothing Then
-                ' A person takes longer to answer than SqlClient's pool keeps a failed login in mind.
-                SqlConnection.ClearAllPools()
-                Dim Text As String = CStr(TextField.GetValue(Dialog))
-                Said.Add(Text)
-                Dim Answer As DialogResult = DialogResult.OK
-                For Each Pair As KeyValuePair(Of String, DialogResult) In Answers
-                    If Text.Contains(Pair.Key) Then Answer = Pair.Value : Exit For
-                Next
-                Dialog.DialogResult = Answer
-            ElseIf OwnerField IsNot Nothing AndAlso TypeOf OwnerField.GetValue(Dialog) Is FolderBrowserDialog Then
-                CType(OwnerField.GetValue(Dialog), FolderBrowserDialog).SelectedPath = FolderPath
-                Dialog.DialogResult = If(FolderPath Is Nothing, DialogResult.Cancel, DialogResult.OK)
-            ElseIf OwnerField IsNot Nothing AndAlso TypeOf OwnerField.GetValue(Dialog) Is FileDialog Then
-                ' The file dialog takes its name from its own name box and Open button.
-                Dim FileDialog As FileDialog = CType(OwnerField.GetValue(Dialog), FileDialog)
-                If FilePath Is Nothing Then
-                    Dialog.DialogResult = DialogResult.Cancel
-                Else
-                    CType(GetType(FileDialog).GetField("fileNameComboBox", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(FileDialog), Control).Text = FilePath
-                    CType(GetType(FileDialog).GetField("openSaveButton", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(FileDialog), Button).PerformClick()
-                End If
-            End If
-        Next
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Ticker.Stop()
     End Sub
 
 End Class

@@ -1,6 +1,6 @@
 -- Test data for 001's import: a small version-4 database at level 4.6, with the tables and columns that
 -- DBUtility's 4.6 to 5.0 upgrade, its version-5 patches 1 to 14 and its V5 import read. Two jobs: 1 exports a PDF to a file daily with one
--- discrete parameter, 2 sends a PDF to an FTP server weekly. The FTP password is set by the test.
+-- discrete parameter, 2 sends a PDF to an FTP server weekly (its server kept with no password).
 CREATE TABLE DBInfo (DBLevel char(10) NULL, SoftLevel char(10) NULL, Access char(50) NULL, RCT char(20) NULL,
     MCN char(100) NULL, TableData1 char(100) NULL, TableData2 char(100) NULL, TableData3 char(100) NULL,
     TableData4 char(100) NULL, TableData5 char(100) NULL, TableData6 char(100) NULL)

@@ -1,6 +1,6 @@
 -- Test data for 001's import: a small version-5 database at patch level 13, with the tables and columns that
 -- DBUtility's patch 13 and 14 upgrade and its V5 import read. Two jobs: 1 exports a PDF to a file daily with one
--- discrete parameter, 2 sends a PDF to an FTP server weekly. The FTP password is set by the test.
+-- discrete parameter, 2 sends a PDF to an FTP server weekly (its server kept with no password).
 CREATE TABLE DBInfo (DBLevel char(10) NULL, PatchLevel int NULL, TableData1 char(100) NULL, TableData2 char(100) NULL,
     TableData3 char(100) NULL, TableData4 char(100) NULL, TableData5 char(100) NULL, TableData6 char(100) NULL,
     TableData7 char(100) NULL, TableData8 char(100) NULL, TableData9 char(100) NULL)

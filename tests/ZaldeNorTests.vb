@@ -1,7 +1,7 @@
 ' 004 ZaldeNor's jobs, run through its forms' own handlers as the program joins them: frmStartup, the main window
 ' UserInterface, frmProcessGroup with its Schedule dialog (Form2), frmTranfer and frmMoveItem. The forms are made in
 ' the test with a DAL of a database made by the shared TestDatabase fixture (Windows Forms under Mono needs the X
-' server that .ci/test starts); the message boxes and dialogs they open are answered by Answers (FormsTests.vb).
+' server that .ci/test starts); the message boxes and dialogs they open are answered by Answers (TestDatabase.vb).
 Imports System.Data.SqlClient
 Imports System.IO
 Imports System.Reflection
@@ -21,7 +21,6 @@ Public Class ZaldeNorTests
     End Class
 
     Private Shared Data As UiData
-    Private Shared SetupError As Exception
     Private ReadOnly Db As TestDatabase
     ''' <summary>The public settings file as it was before this test, put back afterwards.</summary>
     Private ReadOnly PublicFile As String = Path.Combine(Environment.GetEnvironmentVariable("ALLUSERSPROFILE"), "Example Software", "Settings", "Syrotor_RMv6.ini")
@@ -32,14 +31,7 @@ Public Class ZaldeNorTests
     Public Sub New(ByVal Db As TestDatabase)
         Me.Db = Db
         If File.Exists(PublicFile) Then PublicBefore = File.ReadAllText(PublicFile)
-        If Data Is Nothing AndAlso SetupError Is Nothing Then
-            Try
-                Data = MakeData(Db)
-            Catch ex As Exception
-                SetupError = ex
-            End Try
-        End If
-        If SetupError IsNot Nothing Then Throw New InvalidOperationException("The test data could not be made.", SetupError)
+        Data = Db.Once(Of UiData)(AddressOf MakeData)
         ' The engine and the schedule loop make their own DAL from the public settings: point them here.
         Assert.True(Data.Dal.PutPublicData())
     End Sub
@@ -59,6 +51,8 @@ Public Class ZaldeNorTests
         D.Output = Path.Combine(D.Folder, "out")
         Directory.CreateDirectory(Path.Combine(D.Folder, "reports"))
         D.Dal = Db.Create("ZaldeNorTests")
+        If Not D.Dal.HasUserInfo() Then Assert.True(D.Dal.CreateUserInfo(False))
+        AtHostPatchLevel("ZaldeNorTests")
         ' This computer registers as the master client, as frmStartup does for a new client.
         Assert.True(D.Dal.AddNewRegistration(SDL.ClientLevels.Master))
         Assert.True(D.Dal.ClientRegistration(SDL.ClientLevels.Master))
@@ -72,6 +66,11 @@ Public Class ZaldeNorTests
         D.SalesRpt = Rpt.IDNum
         Return D
     End Function
+
+    ''' <summary>Puts the database at the patch level of the program that runs (here the test host), as the start-up asks.</summary>
+    Private Shared Sub AtHostPatchLevel(ByVal Database As String)
+        TestDatabase.Scalar(Database, "update Syrotor_Config set PatchLevel = @PatchLevel", "@PatchLevel", New Microsoft.VisualBasic.ApplicationServices.ApplicationBase().Info.Version.Minor)
+    End Sub
 
     ''' <summary>A group of one job of one item exported as text to its own folder.</summary>
     Private Shared Function NewGroup(ByVal Name As String, Optional ByRef Job As Short = 0, Optional ByRef Item As Short = 0) As Short
@@ -108,17 +107,7 @@ Public Class ZaldeNorTests
         Return Sched.IDNum
     End Function
 
-    Private Shared Function Scalar(ByVal Sql As String, ByVal Id As Integer) As Object
-        Using Connection As New SqlConnection("server=" & TestDatabase.ServerName & ";database=ZaldeNorTests;user=sa;password=" & TestDatabase.Password)
-            Connection.Open()
-            Using Command As New SqlCommand(Sql, Connection)
-                Command.Parameters.AddWithValue("@Id", Id)
-                Return Command.ExecuteScalar()
-            End Using
-        End Using
-    End Function
-
-    ''' <summary>Gives the next message boxes these answers (the forms tests' Answers).</summary>
+    ''' <summary>Gives the next message boxes these answers.</summary>
     Private Sub Reply(ParamArray ByVal PiecesAndAnswers() As Object)
         Answers.Dispose()
         Answers = New Answers(PiecesAndAnswers)
@@ -132,17 +121,12 @@ Public Class ZaldeNorTests
     ''' <summary>A client registered from another computer, written as the DAL registers one.</summary>
     Private Shared Function OtherClient(ByVal Computer As String, ByVal Level As SDL.ClientLevels) As Short
         Dim Dal As DAL = Data.Dal
-        Using Connection As New SqlConnection("server=" & TestDatabase.ServerName & ";database=ZaldeNorTests;user=sa;password=" & TestDatabase.Password)
-            Connection.Open()
-            Using Command As New SqlCommand("insert into Syrotor_Config_Users (Data1, Data2, Data3, Data4) values (@Data1, @Data2, @Data3, @Data4)", Connection)
-                Command.Parameters.AddWithValue("@Data1", Dal.EncryptData("abcdef:" & Computer.ToLower & ":abcdef", Dal.clsPrivatePassWD))
-                Command.Parameters.AddWithValue("@Data2", Dal.EncryptData("abcdef:" & Computer & ":abcdef", Dal.clsPrivatePassWD))
-                Command.Parameters.AddWithValue("@Data3", Dal.EncryptData("abcdef:" & CInt(Level).ToString & ":abcdef", Dal.clsPrivatePassWD))
-                Command.Parameters.AddWithValue("@Data4", Dal.EncryptData("abcdef:1:abcdef", Dal.clsPrivatePassWD))
-                Command.ExecuteNonQuery()
-            End Using
-            Return CShort(New SqlCommand("select max(UserIDNum) from Syrotor_Config_Users", Connection).ExecuteScalar())
-        End Using
+        TestDatabase.Scalar("ZaldeNorTests", "insert into Syrotor_Config_Users (Data1, Data2, Data3, Data4) values (@Data1, @Data2, @Data3, @Data4)",
+                            "@Data1", Dal.EncryptData("abcdef:" & Computer.ToLower & ":abcdef", Dal.clsPrivatePassWD),
+                            "@Data2", Dal.EncryptData("abcdef:" & Computer & ":abcdef", Dal.clsPrivatePassWD),
+                            "@Data3", Dal.EncryptData("abcdef:" & CInt(Level).ToString & ":abcdef", Dal.clsPrivatePassWD),
+                            "@Data4", Dal.EncryptData("abcdef:1:abcdef", Dal.clsPrivatePassWD))
+        Return CShort(TestDatabase.Scalar("ZaldeNorTests", "select max(UserIDNum) from Syrotor_Config_Users"))
     End Function
 
     ''' <summary>A field of a client's row, read as the program reads it.</summary>
@@ -167,45 +151,19 @@ Public Class ZaldeNorTests
         Return Text.ToString
     End Function
 
-    ''' <summary>Runs the form's handler (its Click or other event's method), as the form joins it.</summary>
-    Private Shared Sub Raise(ByVal Target As Object, ByVal Handler As String, Optional ByVal Source As Object = Nothing)
-        Dim Method As MethodInfo = Target.GetType.GetMethods(BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).First(Function(M) M.Name = Handler)
-        Try
-            Dim Parameters As ParameterInfo() = Method.GetParameters
-            If Parameters.Length = 0 Then
-                Method.Invoke(Target, Nothing)
-            ElseIf Parameters(1).ParameterType Is GetType(DataGridViewCellEventArgs) Then
-                Method.Invoke(Target, {Source, New DataGridViewCellEventArgs(1, 0)})
-            Else
-                Method.Invoke(Target, {Source, EventArgs.Empty})
-            End If
-        Catch ex As TargetInvocationException
-            Throw ex.InnerException
-        End Try
-    End Sub
-
-    ''' <summary>A control (or other field) of the form.</summary>
-    Private Shared Function Part(Of T)(ByVal Target As Object, ByVal Name As String) As T
-        Dim Type As Type = Target.GetType
-        Do
-            Dim Field As FieldInfo = Type.GetField("_" & Name, BindingFlags.NonPublic Or BindingFlags.Instance Or BindingFlags.DeclaredOnly)
-            If Field Is Nothing Then Field = Type.GetField(Name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance Or BindingFlags.DeclaredOnly)
-            If Field IsNot Nothing Then Return CType(Field.GetValue(Target), T)
-            Type = Type.BaseType
-        Loop
-    End Function
-
     Private Shared Ui As UserInterface
 
-    ''' <summary>The main window as frmStartup opens it for the trial's Enterprise level, shown; one for all tests.</summary>
+    ''' <summary>
+    ''' The main window as the program opens it, one for all tests: frmStartup's start-up on the test database's trial
+    ''' registration, then its Start button with the trial's own choices.
+    ''' </summary>
     Private Shared Function MainWindow() As UserInterface
         If Ui Is Nothing Then
-            Data.Dal.clsCurrentSoftwareState.Level = SDL.SoftwareLevels.Enterprise
-            Data.Dal.clsCurrentSoftwareState.HasBulkEnabled = True
-            Data.Dal.clsCurrentSoftwareState.HasEncryptionEnabled = True
-            Data.Dal.clsCurrentSoftwareState.HasMassEnabled = True
-            Ui = New UserInterface(Data.Dal)
-            Ui.Show()
+            Dim Startup As New frmStartup
+            Startup.Show()
+            Raise(Startup, "MainStartupProc", Startup)
+            Raise(Startup, "cmdStartClient_Click", Startup)
+            Ui = Application.OpenForms.OfType(Of UserInterface).Single(Function(F) Part(Of DAL)(F, "SyrotorDataAccess").clsCurrentSoftwareSettings.DBName = "ZaldeNorTests")
         End If
         Application.DoEvents()
         Return Ui
@@ -241,30 +199,17 @@ Public Class ZaldeNorTests
 
     <Fact>
     Public Sub StartUpRegistersANewClientShowsTheTrialAndOpensTheMainWindow()
-        Dim Dal As DAL = Db.Create("ZaldeNorStart", 20)
-        If Not Dal.HasUserInfo() Then Assert.True(Dal.CreateUserInfo(False))
-        ' The database is at the patch level of the program that runs: here the test host.
-        Using Connection As New SqlConnection("server=" & TestDatabase.ServerName & ";database=ZaldeNorStart;user=sa;password=" & TestDatabase.Password)
-            Connection.Open()
-            Using Command As New SqlCommand("update Syrotor_Config set PatchLevel = @PatchLevel", Connection)
-                Command.Parameters.AddWithValue("@PatchLevel", New Microsoft.VisualBasic.ApplicationServices.ApplicationBase().Info.Version.Minor)
-                Command.ExecuteNonQuery()
-            End Using
-        End Using
+        Db.Create("ZaldeNorStart", 20)
+        AtHostPatchLevel("ZaldeNorStart")
         Dim Startup As New frmStartup
         Startup.Show()
         Reply("Do you wish to connect", DialogResult.Yes)
-            Raise(Startup, "MainStartupProc", Startup)
+        Raise(Startup, "MainStartupProc", Startup)
         Assert.Contains(Answers.Said, Function(Said) Said.Contains("Do you wish to connect"))
         Assert.StartsWith("Your trial will expire in :", Part(Of Label)(Startup, "lblExpireIn").Text)
         Assert.EndsWith(" Days (" & Today.AddDays(20).ToShortDateString & ")", Part(Of Label)(Startup, "lblExpireIn").Text)
         Assert.True(Part(Of Button)(Startup, "cmdStartClient").Visible)
-        Dim Registered As Integer
-        Using Connection As New SqlConnection("server=" & TestDatabase.ServerName & ";database=ZaldeNorStart;user=sa;password=" & TestDatabase.Password)
-            Connection.Open()
-            Registered = CInt(New SqlCommand("select count(*) from Syrotor_Config_Users", Connection).ExecuteScalar())
-        End Using
-        Assert.Equal(1, Registered)
+        Assert.Equal(1, CInt(Db.Scalar("ZaldeNorStart", "select count(*) from Syrotor_Config_Users")))
         Raise(Startup, "cmdStartClient_Click", Startup)
         Dim Main As UserInterface = Application.OpenForms.OfType(Of UserInterface).Single(Function(F) Part(Of DAL)(F, "SyrotorDataAccess").clsCurrentSoftwareSettings.DBName = "ZaldeNorStart")
         Assert.True(Startup.IsDisposed)
@@ -300,7 +245,7 @@ Public Class ZaldeNorTests
         Menu(Ui, "cmdSchedule")
         PickGroup(Ui, "grdLateProcessGroup", Group)
         Reply("Do you wish to run process group (" & Group & ") runnow now?", DialogResult.Yes)
-            Raise(Ui, "mnuProcessRunNow_Click")
+        Raise(Ui, "mnuProcessRunNow_Click")
         Assert.True(Answers.Said.Contains("Process group completed successfully"), EventsText())
         Assert.Contains("North", File.ReadAllText(Path.Combine(Data.Output, "runnow", "runnow.txt")))
         Assert.Equal(1, Data.Dal.GetProcessGrpDetails(Group).TotalRuns)
@@ -313,9 +258,9 @@ Public Class ZaldeNorTests
         Menu(Ui, "cmdSchedule")
         PickGroup(Ui, "grdLateProcessGroup", Group)
         Reply("Do you wish the service module to run process group", DialogResult.Yes)
-            Raise(Ui, "mnuProcessRunNowService_Click")
+        Raise(Ui, "mnuProcessRunNowService_Click")
         Assert.Contains(Answers.Said, Function(Said) Said.StartsWith("Run Now flag has been set!"))
-        Assert.Equal(1, CInt(Scalar("select RunNow from Syrotor_ProGrp where ProGrpIDNum = @Id", Group)))
+        Assert.Equal(1, CInt(Db.Scalar("ZaldeNorTests", "select RunNow from Syrotor_ProGrp where ProGrpIDNum = @Id", "@Id", Group)))
     End Sub
 
     <Fact>
@@ -326,9 +271,9 @@ Public Class ZaldeNorTests
         Dim Ui As UserInterface = MainWindow()
         Menu(Ui, "cmdSchedule")
         PickGroup(Ui, "grdLateProcessGroup", Group)
-            Raise(Ui, "mnuProcessRecalculate_Click")
+        Raise(Ui, "mnuProcessRecalculate_Click")
         Assert.Contains("Reschedule Completed", Answers.Said)
-        Assert.Equal(RunAt, CDate(Scalar("select NextRunDate from Syrotor_ProGrp where ProGrpIDNum = @Id", Group)))
+        Assert.Equal(RunAt, CDate(Db.Scalar("ZaldeNorTests", "select NextRunDate from Syrotor_ProGrp where ProGrpIDNum = @Id", "@Id", Group)))
         Assert.Contains(CInt(Group), GridIds(Ui, "grdProcessGroup"))
 
         PickGroup(Ui, "grdProcessGroup", Group)
@@ -342,10 +287,10 @@ Public Class ZaldeNorTests
 
         PickGroup(Ui, "grdProcessGroup", Group)
         Reply("Do you wish to delete process group (" & Group & ")", DialogResult.Yes)
-            Raise(Ui, "mnuProcessDelete_Click")
+        Raise(Ui, "mnuProcessDelete_Click")
         Assert.Contains("Delete Successful", Answers.Said)
         Assert.DoesNotContain(CInt(Group), GridIds(Ui, "grdProcessGroup"))
-        Assert.Equal(0, CInt(Scalar("select count(*) from Syrotor_ProGrp where ProGrpIDNum = @Id", Group)))
+        Assert.Equal(0, CInt(Db.Scalar("ZaldeNorTests", "select count(*) from Syrotor_ProGrp where ProGrpIDNum = @Id", "@Id", Group)))
     End Sub
 
     <Fact>
@@ -355,8 +300,8 @@ Public Class ZaldeNorTests
         Menu(Ui, "cmdSchedule")
         PickGroup(Ui, "grdLateProcessGroup", Group)
         Reply("Do you wish to delete process group", DialogResult.No)
-            Raise(Ui, "mnuProcessDelete_Click")
-        Assert.Equal(1, CInt(Scalar("select count(*) from Syrotor_ProGrp where ProGrpIDNum = @Id", Group)))
+        Raise(Ui, "mnuProcessDelete_Click")
+        Assert.Equal(1, CInt(Db.Scalar("ZaldeNorTests", "select count(*) from Syrotor_ProGrp where ProGrpIDNum = @Id", "@Id", Group)))
     End Sub
 
     <Fact>
@@ -400,6 +345,10 @@ Public Class ZaldeNorTests
         Assert.Equal("The schedule needs a name.", Part(Of Label)(Dialog, "lblError").Text)
         Part(Of CheckBox)(Dialog, "chkMonday").Checked = False
         Part(Of TextBox)(Dialog, "txtName").Text = "weekdays"
+        ' A one-time run already past has no next run to store: the insert fails and nothing is saved.
+        Part(Of DateTimePicker)(Dialog, "dtOnceDate").Value = Today.AddDays(-2)
+        Raise(Dialog, "cmdSave_Click")
+        Assert.Equal(0, ScheduleSaved)
         Part(Of RadioButton)(Dialog, "optRecurring").Checked = True
         Part(Of RadioButton)(Dialog, "optFreqWeekly").Checked = True
         Raise(Dialog, "cmdSave_Click")
@@ -411,6 +360,8 @@ Public Class ZaldeNorTests
         Assert.Equal(DialogResult.OK, Dialog.DialogResult)
         Dim Schedules As DataTable = Data.Dal.GetAllSchedules(Group).Tables(0)
         Assert.Equal(1, Schedules.Rows.Count)
+        ' The group's own next run follows its new schedule, so it is not listed late.
+        Assert.Equal(Data.Dal.GetScheduleDetails(CShort(Schedules.Rows(0)(0))).NextRunDate, CDate(Db.Scalar("ZaldeNorTests", "select NextRunDate from Syrotor_ProGrp where ProGrpIDNum = @Id", "@Id", Group)))
 
         ' Editing: the dialog opens on the saved schedule.
         Dim Sched As Short = CShort(Schedules.Rows(0)(0))
@@ -432,7 +383,7 @@ Public Class ZaldeNorTests
         Jobs.CurrentCell = Jobs.Rows(0).Cells(1)
         Jobs.Rows(0).Selected = True
         Reply("Do you wish to process job :" & Job & "?", DialogResult.Yes)
-            Raise(Form, "mnuJobsRunNow_Click")
+        Raise(Form, "mnuJobsRunNow_Click")
         Assert.Contains("Job completed successfully", Answers.Said)
         Assert.True(File.Exists(Path.Combine(Data.Output, "onejob", "onejob.txt")))
 
@@ -458,21 +409,21 @@ Public Class ZaldeNorTests
         ' The item goes to the other group's job: the dialog lists the groups, then that group's jobs.
         Reply("Do you wish to transfer report item", DialogResult.Yes, "Do you wish to move report item", DialogResult.Yes)
         Answers.OnDialog = Sub(Dialog As Form)
-                              Dim Groups As ComboBox = Part(Of ComboBox)(Dialog, "cmbProcessGroupList")
-                              Groups.SelectedValue = CInt(Other)
-                              Part(Of ComboBox)(Dialog, "cmbJobList").SelectedValue = CInt(OtherJob)
-                              Part(Of Button)(Dialog, "OK_Button").PerformClick()
-                          End Sub
-            Raise(Form, "mnuItemMove_Click")
+                               Dim Groups As ComboBox = Part(Of ComboBox)(Dialog, "cmbProcessGroupList")
+                               Groups.SelectedValue = CInt(Other)
+                               Part(Of ComboBox)(Dialog, "cmbJobList").SelectedValue = CInt(OtherJob)
+                               Part(Of Button)(Dialog, "OK_Button").PerformClick()
+                           End Sub
+        Raise(Form, "mnuItemMove_Click")
         Assert.Contains("Move completed!", Answers.Said)
         Assert.Equal(OtherJob, Data.Dal.GetItemObject(Item).JobIDNum)
 
         Reply("Do you wish to transfer job", DialogResult.Yes, "Do you wish to move job", DialogResult.Yes)
         Answers.OnDialog = Sub(Dialog As Form)
-                                Part(Of ComboBox)(Dialog, "cmbProcessGroupList").SelectedValue = CInt(Other)
-                                Part(Of Button)(Dialog, "OK_Button").PerformClick()
-                            End Sub
-            Raise(Form, "mnuJobsMove_Click")
+                               Part(Of ComboBox)(Dialog, "cmbProcessGroupList").SelectedValue = CInt(Other)
+                               Part(Of Button)(Dialog, "OK_Button").PerformClick()
+                           End Sub
+        Raise(Form, "mnuJobsMove_Click")
         Assert.Contains("Move completed!", Answers.Said)
         Assert.Equal(Other, Data.Dal.GetJobDetailDetails(Job).ProGrpIDNum)
         Assert.Empty(GridIds(Form, "grdJobs"))
@@ -509,7 +460,7 @@ Public Class ZaldeNorTests
         Part(Of RadioButton)(Ui, "optClientViewer").Checked = True
         Part(Of CheckBox)(Ui, "chkClientLocked").Checked = True
         Reply("Do you what to save changes to this user?", DialogResult.Yes)
-            Raise(Ui, "cmdChangeClientType_Click")
+        Raise(Ui, "cmdChangeClientType_Click")
         Assert.Equal(CInt(SDL.ClientLevels.VIEWER).ToString, ClientField(Id, "Data3"))
         Assert.Equal(CInt(SDL.EnabledDisabled.Disabled).ToString, ClientField(Id, "Data4"))
         Assert.Contains(Tree.Nodes("nodViewer").Nodes.Cast(Of TreeNode), Function(N) N.Name = Id.ToString)
@@ -527,8 +478,8 @@ Public Class ZaldeNorTests
         Dim Users As ComboBox = Part(Of ComboBox)(Ui, "cmbCurrentUsers")
         Users.Text = Users.Items.Cast(Of Object).Select(Function(U) Users.GetItemText(U)).First(Function(U) U.StartsWith("(" & NewOwner & ")"))
         Reply("Do you wish to transfer all process groups to user :" & NewOwner, DialogResult.Yes)
-            Raise(Ui, "cmdTransfer_Click")
-        Assert.Equal(NewOwner, CInt(Scalar("select UserIDNum from Syrotor_ProGrp where ProGrpIDNum = @Id", Group)))
+        Raise(Ui, "cmdTransfer_Click")
+        Assert.Equal(NewOwner, CInt(Db.Scalar("ZaldeNorTests", "select UserIDNum from Syrotor_ProGrp where ProGrpIDNum = @Id", "@Id", Group)))
         ' Groups go back, so the other tests' groups stay this client's.
         Data.Dal.ChangeProcessGrpOwner(CShort(NewOwner), Data.User)
     End Sub
@@ -540,7 +491,7 @@ Public Class ZaldeNorTests
         Raise(Ui, "ControlOptions", Part(Of Object)(Ui, "cmdOptionsService"))
         Part(Of NumericUpDown)(Ui, "numQueueDepth").Value = 4
         Part(Of NumericUpDown)(Ui, "numHangAmount").Value = 90
-            Raise(Ui, "cmdSavePublicSettings_Click")
+        Raise(Ui, "cmdSavePublicSettings_Click")
         Assert.Contains("Saved data completed", Answers.Said)
         Dim Check As New DAL
         Assert.True(Check.LoadPublicSettings())
@@ -575,7 +526,7 @@ Public Class ZaldeNorTests
         Assert.Equal(1, Data.Dal.GetAllEmailAccounts().Tables(0).Rows.Count)
 
         Raise(Ui, "grdEmailAccounts_CellDoubleClick", Grid)
-            Raise(Ui, "btnEmailSendTest_Click")
+        Raise(Ui, "btnEmailSendTest_Click")
         Assert.Contains("Email was sent.", Answers.Said)
         Dim Mail As String = Path.Combine(If(Environment.GetEnvironmentVariable("SERVERS_DIR"), "/var/tmp/reportmanager-servers"), "mail")
         Assert.Contains(Directory.GetFiles(Mail, "*.eml"), Function(F) File.ReadAllText(F).Contains(Reply))
@@ -602,10 +553,10 @@ Public Class ZaldeNorTests
 
         Chilkat.Ftp2.UnlockAnswer = True
         Try
-                Raise(Ui, "cmdFTPTest_Click")
+            Raise(Ui, "cmdFTPTest_Click")
             Assert.Contains("File transfered!", Answers.Said)
             Part(Of TextBox)(Ui, "txtFTPPassword").Text = "wrong"
-                Raise(Ui, "cmdFTPTest_Click")
+            Raise(Ui, "cmdFTPTest_Click")
             Assert.Contains(Answers.Said, Function(Said) Said.StartsWith("Failed to connect FTP server."))
         Finally
             Chilkat.Ftp2.UnlockAnswer = False
@@ -634,7 +585,7 @@ Public Class ZaldeNorTests
         Part(Of ComboBox)(Ui, "cmbStartDay").SelectedIndex = 0
         Part(Of ComboBox)(Ui, "cmbFinishMonth").SelectedIndex = 2
         Part(Of ComboBox)(Ui, "cmbFinishDay").SelectedIndex = 30
-            Raise(Ui, "btnPeriodSave_Click")
+        Raise(Ui, "btnPeriodSave_Click")
         Dim Periods As DataTable = Data.Dal.GetAllCustPeriods().Tables(0)
         Assert.Equal(Before + 1, Periods.Rows.Count)
         Assert.Equal(Before + 1, Part(Of DataGridView)(Ui, "grdCustomPeriod").Rows.Count)
