@@ -82,19 +82,12 @@ Public Class ServiceTests
         End Try
     End Function
 
-    ''' <summary>Service1's field or WithEvents property Member.</summary>
-    Private Function Member(ByVal MemberName As String) As Object
-        Dim Prop As PropertyInfo = GetType(Service1).GetProperty(MemberName, Flags)
-        If Prop IsNot Nothing Then Return Prop.GetValue(Service)
-        Return GetType(Service1).GetField(MemberName, Flags).GetValue(Service)
-    End Function
-
     Private Function ServiceTimer(ByVal TimerName As String) As Timers.Timer
-        Return CType(Member(TimerName), Timers.Timer)
+        Return Part(Of Timers.Timer)(Service, TimerName)
     End Function
 
     Private Function ServiceDal() As DAL
-        Return CType(Member("SyrotorDataAccess"), DAL)
+        Return Part(Of DAL)(Service, "SyrotorDataAccess")
     End Function
 
     ''' <summary>
@@ -178,12 +171,12 @@ Public Class ServiceTests
         Poll()
         Assert.True(Exported(Due))
         Assert.False(Exported(Later))
-        Dim Worker As Thread = CType(Member("CLS_ProcessGroupThreads"), Thread())(0)
+        Dim Worker As Thread = Part(Of Thread())(Service, "CLS_ProcessGroupThreads")(0)
         Assert.StartsWith(Due & "|", Worker.Name)
         Assert.True(NextRun(Due) > Date.Now)
         Assert.Equal(0, CInt(Db.Scalar(Name, "select Status from Syrotor_ProGrp_Schedule where ProGrpIDNum = @Group", "@Group", Due)))
         Assert.Equal(CInt(SDL.GroupStatus.Normal), CInt(Db.Scalar(Name, "select Status from Syrotor_ProGrp where ProGrpIDNum = @Group", "@Group", Due)))
-        Assert.Equal(Date.MinValue, CDate(Member("CLS_CurrentLookBackTime")))
+        Assert.Equal(Date.MinValue, Part(Of Date)(Service, "CLS_CurrentLookBackTime"))
     End Sub
 
     <Fact>
@@ -213,7 +206,7 @@ Public Class ServiceTests
         Poll()
         Assert.True(Exported(Missed))
         Assert.True(NextRun(Missed) > Date.Now)
-        Assert.Equal(Date.MinValue, CDate(Member("CLS_CurrentLookBackTime")))
+        Assert.Equal(Date.MinValue, Part(Of Date)(Service, "CLS_CurrentLookBackTime"))
     End Sub
 
     <Fact>
@@ -236,7 +229,7 @@ Public Class ServiceTests
             Runner.Join()
         End If
         Assert.True(Started)
-        Dim Worker As Thread = CType(Member("CLS_ProcessGroupThreads"), Thread())(0)
+        Dim Worker As Thread = Part(Of Thread())(Service, "CLS_ProcessGroupThreads")(0)
         Assert.False(Worker.IsAlive)
         Assert.Equal(1, CInt(Db.Scalar(Name, "select count(*) from Syrotor_Config_Events where IDNum = @Group and Module = 'SM' and Description = 'Hang time reached, aborting thread.'", "@Group", Group)))
         Assert.False(Exported(Group))
