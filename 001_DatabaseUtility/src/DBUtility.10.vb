@@ -16,7 +16,7 @@ Partial Public Class DBUtility
     ''' </summary>
     Private Function MapV5ConnInfoToV6(ByVal V5ReportID As Int16, ByVal Path As String, ByVal RPTIdNum As Int16) As Boolean
         Dim MySQLReader As SqlDataReader = Nothing
-        Dim MyReportDoc As ReportDocument
+        Dim MyReportDoc As ReportDocument = Nothing
         Dim MyConList() As FenvaRel.SDL.CRConnectionInfo = Nothing
         Dim MyConnInfo As IConnectionInfo
         Dim MySubReportConnInfo As IConnectionInfo
@@ -32,17 +32,17 @@ Partial Public Class DBUtility
                 ' Main-report connections are numbered from 1 in the order the report lists them,
                 ' matching DBConn.ConnNum for Source 'M'.
                 ConnectionNumber += 1
-                If MyConList.Count = 0 Then
-                    ReDim MyConList(1)
+                If MyConList Is Nothing Then
+                    ReDim MyConList(0)
                 Else
-                    ReDim MyConList(MyConList.Count + 1)
+                    ReDim Preserve MyConList(MyConList.Count)
                 End If
                 ImportSQLCommand1.CommandText = "select * from DBConn where ConnNum =" & ConnectionNumber.ToString & " and Source = 'M'" & " and Jobnumber =" & V5ReportID.ToString
                 MySQLReader = ImportSQLCommand1.ExecuteReader
-                MyConList(MyConList.Count) = MappConnections(MySQLReader)
-                MyConList(MyConList.Count).ConnectionNum = ConnectionNumber
-                MyConList(MyConList.Count).Source = "M"
-                MyConList(MyConList.Count).ConnectionName = MyConnInfo.ServerName
+                MyConList(MyConList.Count - 1) = MappConnections(MySQLReader)
+                MyConList(MyConList.Count - 1).ConnectionNum = ConnectionNumber
+                MyConList(MyConList.Count - 1).Source = "M"
+                MyConList(MyConList.Count - 1).ConnectionName = MyConnInfo.ServerName
                 ' The reader is closed before the next ExecuteReader because the command's
                 ' connection holds only one open reader at a time unless multiple active result
                 ' sets are enabled.
@@ -59,18 +59,17 @@ Partial Public Class DBUtility
                         ConnectionNumber += 1
                         SubjCounter += 1
 
-                        ' Make sure we have at least 2 array elements
-                        If MyConList.Count = 0 Then
-                            ReDim MyConList(1)
+                        If MyConList Is Nothing Then
+                            ReDim MyConList(0)
                         Else
-                            ReDim MyConList(MyConList.Count + 1)
+                            ReDim Preserve MyConList(MyConList.Count)
                         End If
                         ImportSQLCommand1.CommandText = "select * from DBConn where ConnNum =" & SubjCounter.ToString & " and Source = 'S'" & " and Jobnumber =" & V5ReportID.ToString
                         MySQLReader = ImportSQLCommand1.ExecuteReader
-                        MyConList(MyConList.Count) = MappConnections(MySQLReader)
-                        MyConList(MyConList.Count).ConnectionNum = CShort(SubjCounter)
-                        MyConList(MyConList.Count).Source = "S"
-                        MyConList(MyConList.Count).ConnectionName = MySubReportConnInfo.ServerName
+                        MyConList(MyConList.Count - 1) = MappConnections(MySQLReader)
+                        MyConList(MyConList.Count - 1).ConnectionNum = CShort(SubjCounter)
+                        MyConList(MyConList.Count - 1).Source = "S"
+                        MyConList(MyConList.Count - 1).ConnectionName = MySubReportConnInfo.ServerName
                         MySQLReader.Close()
 
                     Next
@@ -92,6 +91,11 @@ Partial Public Class DBUtility
                 End If
             End If
             Return False
+        Finally
+            If Not MyReportDoc Is Nothing Then
+                MyReportDoc.Close()
+                MyReportDoc.Dispose()
+            End If
         End Try
 
 
@@ -107,30 +111,32 @@ Partial Public Class DBUtility
         Dim MyConnInfo As New FenvaRel.SDL.CRConnectionInfo
         Dim ConnProvider As String = Nothing
         Dim MyEnc5 As New V5Encryption.Main
+        Dim Rows As New List(Of Object())
 
         Try
             Do While V5SQLRS.Read
+                Rows.Add(New Object() {V5SQLRS("Prop"), V5SQLRS("PropValue")})
                 If V5SQLRS("Prop").ToString.ToLower = "provider" Then
                     ConnProvider = V5SQLRS("PropValue").ToString.ToLower
                 End If
             Loop
             Select Case ConnProvider
                 Case "msdaora"
-                    Do While V5SQLRS.Read
-                        If V5SQLRS("Prop").ToString.ToLower = "data source" Then
-                            MyConnInfo.ServerName = V5SQLRS("PropValue")
-                        ElseIf V5SQLRS("Prop").ToString.ToLower = "preqeservername" Then
-                            MyConnInfo.ServerName = V5SQLRS("PropValue")
-                        ElseIf V5SQLRS("Prop").ToString.ToLower = "preqedatabasename" Then
-                            MyConnInfo.DatabaseName = V5SQLRS("PropValue")
-                        ElseIf V5SQLRS("Prop").ToString.ToLower = "user name" Then
-                            MyConnInfo.UserName = V5SQLRS("PropValue")
-                        ElseIf V5SQLRS("Prop").ToString.ToLower = "password" Then
+                    For Each Row As Object() In Rows
+                        If Row(0).ToString.ToLower = "data source" Then
+                            MyConnInfo.ServerName = Row(1)
+                        ElseIf Row(0).ToString.ToLower = "preqeservername" Then
+                            MyConnInfo.ServerName = Row(1)
+                        ElseIf Row(0).ToString.ToLower = "preqedatabasename" Then
+                            MyConnInfo.DatabaseName = Row(1)
+                        ElseIf Row(0).ToString.ToLower = "user name" Then
+                            MyConnInfo.UserName = Row(1)
+                        ElseIf Row(0).ToString.ToLower = "password" Then
                             ' Version 5 stores the password encrypted, so it is decrypted before
                             ' it is handed to the version 6 settings.
-                            MyConnInfo.Password = MyEnc5.Decrypt(V5SQLRS("PropValue"), "V5_DECRYPTION_KEY")
+                            MyConnInfo.Password = MyEnc5.Decrypt(Row(1), "V5_DECRYPTION_KEY")
                         End If
-                    Loop
+                    Next
                 Case Else
                     Return MyConnInfo
             End Select
