@@ -267,6 +267,8 @@ Partial Public Class DBUtility
 
                         ImportSQLCommand1.CommandText = "update DBinfo set Patchlevel = 15"
                         ImportSQLCommand1.ExecuteNonQuery()
+                    Case Is < 1, Is > 15
+                        Throw New Exception("Patch level " & Patchlevel & " cannot be upgraded")
                 End Select
                 ' The level is read back from the table instead of being counted locally. Inside
                 ' the transaction this read sees the uncommitted write just made.
