@@ -44,10 +44,11 @@ Partial Public Class DBUtility
                 End If
             End If
             ' User settings come after public settings. Any exception in this method returns False
-            ' without a message.
+            ' after showing a message.
             BelrotroSettings.LoadUserSettitngs()
             Return True
         Catch ex As Exception
+            MessageBox.Show("Error loading settings: " & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
         End Try
     End Function
@@ -297,6 +298,8 @@ Partial Public Class DBUtility
                 lblTablesConnected.Visible = False
                 lblTablesScanning.Visible = False
                 lblTablesFailed.Visible = True
+                JobReader.Close()
+                Return False
             End If
             JobReader.Close()
             JobReader = Nothing
@@ -305,9 +308,9 @@ Partial Public Class DBUtility
                     ' A key is written only when the user confirms. GenerateSalt(20) supplies the
                     ' value, which is passed as a parameter.
                     If MessageBox.Show("This database does not have a global encryption key installed." & vbLf & "Do you wish to install a new key?", "Error", MessageBoxButtons.YesNo, MessageBoxIcon.Warning) = Windows.Forms.DialogResult.Yes Then
-                        ' There is no WHERE clause, so the new key goes to every row of
-                        ' Syrotor_Config, including rows that already had a key.
-                        cmdCreateDBTables = New SqlClient.SqlCommand("update Syrotor_Config set GlobalEncryptionKey = @GlobalEncryptionKey", ObjConn)
+                        ' The WHERE clause limits the new key to rows of Syrotor_Config that
+                        ' have no key, so rows that already had a key keep it.
+                        cmdCreateDBTables = New SqlClient.SqlCommand("update Syrotor_Config set GlobalEncryptionKey = @GlobalEncryptionKey where GlobalEncryptionKey is null or GlobalEncryptionKey = ''", ObjConn)
                         ' The key is sent as a parameter, not joined into the SQL text.
                         cmdCreateDBTables.Parameters.AddWithValue("@GlobalEncryptionKey", BelrotroSettings.GenerateSalt(20))
                         cmdCreateDBTables.ExecuteNonQuery()
@@ -365,6 +368,9 @@ Partial Public Class DBUtility
             Return True
         Catch ex As Exception
             Return False
+        Finally
+            ObjConn.Close()
+            ObjConn = Nothing
         End Try
     End Function
 
@@ -402,6 +408,7 @@ Partial Public Class DBUtility
                 Return True
             Catch ex As Exception
                 MessageBox.Show("Error creating database: " & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                If connCreateTheDB IsNot Nothing Then connCreateTheDB.Close()
                 Return False
             End Try
         Else
