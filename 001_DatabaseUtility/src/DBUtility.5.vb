@@ -96,7 +96,9 @@ Partial Public Class DBUtility
                     logLogicalName = reader(0)
                     reader.Close()
                 Catch ex As Exception
+                    reader.Close()
                     MessageBox.Show("Error retrieving data and log file names from backup file.", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    Exit Sub
                 End Try
                 ' The same command object is reused. @RestoreLocation is already attached, so only
                 ' the new parameters are added. The reader must be closed before this command runs
@@ -277,6 +279,7 @@ Partial Public Class DBUtility
                     reader.Close()
                 End If
             Catch ex As Exception
+                If reader IsNot Nothing Then reader.Close()
                 MessageBox.Show("Error reading database configuration.", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
         Catch ex As Exception
@@ -312,6 +315,7 @@ Partial Public Class DBUtility
                 End If
             Next
         End If
+        Dim reader As SqlDataReader = Nothing
         Try
 
             ' DISTINCT drops repeated ReportPath/JobNumber pairs. With separate reports, every
@@ -327,7 +331,7 @@ Partial Public Class DBUtility
                 ImportSQLCommand1.CommandText = ImportSQLCommand1.CommandText & " and Jobnumber in ( " & AllJobNumbers & " )"
             End If
 
-            Dim reader As SqlDataReader = ImportSQLCommand1.ExecuteReader()
+            reader = ImportSQLCommand1.ExecuteReader()
             While (reader.Read)
                 ' The array grows by one element for each row read.
                 If (TotalV5Reports Is Nothing) Then
@@ -341,6 +345,7 @@ Partial Public Class DBUtility
             reader.Close()
             Return TotalV5Reports
         Catch ex As Exception
+            If reader IsNot Nothing Then reader.Close()
             Return Nothing
         End Try
 
