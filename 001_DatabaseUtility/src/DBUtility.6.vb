@@ -15,7 +15,7 @@ Partial Public Class DBUtility
     ''' </summary>
     Public Function GetAllVersion5Jobs() As V5Jobs()
         Dim V5JobsArray() As V5Jobs = Nothing
-        Dim reader As SqlDataReader
+        Dim reader As SqlDataReader = Nothing
 
         Try
             Dim sqlstr As String
@@ -365,6 +365,7 @@ Partial Public Class DBUtility
             reader.Close()
             Return V5JobsArray
         Catch ex As Exception
+            If reader IsNot Nothing Then reader.Close()
             ' Any failure returns Nothing, just as an empty result does. Callers cannot tell an
             ' error from a table with no matching jobs.
             Return Nothing
