@@ -19,11 +19,12 @@ Partial Public Class DBUtility
     ''' </summary>
     Public Function GetAllVersion5Parameters() As V5Parms()
         Dim AllPArms() As V5Parms = Nothing
+        Dim ver5ReportsReader As IDataReader = Nothing
         Try
             ImportSQLCommand1.CommandText = "select * from Parms"
             ' Every reader in this class runs on the shared ImportSQLCommand1, so its connection
             ' must already be set and open, and each reader is closed before the next query.
-            Dim ver5ReportsReader = ImportSQLCommand1.ExecuteReader()
+            ver5ReportsReader = ImportSQLCommand1.ExecuteReader()
 
             Do While ver5ReportsReader.Read()
                 If AllPArms Is Nothing Then
@@ -62,6 +63,7 @@ Partial Public Class DBUtility
             ver5ReportsReader.Close()
             Return AllPArms
         Catch ex As Exception
+            If ver5ReportsReader IsNot Nothing Then ver5ReportsReader.Close()
             Return Nothing
         End Try
     End Function
@@ -133,9 +135,10 @@ Partial Public Class DBUtility
     ''' </summary>
     Public Function GetAllVersion5MassDistribution() As V5MassDistribution()
         Dim AllMDist() As V5MassDistribution = Nothing
+        Dim ver5MDistReader As IDataReader = Nothing
         Try
             ImportSQLCommand1.CommandText = "select * from MultiDest"
-            Dim ver5MDistReader = ImportSQLCommand1.ExecuteReader()
+            ver5MDistReader = ImportSQLCommand1.ExecuteReader()
 
             Do While ver5MDistReader.Read()
                 If AllMDist Is Nothing Then
@@ -177,6 +180,7 @@ Partial Public Class DBUtility
             ver5MDistReader.Close()
             Return AllMDist
         Catch ex As Exception
+            If ver5MDistReader IsNot Nothing Then ver5MDistReader.Close()
             Return Nothing
         End Try
     End Function
