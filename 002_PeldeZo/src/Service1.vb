@@ -103,7 +103,7 @@ Public Class Service1
         CLS_SearchThread.Abort()
         MainTimer.Enabled = False
         ConnectionTimer.Enabled = False
-        SyrotorDataAccess.UpdateDBActivity("Service stopped")
+        If SyrotorDataAccess IsNot Nothing Then SyrotorDataAccess.UpdateDBActivity("Service stopped")
     End Sub
     Protected Overrides Sub OnPause()
 
@@ -112,13 +112,13 @@ Public Class Service1
         ' Pausing stops only the polling timer. The hang watcher keeps running, and export threads
         ' that were already started keep running.
         MainTimer.Enabled = False
-        SyrotorDataAccess.UpdateDBActivity("Service paused")
+        If SyrotorDataAccess IsNot Nothing Then SyrotorDataAccess.UpdateDBActivity("Service paused")
     End Sub
     Protected Overrides Sub OnContinue()
         MyBase.OnContinue()
         ' Resuming runs the late-group handling again before polling restarts, following
         ' ServerStartUpMode.
-        ProcessStartUpOptions()
+        If SyrotorDataAccess IsNot Nothing Then ProcessStartUpOptions()
         WrightEvent("SytaZo continuing.", 4030, EventLogEntryType.Information, "SytaZo")
         MainTimer.Enabled = True
     End Sub
@@ -133,13 +133,13 @@ Public Class Service1
     ''' </summary>
     Private Shared Sub WrightEvent(ByVal mess As String, ByVal ID As Long, ByVal Type As EventLogEntryType, ByVal Source As String)
         Try
-            Dim ELOG As New EventLog("Application")
-            ELOG.Source = Source
+            Using ELOG As New EventLog("Application")
+                ELOG.Source = Source
 
-            Dim Values(1) As String
-            Values(0) = mess
-            ELOG.WriteEvent(New EventInstance(ID, 0, Type), Values)
-            ELOG.Dispose()
+                Dim Values(1) As String
+                Values(0) = mess
+                ELOG.WriteEvent(New EventInstance(ID, 0, Type), Values)
+            End Using
         Catch ex As Exception
             Debug.WriteLine(ex.ToString)
         End Try
@@ -188,6 +188,11 @@ Public Class Service1
             ' Once the watcher thread is running, reconnects skip this check, so only one watcher
             ' exists.
             If CLS_SearchThread.IsAlive = False Then
+                ' A watcher that has ended can't be started again, so it is made anew.
+                If (CLS_SearchThread.ThreadState And Threading.ThreadState.Unstarted) = 0 Then
+                    CLS_SearchThread = New Threading.Thread(AddressOf SearchQueue)
+                    CLS_SearchThread.Name = "Search Queue"
+                End If
                 CLS_SearchThread.Start()
             End If
 
@@ -416,11 +421,12 @@ Public Class Service1
                         If RunNowNum > 0 Then
                             CLS_CurrentLookBackTime = New DateTime(CurrentActivity.NextRun.Year, CurrentActivity.NextRun.Month, CurrentActivity.NextRun.Day, CurrentActivity.NextRun.Hour, CurrentActivity.NextRun.Minute, 0)
                             CLS_CurrentLookBackTime = CLS_CurrentLookBackTime.AddMinutes(1)
-                            ProcessGroup(CType(RunNowNum, Int16))
-                            ' ProcessGroup returns once the export thread has started, not when
-                            ' the export finishes. So the run-now flag is cleared while the export
-                            ' may still be running.
-                            SyrotorDataAccess.ClearRunNow(CType(RunNowNum, Int16))
+                            If ProcessGroup(CType(RunNowNum, Int16)) Then
+                                ' ProcessGroup returns once the export thread has started, not when
+                                ' the export finishes. So the run-now flag is cleared while the export
+                                ' may still be running.
+                                SyrotorDataAccess.ClearRunNow(CType(RunNowNum, Int16))
+                            End If
                         End If
                     End If
                 Else
@@ -517,6 +523,7 @@ Public Class Service1
         Catch ex As Exception
             WrightEvent("Error in processing, reconnecting to data source.", SubID, EventLogEntryType.Error, "SytaZo")
             ConnectionTimer.Enabled = True
+            Throw
         End Try
     End Sub
     ''' <summary>
@@ -540,6 +547,7 @@ Public Class Service1
             AssignToQueue()
             Return True
         Catch ex As Exception
+            WrightEvent("Error in processing run now group:" & ex.Message, SubID, EventLogEntryType.Error, "SytaZo")
             Return False
         End Try
 
@@ -606,10 +614,10 @@ Public Class Service1
                             ' thread started at 10:00:59 with a hang time of 30 counts as 30
                             ' minutes old at 10:30:00.
                             If DateDiff(DateInterval.Minute, CDate(HangTimeData(1)), Now()) >= SyrotorDataAccess.clsCurrentSoftwareSettings.ServerHangTime Then
-                                ' Only a thread whose state is exactly Running is aborted. A
-                                ' thread that is sleeping, waiting or blocked is skipped and
-                                ' checked again on a later pass.
-                                If CLS_ProcessGroupThreads(i).ThreadState = Threading.ThreadState.Running Then
+                                ' A thread is aborted whether running, sleeping, waiting or
+                                ' blocked. A thread with an abort already requested is skipped
+                                ' and checked again on a later pass.
+                                If (CLS_ProcessGroupThreads(i).ThreadState And Threading.ThreadState.AbortRequested) = 0 Then
                                     SyrotorDataAccess.LogEvent(CType(HangTimeData(0), Int16), "SM", SubID, "Hang time reached, aborting thread.", "")
                                     CLS_ProcessGroupThreads(i).Abort()
                                 End If
