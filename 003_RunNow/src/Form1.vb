@@ -31,7 +31,9 @@ Public Class Form1
             Me.LoadStartUpOptions()
             ' With a /G= argument the flag is set and the program ends before the window appears.
             If ProcessJob Then
-                SyrotorDataAccess.SetRunNow(Me.GroupToProcess)
+                If SyrotorDataAccess.SetRunNow(Me.GroupToProcess) = False Then
+                    MessageBox.Show("Failed to set the Run Now flag!", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                End If
                 End
             End If
         Catch ex As Exception
@@ -56,11 +58,12 @@ Public Class Form1
 
     Private Sub btnStart_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnStart.Click
         If MessageBox.Show("Do you wish to launch Process Group : " & Me.txtGrpIDNum.Text, "Process", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
-            If Not IsNumeric(Me.txtGrpIDNum.Text) Then
+            Dim GroupID As Integer
+            If Not Integer.TryParse(Me.txtGrpIDNum.Text, GroupID) Then
                 MessageBox.Show("Failed to set the Run Now flag!", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Exit Sub
             End If
-            If SyrotorDataAccess.SetRunNow(CInt(Me.txtGrpIDNum.Text)) Then
+            If SyrotorDataAccess.SetRunNow(GroupID) Then
                 MessageBox.Show("Run Now flag has been set! The service will run this process group when the queue is open.", "Success", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Else
                 MessageBox.Show("Failed to set the Run Now flag!", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
