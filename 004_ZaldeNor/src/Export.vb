@@ -122,6 +122,10 @@ Public Class Export
             If N >= .Items.Count Then
                 .SelectedIndex = -1
             End If
+
+            If CLS_ExportObject.AttachmentType = AttachType.SPDF AndAlso (CLS_ExportObject.UserPasswordPreSend Or CLS_ExportObject.MasterPasswordPreSend) Then
+                .SelectedValue = CLS_ExportObject.PreSendEmailIDNum
+            End If
         End With
 
     End Sub
@@ -182,7 +186,9 @@ Public Class Export
         End Select
         ' The placeholder is passed as plain text, which the file name box's DragDrop reads back
         ' as StringFormat.
-        ListBox1.DoDragDrop(strSelText, DragDropEffects.Copy)
+        If strSelText <> Nothing Then
+            ListBox1.DoDragDrop(strSelText, DragDropEffects.Copy)
+        End If
     End Sub
 
     ''' <summary>
