@@ -54,9 +54,11 @@ Partial Public Class Items
                 While Ret = 0
 
                     ' SQLDataSources returns 0 while it yields an entry; the call that ends the
-                    ' loop still runs the body below, so one more entry is added after the last
-                    ' data source.
+                    ' loop leaves it before the body below runs, so no entry is added for it.
                     Ret = SQLDataSources(henv, direction, DSNName, 64, ActualDSNLen, DSNDescName, 64, ActualDSNDescLen)
+                    If (Ret <> 0) Then
+                        Exit While
+                    End If
 
                     DSNItem = ""
                     DSNDescItem = ""
@@ -268,8 +270,10 @@ Partial Public Class Items
             End If
 
         Catch ex As Exception
-            ' Any exception in loading is swallowed, with only a beep.
+            ' Any exception in loading is reported to the user.
             Beep()
+            barScan.Value = 0
+            MessageBox.Show("Failed to load report!" & vbCrLf & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
 
         End Try
@@ -594,7 +598,7 @@ Partial Public Class Items
 
             If (Not dataset Is Nothing) Then
 
-                ' Errors while loading the grid are swallowed and leave the previous contents in
+                ' Errors while loading the grid are reported and leave the previous contents in
                 ' place.
                 grdExports.DataSource = dataset.Tables(0)
 
@@ -610,8 +614,8 @@ Partial Public Class Items
 
             End If
 
-        Catch
-
+        Catch ex As Exception
+            MessageBox.Show("Failed to load the exports." & vbCrLf & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
@@ -670,6 +674,8 @@ Partial Public Class Items
         If OptionsForm.ShowDialog() = Windows.Forms.DialogResult.OK Then
 
         End If
+        RemoveHandler OptionsForm.ExportSaved, AddressOf RefreshExportGrid
+        OptionsForm.Dispose()
 
     End Sub
 
