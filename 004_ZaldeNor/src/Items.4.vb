@@ -670,6 +670,10 @@ Partial Public Class Items
 
             If tempResult = System.Windows.Forms.DialogResult.Yes Then
                 cmdSave.PerformClick()
+                ' SaveData clears the new-record box only once its checks pass.
+                If Me.chkNewRecord.Checked = True Then
+                    e.Cancel = True
+                End If
 
             ElseIf tempResult = System.Windows.Forms.DialogResult.No Then
                 ' remove the Item from the database 
