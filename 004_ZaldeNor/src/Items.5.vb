@@ -102,7 +102,7 @@ Partial Public Class Items
                                         Dim strName As String = CStr(drTable(dcChildColum))
                                         ' The ';' suffix is dropped, so "GetOrders;1" is listed as
                                         ' "SP:GetOrders".
-                                        strName = strName.Substring(0, strName.IndexOf(";"))
+                                        If strName.IndexOf(";") >= 0 Then strName = strName.Substring(0, strName.IndexOf(";"))
                                         ' LoadFieldNames, ExecuteSQL and the table handler test
                                         ' for "SP:" with IndexOf, so the prefix anywhere in an
                                         ' entry counts.
@@ -359,6 +359,9 @@ Partial Public Class Items
 
                     End If
                 Next
+
+                grdImportPreview.Visible = True
+                txtSQLError.Visible = False
 
             Else
 
