@@ -62,8 +62,8 @@ Partial Public Class Job
         For Each PrinterName In PrinterSettings.InstalledPrinters
             cmbPrinters.Items.Add(PrinterName)
         Next PrinterName
-        ' With no printers installed the list is empty, and setting index 0 raises an exception.
-        cmbPrinters.SelectedIndex = 0
+        ' With no printers installed the list is empty, so no index is set.
+        If cmbPrinters.Items.Count > 0 Then cmbPrinters.SelectedIndex = 0
 
         'The the Email Accounts
         With Me.cmbEmailAccount
@@ -170,12 +170,13 @@ Partial Public Class Job
 #Region "Form Item Properties"
     Private Sub LoadArchive()
         ' Expected layout: ArchiveLocation\ProGrpIDNum\JobIDNum\Item\files. A folder name that is
-        ' not a number makes CInt throw. A file name shorter than 11 characters makes Substring
-        ' throw. Either one ends loading silently, leaving only the rows added so far.
+        ' not a number is passed over. A file name shorter than 11 characters is shown whole.
+        ' Any other error ends loading with a message, leaving only the rows added so far.
         Try
             Dim CurrentDir, ProGrpIDNumDir, JobIDNumDir As System.IO.DirectoryInfo
             ' Upper bound 3 gives four slots, one for each grid column.
             Dim ArchivedFiles(3) As String
+            Dim DirNum As Integer
             CurrentDir = New IO.DirectoryInfo(SyrotorDataAccess.clsCurrentSoftwareSettings.ArchiveLocation)
             ' Columns are added on every call, so calling this twice would duplicate them. Only
             ' Job_Shown calls it.
@@ -186,15 +187,15 @@ Partial Public Class Job
 
             For Each ProGrpIDNumDir In CurrentDir.GetDirectories()
                 ' Folder names are compared as numbers, so a folder named "007" matches ID 7.
-                If CInt(ProGrpIDNumDir.Name) = ProGrpIDNum Then
+                If Integer.TryParse(ProGrpIDNumDir.Name, DirNum) AndAlso DirNum = ProGrpIDNum Then
                     For Each JobIDNumDir In ProGrpIDNumDir.GetDirectories()
-                        If CInt(JobIDNumDir.Name) = JobIDNum Then
+                        If Integer.TryParse(JobIDNumDir.Name, DirNum) AndAlso DirNum = JobIDNum Then
                             For Each ItemDir As System.IO.DirectoryInfo In JobIDNumDir.GetDirectories()
                                 For Each Rept As System.IO.FileInfo In ItemDir.GetFiles
                                     ArchivedFiles(0) = ItemDir.Name     'Item
                                     ' The first 11 characters are dropped. For a file named
                                     ' "12345678901Sales.pdf", this shows "Sales.pdf".
-                                    ArchivedFiles(1) = Rept.Name.Substring(11)    'Report Name #'s 1-11 are the Exported Time and Exporttype
+                                    ArchivedFiles(1) = If(Rept.Name.Length >= 11, Rept.Name.Substring(11), Rept.Name)    'Report Name #'s 1-11 are the Exported Time and Exporttype
                                     ArchivedFiles(2) = Rept.LastWriteTime.ToString 'Exported Date
                                     ArchivedFiles(3) = Rept.FullName 'Full Path
                                     grdArchivedReports.Rows.Add(ArchivedFiles)
@@ -206,6 +207,7 @@ Partial Public Class Job
             Next
         Catch ex As Exception
             'Nothing has been done this far
+            MessageBox.Show(ex.Message, "Archive", MessageBoxButtons.OK, MessageBoxIcon.Warning)
         End Try
     End Sub
 
