@@ -236,8 +236,8 @@ Partial Public Class Job
     End Sub
 
     ''' <summary>
-    ''' It rebinds the items grid for this job and then refreshes the exports of the first item. Any
-    ''' error is ignored.
+    ''' It rebinds the items grid for this job and then refreshes the exports of the first item. An
+    ''' error clears the export grid and is reported.
     ''' </summary>
     Private Sub RefreshItemGrid()
         Dim Results As DataSet
@@ -258,13 +258,17 @@ Partial Public Class Job
                 End If
 
                 ' Selecting the first row gives RefreshExportGrid a SelectedRows(0) to read. If
-                ' the result table is empty, this line throws. The Catch below then ignores the
-                ' error and leaves the export grid as it was.
-                grdItems.Rows(0).Selected = True
-                RefreshExportGrid()
+                ' the result table is empty, the export grid is cleared instead.
+                If Results.Tables(0).Rows.Count > 0 Then
+                    grdItems.Rows(0).Selected = True
+                    RefreshExportGrid()
+                Else
+                    grdExports.DataSource = Nothing
+                End If
             End If
         Catch ex As Exception
-
+            grdExports.DataSource = Nothing
+            MessageBox.Show("Error loading job items: " & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
