@@ -417,6 +417,8 @@ Partial Public Class Job
         AddHandler c.ItemSaved, AddressOf TotalItemsRefresh
 
         c.ShowDialog()
+        RemoveHandler c.ItemSaved, AddressOf TotalItemsRefresh
+        c.Dispose()
     End Sub
 
     Private Sub mnuItemEdit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuItemEdit.Click
@@ -457,6 +459,8 @@ Partial Public Class Job
         Cursor.Current = Cursors.Default
         AddHandler c.ItemSaved, AddressOf RefreshItemGrid
         c.ShowDialog()
+        RemoveHandler c.ItemSaved, AddressOf RefreshItemGrid
+        c.Dispose()
     End Sub
 
     Private Sub mnuItemPreview_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuItemPreview.Click
@@ -612,7 +616,9 @@ Partial Public Class Job
             Case 32
                 blahstring = "%md10%"
         End Select
-        ListBox1.DoDragDrop(blahstring, DragDropEffects.Copy)
+        If blahstring <> Nothing Then
+            ListBox1.DoDragDrop(blahstring, DragDropEffects.Copy)
+        End If
     End Sub
 
     Private Sub ListBox2_MouseDown(ByVal sender As Object, ByVal e As EventArgs) Handles ListBox2.MouseDown
