@@ -88,7 +88,7 @@ Partial Public Class Job
                     Next
 
                     'Add the readable value to the list box.
-                    cmbMDDSNList.Items.Add(ServerName & "    (" & Description & ")")
+                    If Ret = SQLVals.SQL_SUCCESS Then cmbMDDSNList.Items.Add(ServerName & "    (" & Description & ")")
                 Loop
                 'Since it is possible that sql will see an entry more than once, remove all duplicates.
                 If cmbMDDSNList.Items.Count > 1 Then
@@ -140,6 +140,7 @@ Partial Public Class Job
                 Else
                     'cls_DatabaseConnection not active.
                     MessageBox.Show("Connection failed to the selected data source.", "Warning", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                    Exit Sub
                 End If
                 If Not LoadTablesNames() Then
                     If MessageBox.Show("Unable to read the names of the tables in the selected data source.  Do you wish to manually enter the table name?", "Warning", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation) = Windows.Forms.DialogResult.Yes Then
@@ -490,7 +491,9 @@ Partial Public Class Job
         ' The name is bracket-quoted for the query. "dbo.Orders" becomes "[dbo].[Orders]" and
         ' "Orders" becomes "[Orders]". Only the first two dot-separated parts are kept. A name
         ' starting with "." has IndexOf 0, so it goes to the single-part branch.
-        If cls_ActiveTableName.IndexOf(".") > 0 Then
+        If cls_ActiveTableName.StartsWith("[") Then
+            ' A name kept from an earlier pass is already quoted.
+        ElseIf cls_ActiveTableName.IndexOf(".") > 0 Then
             Dim Parts() As String
             Parts = cls_ActiveTableName.Split(".")
             cls_ActiveTableName = "[" + Parts(0) + "].[" + Parts(1) + "]"
@@ -608,6 +611,9 @@ Partial Public Class Job
         cmbMDRecordSelect3.Items.Clear()
         cmbMDRecordSelect4.Items.Clear()
         cmbMDCompletion1.Items.Clear()
+        cmbMDAutoLoggingFieldStart.Items.Clear()
+        cmbMDAutoLoggingFieldComplete.Items.Clear()
+        cmbMDAutoLoggingFieldFailed.Items.Clear()
     End Sub
 
     ''' <summary>
