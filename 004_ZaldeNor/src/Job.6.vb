@@ -221,9 +221,7 @@ Partial Public Class Job
 
     Private Sub txtMDFilter4_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtMDFilter4.TextChanged
 
-        If txtMDFilter4.Text <> "" Then
-            GenerateWhere()
-        End If
+        GenerateWhere()
 
     End Sub
 
@@ -344,10 +342,13 @@ Partial Public Class Job
         Dim FieldNames As String = txtMDCurrentSQL.Text.Substring(txtMDCurrentSQL.Text.ToUpper.IndexOf("SELECT") + 6)
         ' Takes the text between SELECT and FROM, dropping the one character right after SELECT.
         ' For example, "SELECT a, b FROM t" gives "a, b ", which is trimmed below to "a, b".
-        FieldNames = FieldNames.Substring(1, FieldNames.ToUpper.IndexOf("FROM") - 1)
+        ' Without FROM, everything after SELECT is taken as the field list.
+        Dim FromAt As Int32 = FieldNames.ToUpper.IndexOf("FROM")
+        If FromAt < 0 Then FromAt = FieldNames.Length
+        FieldNames = FieldNames.Substring(1, FromAt - 1)
         Dim FieldStringReturn As String = Nothing
         For i As Int16 = 0 To CType(FieldNames.Length - 1, Int16)
-            If FieldNames.Substring(i, 1) <> vbCr Or FieldNames.Substring(i, 1) <> vbCrLf Or FieldNames.Substring(i, 1) <> vbLf Then
+            If FieldNames.Substring(i, 1) <> vbCr And FieldNames.Substring(i, 1) <> vbCrLf And FieldNames.Substring(i, 1) <> vbLf Then
                 FieldStringReturn &= FieldNames.Substring(i, 1)
             End If
         Next
