@@ -278,7 +278,9 @@ Partial Public Class Job
 
     Private Sub grdExports_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles grdExports.CellDoubleClick
         ' A double-click reuses the Edit menu handler, so both paths open the same dialog.
-        mnuExportEdit.PerformClick()
+        If grdExports.SelectedRows.Count > 0 Then
+            mnuExportEdit.PerformClick()
+        End If
     End Sub
 
     Private Sub grdExports_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles grdExports.MouseDown
