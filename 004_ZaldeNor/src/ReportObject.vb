@@ -137,6 +137,7 @@ Public Class ReportObject
             If diagResponse = Windows.Forms.DialogResult.Yes Then
 
                 cmdSave.PerformClick()
+                If chkNewRecord.Checked Then e.Cancel = True
 
             ElseIf diagResponse = Windows.Forms.DialogResult.No Then
 
@@ -231,8 +232,8 @@ Public Class ReportObject
             pnlReportOptions.Enabled = True
 
             ' Puts back the two pages saved in Load, at their original positions.
-            tabMainTabControl.TabPages.Insert(1, TempTab1)
-            tabMainTabControl.TabPages.Insert(2, TempTab2)
+            If Not tabMainTabControl.TabPages.Contains(TempTab1) Then tabMainTabControl.TabPages.Insert(1, TempTab1)
+            If Not tabMainTabControl.TabPages.Contains(TempTab2) Then tabMainTabControl.TabPages.Insert(2, TempTab2)
 
             barScanning.Value = 2
 
@@ -271,9 +272,15 @@ Public Class ReportObject
                         Exit For
                     End If
                 Next
-                ' An unmatched report connection is copied into the slot with its own index,
-                ' starting it with the report's defaults.
-                If blnDFound = False Then StoredConnectionInfo(i) = ReportConnectionInfo(i)
+                ' An unmatched report connection is copied into the first empty slot, or a new
+                ' slot, starting it with the report's defaults.
+                If blnDFound = False Then
+                    For ii = 0 To UBound(StoredConnectionInfo)
+                        If String.IsNullOrEmpty(StoredConnectionInfo(ii).Source) Then Exit For
+                    Next
+                    If ii > UBound(StoredConnectionInfo) Then ReDim Preserve StoredConnectionInfo(ii)
+                    StoredConnectionInfo(ii) = ReportConnectionInfo(i)
+                End If
                 ' Reset for each connection, otherwise one match would mark every later connection
                 ' as found.
                 blnDFound = False
@@ -483,7 +490,7 @@ Public Class ReportObject
 
         If dgResult = Windows.Forms.DialogResult.OK Then
 
-            If Not IO.File.Exists(txtRPTLocation.Text) Then
+            If Not IO.File.Exists(OpenFileDialog.FileName) Then
                 MessageBox.Show("Unable to find the selected report.", _
                                 "Error", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End If
@@ -622,6 +629,7 @@ Public Class ReportObject
 
         ' Cleared before saving so that Close below does not raise the save prompt in FormClosing
         ' again.
+        Dim blnWasNew As Boolean = chkNewRecord.Checked
         chkNewRecord.Checked = False
 
         If SaveData() Then
@@ -629,6 +637,7 @@ Public Class ReportObject
             DialogResult = Windows.Forms.DialogResult.OK
             Close()
         Else
+            chkNewRecord.Checked = blnWasNew
             MessageBox.Show("Failed to save report object data", "Error", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End If
 
@@ -897,13 +906,13 @@ Public Class ReportObject
 
                 End If
             End If
+
+            intSelectedConn = CInt(trvConnections.SelectedNode.Name.Substring(trvConnections.SelectedNode.Name.IndexOf("^") + 1))
+
+            MessageBox.Show("Applied")
         Catch ex As Exception
             MessageBox.Show(ex.Message)
         End Try
-
-        intSelectedConn = CInt(trvConnections.SelectedNode.Name.Substring(trvConnections.SelectedNode.Name.IndexOf("^") + 1))
-
-        MessageBox.Show("Applied")
 
     End Sub
 
