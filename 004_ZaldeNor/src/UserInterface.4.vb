@@ -119,6 +119,7 @@ Partial Public Class UserInterface
                 cmdEventLog.Enabled() = False
                 pnlOptionsINI.BringToFront()
                 pnlOptionsINI.Visible() = True
+                Dim oldDocument As ReportDocument = TryCast(crvEvents.ReportSource, ReportDocument)
                 Dim rptDocument As New ReportDocument
                 Dim connection As IConnectionInfo
 
@@ -139,6 +140,10 @@ Partial Public Class UserInterface
                 crvEvents.Zoom(0)
                 CType(crvEvents, Control).Refresh()
                 crvEvents.ReportSource = rptDocument
+                If oldDocument IsNot Nothing Then
+                    oldDocument.Close()
+                    oldDocument.Dispose()
+                End If
 
             Case "cmdOptionsStatus"
                 
