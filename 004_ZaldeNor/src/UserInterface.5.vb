@@ -199,8 +199,8 @@ Partial Public Class UserInterface
 
     ''' <summary>
     ''' Background scheduling loop. It opens its own DAL connection instead of using SyrotorDataAccess
-    ''' and polls every 3 seconds until cancelled. Any exception ends the loop without a message,
-    ''' and only the Stop button or the service-status poll can reset the UI.
+    ''' and polls every 3 seconds until cancelled. Any exception ends the loop without a message;
+    ''' RunWorkerCompleted then puts the start button back to the stopped state.
     ''' </summary>
     Private Sub wrkMainSearch_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles wrkMainSearch.DoWork
         'This is the main engine image of the whole report manager.
@@ -221,7 +221,7 @@ Partial Public Class UserInterface
                 Dim NextRunTimeFixed As DateTime
                 ' Current time comes from the database, not the local clock, so this machine's
                 ' clock does not shift when groups run.
-                CurrentTimeDay = SyrotorDataAccess.GetDatabaseDateTime
+                CurrentTimeDay = ChkDB.GetDatabaseDateTime
                 ' Both times are cut to whole minutes, so a group runs in any poll that falls in
                 ' its scheduled minute. Example: now 10:15:42 and NextRun 10:15:05 both become
                 ' 10:15:00, so the difference is 0 and the group runs. A NextRun of 10:16:05 gives
@@ -238,7 +238,7 @@ Partial Public Class UserInterface
                     Dim RPTObj As New RaldeRo.TallaBexClass(False, True)
                     ' The run name is "GRP", the trimmed group ID, "_" and then GenerateSalt(15).
                     ' For group 42 it starts "GRP42_".
-                    RPTObj.LoadGrpIDNum(NextSchPrt.NextProGrp, "GRP" & NextSchPrt.NextProGrp.ToString.Trim & "_" & SyrotorDataAccess.GenerateSalt(15), True)
+                    RPTObj.LoadGrpIDNum(NextSchPrt.NextProGrp, "GRP" & NextSchPrt.NextProGrp.ToString.Trim & "_" & ChkDB.GenerateSalt(15), True)
                     RPTObj.SetScheduleID(NextSchPrt.NextScheduleID)
                     RPTObj.ProcessEntireGroup()
                     RPTObj = Nothing
@@ -318,6 +318,8 @@ Partial Public Class UserInterface
                         If Not wrkMainSearch.CancellationPending Then
                             wrkMainSearch.CancelAsync()
                             wrkMainSearch_Completed()
+                            cmdStartMainTimer.Enabled = False
+                            cmdStartMainTimer.Text = "Service Running"
                         End If
                     Else
                         cmdStartMainTimer.Enabled = False
