@@ -69,6 +69,7 @@ Partial Class UserInterface
                 MessageBox.Show("Please install Crystal Reports 2008 (SP2 or greater) before running Belrotro Report Manager V6.", "Error Loading Crystal Runtimes", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End
             End If
+            Throw
         End Try
         Me.SyrotorDataAccess = SyrotorDAL
 
