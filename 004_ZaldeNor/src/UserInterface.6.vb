@@ -370,10 +370,12 @@ Partial Public Class UserInterface
     End Sub
 
     Private Sub cmdFTPTest_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdFTPTest.Click
+        Dim sftp As Chilkat.SFtp = Nothing
+        Dim ftp As Chilkat.Ftp2 = Nothing
         Try
             If optFTPSFTP.Checked = True Then
                 'try to send an FTP
-                Dim sftp As New Chilkat.SFtp()
+                sftp = New Chilkat.SFtp()
 
                 Dim success As Boolean = sftp.UnlockComponent("CHILKAT_SSH_UNLOCK_CODE")
                 If (success <> True) Then
@@ -427,7 +429,7 @@ Partial Public Class UserInterface
                 End If
             Else
                 'try to send an FTP
-                Dim ftp As New Chilkat.Ftp2
+                ftp = New Chilkat.Ftp2
                 Dim success As Boolean = ftp.UnlockComponent("CHILKAT_FTP_UNLOCK_CODE")
                 If success = True Then
                     If optFTPPassive.Checked = True Then
@@ -492,6 +494,9 @@ Partial Public Class UserInterface
             End If
         Catch ex As Exception
             MessageBox.Show("Failed to send FTP test file." & vbLf & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            If sftp IsNot Nothing Then sftp.Disconnect()
+            If ftp IsNot Nothing Then ftp.Disconnect()
         End Try
     End Sub
 

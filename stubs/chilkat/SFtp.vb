@@ -54,6 +54,12 @@ Namespace Chilkat
             Return IsConnected
         End Function
 
+        ''' <summary>Closes the SFTP channel and the SSH session, if open.</summary>
+        Public Sub Disconnect()
+            If Client IsNot Nothing Then Client.Dispose()
+            Client = Nothing
+        End Sub
+
         Public ReadOnly Property IsConnected As Boolean
             Get
                 Return Client IsNot Nothing AndAlso Client.IsConnected
