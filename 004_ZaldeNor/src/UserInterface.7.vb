@@ -44,8 +44,10 @@ Partial Public Class UserInterface
     Dim strGroupName As String = Nothing
 
     If grdProcessGroup.Tag = 1 Then
-      intGroupID = CShort(grdProcessGroup.SelectedRows(0).Cells(0).Value)
-      strGroupName = CStr(grdProcessGroup.SelectedRows(0).Cells(2).Value)
+      If grdProcessGroup.SelectedRows.Count > 0 Then
+        intGroupID = CShort(grdProcessGroup.SelectedRows(0).Cells(0).Value)
+        strGroupName = CStr(grdProcessGroup.SelectedRows(0).Cells(2).Value)
+      End If
     ElseIf grdHoldProcessGroup.Tag = 1 Then
       If grdHoldProcessGroup.SelectedRows.Count > 0 Then
         intGroupID = CShort(grdHoldProcessGroup.SelectedRows(0).Cells(0).Value)
