@@ -273,8 +273,11 @@ Public Class frmProcessGroup
 
     Private Sub cmdSaveGroup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSaveGroup.Click
 
-        SaveData()
-        RaiseEvent ProcessGroupSaved()
+        If SaveData() = False Then
+            MessageBox.Show("Failed to save the process group.", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Else
+            RaiseEvent ProcessGroupSaved()
+        End If
 
     End Sub
 
@@ -354,8 +357,13 @@ Public Class frmProcessGroup
 
         ' Pause and retry must be whole numbers in Int16 range for the conversion to succeed. They
         ' are saved even when the selected mode does not use them.
-        NewProcessGroup.ErrorMode.ErrorPause = CType(txtErrorPause.Text, Int16)
-        NewProcessGroup.ErrorMode.ErrorRetry = CType(txtErrorRetry.Text, Int16)
+        Try
+            NewProcessGroup.ErrorMode.ErrorPause = CType(txtErrorPause.Text, Int16)
+            NewProcessGroup.ErrorMode.ErrorRetry = CType(txtErrorRetry.Text, Int16)
+        Catch ex As InvalidCastException
+            MessageBox.Show("The pause and retry values must be whole numbers.", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Return False
+        End Try
 
         ' Any status other than In_Process is saved as Green, so saving never overwrites a group
         ' that is currently running. A new group starts from the enum's default value, and the
@@ -376,6 +384,7 @@ Public Class frmProcessGroup
     End Function
 
     Private Sub mnuJobsEdit_Click() Handles mnuJobsEdit.Click
+        If grdJobs.SelectedRows.Count = 0 Then Return
 
         Dim CLS_NewJob As New Job(SyrotorDataAccess, GrpIDNum, CShort(grdJobs.Item(0, grdJobs.SelectedRows(0).Index).Value))
 
@@ -460,7 +469,7 @@ Public Class frmProcessGroup
     End Sub
 
     Private Sub mnuJobsRunNow_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuJobsRunNow.Click
-        If MessageBox.Show("Do you wish to process job :" + grdJobs.Item(0, grdJobs.CurrentCell.RowIndex).Value.ToString + "?", "Run Now", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
+        If MessageBox.Show("Do you wish to process job :" + grdJobs.Item(0, grdJobs.SelectedRows(0).Index).Value.ToString + "?", "Run Now", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
             Me.Cursor = Cursors.WaitCursor
             Dim ProcessJob As SDL.JobDetail = SyrotorDataAccess.GetJobDetailDetails(grdJobs.Item(0, grdJobs.SelectedRows(0).Index).Value.ToString)
             Dim Tallabex As New RaldeRo.TallaBexClass(True, True)
