@@ -33,7 +33,7 @@ Partial Public Class DAL
                 dNextScheduled = New System.DateTime(SchedObject.DurStartDate.Year, SchedObject.DurStartDate.Month, SchedObject.DurStartDate.Day, CDate(SchedObject.DailyOnceAt).Hour, CDate(SchedObject.DailyOnceAt).Minute, 0)
             ElseIf SchedObject.DailyFreqOption = ScheduleDailyOccurs.Muliple Then
                 dNextScheduled = New System.DateTime(SchedObject.DurStartDate.Year, SchedObject.DurStartDate.Month, SchedObject.DurStartDate.Day, CDate(SchedObject.DailyStarting).Hour, CDate(SchedObject.DailyStarting).Minute, 0)
-                dEndDateTime = New System.DateTime(Now.Year, Now.Month, Now.Day, CDate(SchedObject.DailyEnding).Hour, CDate(SchedObject.DailyEnding).Minute, 0)
+                dEndDateTime = New System.DateTime(dCurrentDate.Year, dCurrentDate.Month, dCurrentDate.Day, CDate(SchedObject.DailyEnding).Hour, CDate(SchedObject.DailyEnding).Minute, 0)
             End If
 
             ' DatePart with Sunday as first day gives 1 to 7, so iDay is 0 to 6 days since Sunday.
@@ -92,14 +92,13 @@ Partial Public Class DAL
                                         Loop
 
 
-                                        ' If the stepping crossed midnight, the weekday changes,
-                                        ' so the run can no longer be on the day being checked.
-                                        If DatePart(DateInterval.Weekday, dNextScheduled) <> DatePart(DateInterval.Weekday, dStarting) Then
+                                        ' If the stepping crossed midnight or passed the daily ending
+                                        ' time, the run can no longer be on the day being checked.
+                                        If DatePart(DateInterval.Weekday, dNextScheduled) <> DatePart(DateInterval.Weekday, dStarting) OrElse dNextScheduled > dEndDateTime Then
                                             'we have hit a new day so we need to quit and break to a new day. (we know that we have counted to far)
-                                            dNextScheduled = New System.DateTime(dNextScheduled.Year, dNextScheduled.Month, dNextScheduled.Day, CDate(SchedObject.DailyStarting).Hour, CDate(SchedObject.DailyStarting).Minute, 0)
+                                            dNextScheduled = New System.DateTime(dStarting.Year, dStarting.Month, dStarting.Day, CDate(SchedObject.DailyStarting).Hour, CDate(SchedObject.DailyStarting).Minute, 0)
 
-                                            dNextScheduled = dNextScheduled.AddDays(-1)
-                                            dNextScheduled = dNextScheduled.AddDays(-SchedDayLoop)
+                                            dNextScheduled = dNextScheduled.AddDays(-(SchedDayLoop - 1))
                                         Else
                                             Exit Do
                                         End If
@@ -171,7 +170,7 @@ Partial Public Class DAL
                 dNextScheduled = New System.DateTime(SchedObject.DurStartDate.Year, SchedObject.DurStartDate.Month, 1, CDate(SchedObject.DailyOnceAt).Hour, CDate(SchedObject.DailyOnceAt).Minute, 0)
             ElseIf SchedObject.DailyFreqOption = ScheduleDailyOccurs.Muliple Then
                 dNextScheduled = New System.DateTime(SchedObject.DurStartDate.Year, SchedObject.DurStartDate.Month, 1, CDate(SchedObject.DailyStarting).Hour, CDate(SchedObject.DailyStarting).Minute, 0)
-                dEndDateTime = New System.DateTime(Now.Year, Now.Month, Now.Day, CDate(SchedObject.DailyEnding).Hour, CDate(SchedObject.DailyEnding).Minute, 0)
+                dEndDateTime = New System.DateTime(dCurrentDate.Year, dCurrentDate.Month, dCurrentDate.Day, CDate(SchedObject.DailyEnding).Hour, CDate(SchedObject.DailyEnding).Minute, 0)
             End If
 
             Do
@@ -299,15 +298,12 @@ Partial Public Class DAL
                                     End If
                                 Loop
 
-                                If DatePart(DateInterval.Weekday, dNextScheduled) <> DatePart(DateInterval.Weekday, dStarting) Then
+                                If DatePart(DateInterval.Weekday, dNextScheduled) <> DatePart(DateInterval.Weekday, dStarting) OrElse dNextScheduled > dEndDateTime Then
                                     'we have hit a new day so we need to quit and break to a new day. (we know that we have counted to far)
-                                    dNextScheduled = New System.DateTime(dNextScheduled.Year, dNextScheduled.Month, dNextScheduled.Day, CDate(SchedObject.DailyStarting).Hour, CDate(SchedObject.DailyStarting).Minute, 0)
-
-
-                                    ' The reset time is stepped back one day so the month jump
-                                    ' below starts from the same month. Past days and passed times
-                                    ' both fall through to that jump.
-                                    dNextScheduled = dNextScheduled.AddDays(-1)
+                                    ' The reset keeps the day checked, so the month jump below
+                                    ' starts from the same month. Past days and passed times both
+                                    ' fall through to that jump.
+                                    dNextScheduled = New System.DateTime(dStarting.Year, dStarting.Month, dStarting.Day, CDate(SchedObject.DailyStarting).Hour, CDate(SchedObject.DailyStarting).Minute, 0)
                                 Else
                                     Exit Do
                                 End If
@@ -474,6 +470,7 @@ Partial Public Class DAL
                 Return Nothing
             End If
         Catch ex As Exception
+            If MyDR IsNot Nothing AndAlso Not MyDR.IsClosed Then MyDR.Close()
             MyTrans.Rollback()
             LogEvent(0, "DAL", 2400, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
             RaiseEvent ErrorHasHappened("Error retrieving next job ID number ID:" & MethodID.ToString() & ".2", ex.Message, ex.StackTrace.ToString, False)
