@@ -356,6 +356,8 @@ Partial Public Class DAL
                     MyCollection(zcount) = GetJobDetailDetails(DataTransFerArray(zcount))
 
                 Next
+            Else
+                clsSQLDR.Close()
             End If
             If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", ProcID, "Exiting proceedure", "")
             Return MyCollection
