@@ -107,6 +107,7 @@ Partial Public Class DAL
                 'There are no Rows so exit
                 myReader.Close()
             End If
+            Return True
         Catch ex As Exception
             ' The reader may be Nothing or already closed, depending on which step failed.
             If myReader IsNot Nothing Then
@@ -215,6 +216,9 @@ Partial Public Class DAL
         Dim ID As Short = 2420
         If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.High Then LogEvent(0, "DAL", ID, "Entering proceedure", "")
 
+        ' The delete and the insert run in one transaction, so a failed insert keeps the old row.
+        Dim MassTransaction As SqlTransaction = clsSQLConn1.BeginTransaction()
+        clsSQLCommand1.Transaction = MassTransaction
         Try
             'First delete old values
             clsSQLCommand1.CommandText = "Delete From Syrotor_ProGrp_Job_Mass Where JobIDNum = " & MassObject.IDNum.ToString
@@ -302,6 +306,7 @@ Partial Public Class DAL
             End If
 
             clsSQLCommand1.ExecuteNonQuery()
+            MassTransaction.Commit()
             ' Parameters are cleared only after a successful insert. On failure they stay on the
             ' shared command until the next Clear.
             clsSQLCommand1.Parameters.Clear()
@@ -309,6 +314,7 @@ Partial Public Class DAL
             Return True
 
         Catch ex As Exception
+            MassTransaction.Rollback()
             LogEvent(0, "DAL", ID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
             RaiseEvent ErrorHasHappened("Error updating job / mass distribution. ID:" & ID.ToString, ex.Message, ex.StackTrace.ToString, False)
             Return False
@@ -403,6 +409,9 @@ Partial Public Class DAL
                 myReader.Close()
             End If
         Catch ex As Exception
+            If myReader IsNot Nothing Then
+                If myReader.IsClosed = False Then myReader.Close()
+            End If
             LogEvent(0, "DAL", ID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
             RaiseEvent ErrorHasHappened("Error loading job / mass distribution. ID:" & ID.ToString, ex.Message, ex.StackTrace.ToString, False)
         End Try
@@ -450,11 +459,11 @@ Partial Public Class DAL
             End If
 
             clsSQLCommand1.Parameters.Clear()
-            ' StartDateTime is written as the text of Now in the current culture's format, not as
-            ' a parameter.
+            ' StartDateTime is passed as a parameter holding the value of Now.
             clsSQLCommand1.CommandText = "Insert into Syrotor_ProGrp_Job_MassLog " & _
             "(JobIdNum, ProcessDate, Field, StartDateTime, Status) " & _
-            "values (" & JobIdNum.ToString & ",@ProcessDate,@Field,'" & Now.ToString & "',@Status)"
+            "values (" & JobIdNum.ToString & ",@ProcessDate,@Field,@StartDateTime,@Status)"
+            clsSQLCommand1.Parameters.AddWithValue("@StartDateTime", Now)
             clsSQLCommand1.Parameters.AddWithValue("@ProcessDate", If(jobDate, ""))
             clsSQLCommand1.Parameters.AddWithValue("@Field", If(Log, ""))
             ' Status is set to CompletionValue1 at the start of the run.
@@ -463,6 +472,7 @@ Partial Public Class DAL
 
             clsSQLCommand1.ExecuteNonQuery()
             clsSQLCommand1.Parameters.Clear()
+            Return True
         Catch ex As Exception
         End Try
     End Function
