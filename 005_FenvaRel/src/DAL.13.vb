@@ -34,9 +34,10 @@ Partial Public Class DAL
                 UpdateValue = MassObject.CurrVariable10
             End If
 
-            ' The completion time is written as text in the current culture's date format.
-            clsSQLCommand1.CommandText = "UPDATE Syrotor_ProGrp_Job_MassLog Set CompleteDateTime ='" + Now.ToString + "',Status =@Status WHERE JobIdNum =" + JobIdNum.ToString + " and ProcessDate =@ProcessDate and Field =@Field"
+            ' The completion time is passed as a date parameter, so no culture-specific text is parsed.
+            clsSQLCommand1.CommandText = "UPDATE Syrotor_ProGrp_Job_MassLog Set CompleteDateTime =@CompleteDateTime,Status =@Status WHERE JobIdNum =" + JobIdNum.ToString + " and ProcessDate =@ProcessDate and Field =@Field"
             clsSQLCommand1.Parameters.Clear()
+            clsSQLCommand1.Parameters.AddWithValue("@CompleteDateTime", Now)
             ' A completed run is marked with CompletionValue2 as its status.
             clsSQLCommand1.Parameters.AddWithValue("@Status", If(MassObject.CompletionValue2, ""))
             clsSQLCommand1.Parameters.AddWithValue("@ProcessDate", If(jobDate, ""))
@@ -45,9 +46,11 @@ Partial Public Class DAL
             ' Parameters are cleared again so the next user of the shared command does not inherit
             ' them.
             clsSQLCommand1.Parameters.Clear()
-
+            Return True
 
         Catch ex As Exception
+            LogEvent(0, "DAL", 0, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
+            Return False
         End Try
 
     End Function
@@ -79,18 +82,20 @@ Partial Public Class DAL
             ElseIf MassObject.CompletionField1 = MassObject.Variable10 Then
                 UpdateValue = MassObject.CurrVariable10
             End If
-            clsSQLCommand1.CommandText = "UPDATE Syrotor_ProGrp_Job_MassLog Set FailedDateTime ='" + Now.ToString + "',Status =@Status WHERE JobIdNum =" + JobIdNum.ToString + " and ProcessDate =@ProcessDate and Field =@Field"
+            clsSQLCommand1.CommandText = "UPDATE Syrotor_ProGrp_Job_MassLog Set FailedDateTime =@FailedDateTime,Status =@Status WHERE JobIdNum =" + JobIdNum.ToString + " and ProcessDate =@ProcessDate and Field =@Field"
             clsSQLCommand1.Parameters.Clear()
+            clsSQLCommand1.Parameters.AddWithValue("@FailedDateTime", Now)
             ' A failed run is marked with CompletionValue3 as its status.
             clsSQLCommand1.Parameters.AddWithValue("@Status", If(MassObject.CompletionValue3, ""))
             clsSQLCommand1.Parameters.AddWithValue("@ProcessDate", If(jobDate, ""))
             clsSQLCommand1.Parameters.AddWithValue("@Field", If(UpdateValue, ""))
             clsSQLCommand1.ExecuteNonQuery()
             clsSQLCommand1.Parameters.Clear()
-
+            Return True
 
         Catch ex As Exception
-
+            LogEvent(0, "DAL", 0, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
+            Return False
         End Try
     End Function
 
@@ -118,9 +123,10 @@ Partial Public Class DAL
 
         If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", intAssignedProcId, "Entering proceedure", "")
 
+        Dim dtrJobInfo As SqlDataReader = Nothing
+
         Try
             Dim JobViewObjects As SDL.AdditionalFiles() = Nothing
-            Dim dtrJobInfo As SqlDataReader = Nothing
 
             ' The inner join to the lookup table drops any file whose AllFiles value has no lookup
             ' row.
@@ -155,6 +161,7 @@ Partial Public Class DAL
             Return JobViewObjects
 
         Catch ex As Exception
+            If dtrJobInfo IsNot Nothing AndAlso Not dtrJobInfo.IsClosed Then dtrJobInfo.Close()
             LogEvent(0, "DAL", intAssignedProcId, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
             Return Nothing
         Finally
@@ -311,8 +318,8 @@ Partial Public Class DAL
             End If
 
         Catch ex As Exception
+            If dtrConfig IsNot Nothing AndAlso Not dtrConfig.IsClosed Then dtrConfig.Close()
             transaction.Rollback()
-            If Not dtrConfig.IsClosed Then dtrConfig.Close()
             LogEvent(0, "DAL", 2451, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
             RaiseEvent ErrorHasHappened("Error retrieving next job ID number ID:" + intAssignedProcId.ToString + ".2", ex.Message, ex.StackTrace.ToString, False)
             ' Nothing is 0 for Short, so callers get 0 on any failure.
@@ -385,7 +392,7 @@ Partial Public Class DAL
             If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", intAssignedProcId, "Exiting proceedure", "")
             Return True
         Catch ex As Exception
-            If Not dtrJobInfo.IsClosed Then dtrJobInfo.Close()
+            If dtrJobInfo IsNot Nothing AndAlso Not dtrJobInfo.IsClosed Then dtrJobInfo.Close()
             LogEvent(0, "DAL", intAssignedProcId, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
             RaiseEvent ErrorHasHappened("Error updating job. ID:" + intAssignedProcId.ToString, ex.Message, ex.StackTrace.ToString, False)
             Return False
