@@ -151,7 +151,7 @@ Partial Public Class DAL
             Return ReturnValue
 
         Catch eThrown As Exception
-            If drReader.IsClosed = False Then
+            If drReader IsNot Nothing AndAlso drReader.IsClosed = False Then
                 drReader.Close()
             End If
             LogEvent(0, "DAL", intProcID, "Error in proceedure: " & eThrown.Message, eThrown.StackTrace.ToString)
@@ -339,7 +339,7 @@ Partial Public Class DAL
             Return ReturnValue
         Catch eThrown As Exception
             clsSQLCommand1.Parameters.Clear()
-            If drReader.IsClosed = False Then
+            If drReader IsNot Nothing AndAlso drReader.IsClosed = False Then
                 drReader.Close()
             End If
             LogEvent(0, "DAL", intProcID, "Error in proceedure: " & eThrown.Message, eThrown.StackTrace.ToString)
@@ -422,7 +422,7 @@ Partial Public Class DAL
             ' A job with no items returns Nothing, not an empty array.
             Return ReturnValue
         Catch eThrown As Exception
-            If drReader.IsClosed = False Then
+            If drReader IsNot Nothing AndAlso drReader.IsClosed = False Then
                 drReader.Close()
             End If
             LogEvent(0, "DAL", intProcID, "Error in proceedure: " & eThrown.Message, eThrown.StackTrace.ToString)
