@@ -179,7 +179,8 @@ Partial Public Class DAL
                             Dim NextExportNumber As Int16 = GetNextExportNumber()
                             Exp.IDNum = NextExportNumber
                             Exp.ItemIdNum = NewItemIDNumber
-                            PutExportObject(Exp)
+                            ' A zero number means none could be issued, so the export is not written.
+                            If NextExportNumber <> 0 Then PutExportObject(Exp)
                         Next
                     End If
                 End If
@@ -345,6 +346,7 @@ Partial Public Class DAL
             End If
         Catch ex As Exception
 
+            If ClientSQLReader IsNot Nothing AndAlso ClientSQLReader.IsClosed = False Then ClientSQLReader.Close()
             clsSQLTran.Rollback()
 
             LogEvent(0, "DAL", 2460, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
