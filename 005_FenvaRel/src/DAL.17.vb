@@ -81,11 +81,18 @@ Partial Public Class DAL
             clsReader = clsSQLCommand1.ExecuteReader
             While clsReader.Read
                 ' The first row in SeqNum order whose range holds today wins. Ranges are built in
-                ' the current year, so one that runs past the year end, with an end before its
-                ' start, never matches. A 29 February day throws outside leap years and lands in
-                ' the Catch.
-                Dim StartDate As DateTime = New Date(Now.Year, CType(clsReader.Item("StartMonth"), Integer), CType(clsReader.Item("StartDay"), Integer))
-                Dim EndDate As DateTime = New Date(Now.Year, CType(clsReader.Item("EndMonth"), Integer), CType(clsReader.Item("EndDay"), Integer))
+                ' the current year; one that runs past the year end, with an end before its
+                ' start, is stretched across the year boundary. A 29 February day falls back to
+                ' 28 February outside leap years.
+                Dim StartDate As DateTime = New Date(Now.Year, CType(clsReader.Item("StartMonth"), Integer), Math.Min(CType(clsReader.Item("StartDay"), Integer), Date.DaysInMonth(Now.Year, CType(clsReader.Item("StartMonth"), Integer))))
+                Dim EndDate As DateTime = New Date(Now.Year, CType(clsReader.Item("EndMonth"), Integer), Math.Min(CType(clsReader.Item("EndDay"), Integer), Date.DaysInMonth(Now.Year, CType(clsReader.Item("EndMonth"), Integer))))
+                If EndDate < StartDate Then
+                    If DateDiff(DateInterval.Day, StartDate, Now) >= 0 Then
+                        EndDate = EndDate.AddYears(1)
+                    Else
+                        StartDate = StartDate.AddYears(-1)
+                    End If
+                End If
                 ' DateDiff by day counts calendar-day boundaries, so the time of day is ignored
                 ' and both the start and end days count as inside the range.
                 If DateDiff(DateInterval.Day, StartDate, Now) >= 0 Then
