@@ -50,8 +50,9 @@ Partial Public Class DAL
             Do While InFile.Peek() > -1
                 x = InFile.ReadLine()
                 Loc = InStr(x, "=")
+                If Loc = 0 Then Continue Do
                 y = x.Substring(0, Loc - 1).Trim.ToLower
-                z = x.Substring(Loc + 1).Trim
+                z = x.Substring(Loc).Trim
                 Select Case y
                     Case "dbuserid"
                         clsCurrentSoftwareSettings.DBUserId = z
@@ -82,6 +83,8 @@ Partial Public Class DAL
             LogEvent(0, "DAL", constThisPartName, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
             Return False
         Finally
+            If InFile IsNot Nothing Then InFile.Close()
+            If PubInfo IsNot Nothing Then PubInfo.Close()
             If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.High Then LogEvent(0, "DAL", constThisPartName, "Exiting proceedure", "")
         End Try
     End Function
@@ -104,6 +107,8 @@ Partial Public Class DAL
                 If System.IO.File.Exists(FileNameWithPath) Then
                     System.IO.File.Delete(FileNameWithPath)
                 End If
+            ElseIf System.IO.File.Exists(FileNameWithPath) Then
+                Return True
             End If
             myWriter = New StreamWriter(FileNameWithPath)
             myWriter.WriteLine("DBUserID = SA")
@@ -132,6 +137,7 @@ Partial Public Class DAL
         Dim constDirectory As String
         Dim FileNameWithPath As String
         Dim PubInfo As String
+        Dim myWriter As StreamWriter = Nothing
         If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.High Then LogEvent(0, "DAL", constThisPartName, "Entering proceedure", "")
         Try
             constDirectory = "\Example Software\Settings\"
@@ -140,11 +146,7 @@ Partial Public Class DAL
             If Not (System.IO.Directory.Exists(PubInfo)) Then
                 System.IO.Directory.CreateDirectory(PubInfo)
             End If
-            If System.IO.File.Exists(FileNameWithPath) Then
-                System.IO.File.Delete(FileNameWithPath)
-            End If
-            Dim myWriter As StreamWriter = Nothing
-            myWriter = New StreamWriter(FileNameWithPath)
+            myWriter = New StreamWriter(FileNameWithPath & ".tmp")
             myWriter.WriteLine("DBUserID = " & clsCurrentSoftwareSettings.DBUserId.Trim)
             myWriter.WriteLine("DBName = " & clsCurrentSoftwareSettings.DBName.Trim)
             myWriter.WriteLine("DBPassword = " & EncryptData(clsCurrentSoftwareSettings.DBPassword.Trim, clsCurrentSoftwareSettings.LocalCypherKey))
@@ -156,11 +158,16 @@ Partial Public Class DAL
             myWriter.WriteLine("ArchiveLocation = " & clsCurrentSoftwareSettings.ArchiveLocation)
             myWriter.WriteLine("TimeFromSource = " & CInt(clsCurrentSoftwareSettings.TimeFrom).ToString)
             myWriter.Close()
+            If System.IO.File.Exists(FileNameWithPath) Then
+                System.IO.File.Delete(FileNameWithPath)
+            End If
+            System.IO.File.Move(FileNameWithPath & ".tmp", FileNameWithPath)
             Return True
         Catch ex As Exception
             LogEvent(0, "DAL", constThisPartName, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
             Return False
         Finally
+            If myWriter IsNot Nothing Then myWriter.Close()
             If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.High Then LogEvent(0, "DAL", constThisPartName, "Exiting proceedure", "")
         End Try
     End Function
