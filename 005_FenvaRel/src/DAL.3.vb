@@ -123,9 +123,10 @@ Partial Public Class DAL
             'Verify that the descriptions, stack and history to avoid an error
             If Description.Length >= 199 Then Description = Description.Substring(0, 199)
             If Stack.Length >= 999 Then Stack = Stack.Substring(0, 999)
-            ' The time is sent as text in the client's current culture format, so SQL Server must
-            ' be able to parse that format.
-            clsSQLCommand1.CommandText = "Insert into Syrotor_Config_Events ([datetime],IDNum,Module,ModIDNum,Description,Stack) values ('" & Now.ToString & "'," & ProcessIDNum.ToString & ",'" & (ModuleName & "").Replace("'", "''") & "'," & ModIDNum.ToString & ",'" & Description.Replace("'", "''") & "','" & Stack.Replace("'", "''") & "')"
+            ' The time is sent as text in the sortable ISO form, which SQL Server reads the same
+            ' in every language. No parameter is used, because callers may have their own on the
+            ' shared command.
+            clsSQLCommand1.CommandText = "Insert into Syrotor_Config_Events ([datetime],IDNum,Module,ModIDNum,Description,Stack) values ('" & Now.ToString("s") & "'," & ProcessIDNum.ToString & ",'" & (ModuleName & "").Replace("'", "''") & "'," & ModIDNum.ToString & ",'" & Description.Replace("'", "''") & "','" & Stack.Replace("'", "''") & "')"
             clsSQLCommand1.ExecuteNonQuery()
         Catch ex As Exception
             'do nothing at this point
@@ -181,7 +182,7 @@ Partial Public Class DAL
         Catch ex As Exception
             ' The reader is closed before LogEvent runs, because LogEvent reuses the same command
             ' and connection. With the reader still open, its insert would fail and be swallowed.
-            If Not clsSQLDataReader.IsClosed Then clsSQLDataReader.Close()
+            If clsSQLDataReader IsNot Nothing AndAlso Not clsSQLDataReader.IsClosed Then clsSQLDataReader.Close()
             LogEvent(0, "DAL", ProcIDNum, "Error in proceedure ID:" & ex.Message, ex.StackTrace.ToString)
             Return Nothing
         End Try
@@ -339,7 +340,7 @@ Partial Public Class DAL
             If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", ProcIDNum, "Exiting proceedure", "")
             Return RetVal
         Catch ex As Exception
-            If Not clsSQLDataReader.IsClosed Then clsSQLDataReader.Close()
+            If clsSQLDataReader IsNot Nothing AndAlso Not clsSQLDataReader.IsClosed Then clsSQLDataReader.Close()
             LogEvent(0, "DAL", ProcIDNum, "Error in proceedure: " + ex.Message, ex.StackTrace.ToString)
             RaiseEvent ErrorHasHappened("Error retrieving email account details ID:" & ProcIDNum.ToString, ex.Message, ex.StackTrace.ToString, False)
             Return Nothing
@@ -386,7 +387,7 @@ Partial Public Class DAL
                 ' The password is always re-encrypted and rewritten. The caller must pass the
                 ' current plain password even when only other fields change.
                 clsSQLCommand1.CommandText = "UPDATE Syrotor_Config_EmailAccounts SET Description ='" & CleanUserString(AccountInfo.Description) & "', ServerName ='" & CleanUserString(AccountInfo.ServerName) & "', PortNum ='" & _
-                 AccountInfo.PortNum.Replace("'", "''") & "', Reply ='" & CleanUserString(AccountInfo.Reply) & "', AnonymousLogin =" & CInt(AccountInfo.AnonymousLogin) & ", UserName ='" & CleanUserString(AccountInfo.UserName) & "', Password ='" & EncryptData(AccountInfo.Password, clsCurrentSoftwareSettings.GlobalCypherKey) & "', SSLTSL = " & AccountInfo.UseSSLTSL.ToString & " where EmailIDNum =" & CInt(AccountInfo.IDNum)
+                 AccountInfo.PortNum.Replace("'", "''") & "', Reply ='" & CleanUserString(AccountInfo.Reply) & "', AnonymousLogin =" & CInt(AccountInfo.AnonymousLogin) & ", UserName ='" & CleanUserString(AccountInfo.UserName) & "', Password ='" & EncryptData(AccountInfo.Password, clsCurrentSoftwareSettings.GlobalCypherKey) & "', SSLTSL = " & CInt(AccountInfo.UseSSLTSL) & " where EmailIDNum =" & CInt(AccountInfo.IDNum)
             End If
 
             clsSQLCommand1.ExecuteNonQuery()
@@ -419,7 +420,7 @@ Partial Public Class DAL
             RaiseEvent ErrorHasHappened("Error update FTP server ID:" & ProcIDNum.ToString, ex.Message, ex.StackTrace.ToString, False)
             Return Nothing
         Finally
-            clsSQLDataReader.Close()
+            If clsSQLDataReader IsNot Nothing Then clsSQLDataReader.Close()
             If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", ProcIDNum, "Exiting proceedure", "")
         End Try
     End Function
