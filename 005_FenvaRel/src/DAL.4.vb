@@ -39,11 +39,11 @@ Partial Public Class DAL
             tempFTP.SecurityMode = myreader("SecurityMode")
             Return tempFTP
         Catch ex As Exception
-            If myreader.IsClosed = False Then myreader.Close()
+            If myreader IsNot Nothing AndAlso myreader.IsClosed = False Then myreader.Close()
             LogEvent(0, "DAL", cintActionID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
             RaiseEvent ErrorHasHappened("Error retrieving FTP server details ID:" & cintActionID.ToString, ex.Message, ex.StackTrace.ToString, False)
         Finally
-            myreader.Close()
+            If myreader IsNot Nothing Then myreader.Close()
         End Try
     End Function
     Public Function DeleteFTPServer(ByVal IDNum As Short) As Boolean
@@ -151,7 +151,7 @@ Partial Public Class DAL
             RaiseEvent ErrorHasHappened("Error update FTP server ID:" & cintActionID.ToString, ex.Message, ex.StackTrace.ToString, False)
             Return Nothing
         Finally
-            myReader.Close()
+            If myReader IsNot Nothing Then myReader.Close()
             If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", cintActionID, "Exiting proceedure", "")
         End Try
     End Function
@@ -253,7 +253,7 @@ Partial Public Class DAL
             If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", cintActionID, "Exiting proceedure", "")
             Return True
         Catch ex As Exception
-            If myReader.IsClosed = False Then myReader.Close()
+            If myReader IsNot Nothing AndAlso myReader.IsClosed = False Then myReader.Close()
             LogEvent(0, "DAL", cintActionID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
             RaiseEvent ErrorHasHappened("Error updating report ID:" & cintActionID.ToString, ex.Message, ex.StackTrace.ToString, False)
             Return False
@@ -286,7 +286,7 @@ Partial Public Class DAL
             If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", cintActionID, "Exiting proceedure", "")
             Return tempRPT
         Catch ex As Exception
-            If Not myReader.IsClosed Then myReader.Close()
+            If myReader IsNot Nothing AndAlso Not myReader.IsClosed Then myReader.Close()
             LogEvent(0, "DAL", cintActionID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
             RaiseEvent ErrorHasHappened("Error retrieving report record ID:" & cintActionID.ToString, ex.Message, ex.StackTrace.ToString, False)
         End Try
@@ -378,7 +378,7 @@ Partial Public Class DAL
             If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", cintActionID, "Exiting proceedure", "")
             Return tempConnInfo
         Catch ex As Exception
-            If myReader.IsClosed = False Then myReader.Close()
+            If myReader IsNot Nothing AndAlso myReader.IsClosed = False Then myReader.Close()
             LogEvent(0, "DAL", cintActionID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
             RaiseEvent ErrorHasHappened("Error retrieving connection data ID:" & cintActionID.ToString, ex.Message, ex.StackTrace.ToString, False)
             Return Nothing
@@ -419,7 +419,7 @@ Partial Public Class DAL
             If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", cintActionID, "Exiting proceedure", "")
             Return tempConnInfo
         Catch ex As Exception
-            If myReader.IsClosed = False Then myReader.Close()
+            If myReader IsNot Nothing AndAlso myReader.IsClosed = False Then myReader.Close()
             LogEvent(0, "DAL", cintActionID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
             RaiseEvent ErrorHasHappened("Error retrieving connection data ID:" & cintActionID.ToString, ex.Message, ex.StackTrace.ToString, False)
         Finally
