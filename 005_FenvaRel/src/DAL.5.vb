@@ -27,6 +27,11 @@ Partial Public Class DAL
             Return ConnInfo
         End Get
         Set(ByVal Value As SDL.CRConnectionInfo)
+            Dim TempTrans As SqlTransaction = Nothing
+            If clsSQLCommand1.Transaction Is Nothing Then
+                TempTrans = clsSQLConn1.BeginTransaction()
+                clsSQLCommand1.Transaction = TempTrans
+            End If
             Try
                 clsSQLCommand1.CommandText = "Delete from Syrotor_RPT_Conn where RPTIdNum = " & RPTIDNum.ToString.Trim & " and Source = @Source and ConnName = @ConnName and ConnNum =" & Value.ConnectionNum.ToString.Trim
                 clsSQLCommand1.Parameters.Clear()
@@ -43,8 +48,11 @@ Partial Public Class DAL
                 clsSQLCommand1.Parameters.AddWithValue("@Password", Value.Password.Trim)
                 clsSQLCommand1.ExecuteNonQuery()
                 clsSQLCommand1.Parameters.Clear()
+                If TempTrans IsNot Nothing Then TempTrans.Commit()
             Catch ex As Exception
                 clsSQLCommand1.Parameters.Clear()
+                If TempTrans IsNot Nothing AndAlso TempTrans.Connection IsNot Nothing Then TempTrans.Rollback()
+                RaiseEvent ErrorHasHappened("Error saving report connection", ex.Message, ex.StackTrace.ToString, False)
             End Try
         End Set
     End Property
@@ -54,12 +62,13 @@ Partial Public Class DAL
         ' The shared command must be given the transaction, or SqlClient refuses to run it while
         ' the transaction is open on the connection.
         clsSQLCommand1.Transaction = TempTrans
+        Dim SQLReader As SqlDataReader = Nothing
 
         Try
             ' Syrotor_Config is expected to hold one row. Read is not checked, so an empty table makes
             ' Item throw, and the catch rolls back and returns 0.
             clsSQLCommand1.CommandText = "Select NextTempRptIDNum from Syrotor_Config"
-            Dim SQLReader As SqlDataReader = clsSQLCommand1.ExecuteReader
+            SQLReader = clsSQLCommand1.ExecuteReader
             Dim TmpTemp As Short
             SQLReader.Read()
             TmpTemp = CType(SQLReader.Item("NextTempRptIDNum"), Short)
@@ -88,6 +97,9 @@ Partial Public Class DAL
                 Return 0
             End If
         Catch ex As Exception
+            If SQLReader IsNot Nothing AndAlso Not SQLReader.IsClosed Then
+                SQLReader.Close()
+            End If
             TempTrans.Rollback()
             RaiseEvent ErrorHasHappened("Error retrieving next temp report ID number ID:" & "2023", ex.Message, ex.StackTrace.ToString, False)
             Return 0
@@ -172,6 +184,11 @@ Partial Public Class DAL
 
         Dim SQLReader As SqlDataReader = Nothing
         Dim FieldList As String
+        Dim TempTrans As SqlTransaction = Nothing
+        If clsSQLCommand1.Transaction Is Nothing Then
+            TempTrans = clsSQLConn1.BeginTransaction()
+            clsSQLCommand1.Transaction = TempTrans
+        End If
         Try
             'first get a list of fields to insert!
             clsSQLCommand1.CommandText = "SELECT Name FROM syscolumns WHERE id=OBJECT_ID(N'dbo.Syrotor_RPT') ORDER BY colid"
@@ -193,8 +210,8 @@ Partial Public Class DAL
 
             'Insert the values
             clsSQLCommand1.CommandText = "insert into Syrotor_RPT (RptIDNum," & FieldList & ") select " & NewJobNum.ToString.Trim & "," & FieldList & " From Syrotor_RPT where RptIDNum =" & OrgJobNum.ToString.Trim
-            ' This method starts no transaction, so a failure after this insert returns False with
-            ' the Syrotor_RPT copy already written.
+            ' The copy runs in a transaction (the caller's if one is open), so a failure after
+            ' this insert returns False and the Syrotor_RPT copy is rolled back.
             clsSQLCommand1.ExecuteNonQuery()
 
             'Set Temp flag if requested
@@ -233,6 +250,7 @@ Partial Public Class DAL
                 clsSQLCommand1.CommandText = "Update Syrotor_RPT_conn set TempRecord = 0 where RptIDNum =" & NewJobNum.ToString.Trim
             End If
             clsSQLCommand1.ExecuteNonQuery()
+            If TempTrans IsNot Nothing Then TempTrans.Commit()
 
             If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
                 LogEvent(0, "DAL", CallingObjID, "Exiting proceedure", "")
@@ -243,6 +261,7 @@ Partial Public Class DAL
             If SQLReader IsNot Nothing AndAlso Not SQLReader.IsClosed Then
                 SQLReader.Close()
             End If
+            If TempTrans IsNot Nothing AndAlso TempTrans.Connection IsNot Nothing Then TempTrans.Rollback()
             LogEvent(0, "DAL", CallingObjID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
             RaiseEvent ErrorHasHappened("Error copying report object ID:" & CallingObjID.ToString, ex.Message, ex.StackTrace.ToString, False)
             Return False
@@ -257,33 +276,40 @@ Partial Public Class DAL
 
         ' The called methods catch their own errors and raise their own events, so a failure there
         ' arrives here as False rather than as an exception.
+        Dim TempTrans As SqlTransaction = clsSQLConn1.BeginTransaction()
+        clsSQLCommand1.Transaction = TempTrans
         Try
             ' The rows under NewJobNum end up under OrgJobNum with TempRecord 0. OrgJobNum is
             ' cleared first so the copy does not add to its old rows, and NewJobNum is deleted
             ' last.
             If DeleteRPTNumber(OrgJobNum) Then
                 If CopyRpt(NewJobNum, OrgJobNum, False) Then
-                    ' If this delete fails, no Return runs and the function returns False, its
-                    ' default, with the report present under both numbers.
+                    ' If this delete fails, the changes are rolled back, no Return runs and the
+                    ' function returns False, its default.
                     If DeleteRPTNumber(NewJobNum) Then
+                        TempTrans.Commit()
                         If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
                             LogEvent(0, "DAL", CallingObjID, "Exiting proceedure", "")
                         End If
                         Return True
                     End If
+                    TempTrans.Rollback()
                 Else
+                    TempTrans.Rollback()
                     If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
                         LogEvent(0, "DAL", CallingObjID, "Exiting proceedure", "")
                     End If
                     Return False
                 End If
             Else
+                TempTrans.Rollback()
                 If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
                     LogEvent(0, "DAL", CallingObjID, "Exiting proceedure", "")
                 End If
                 Return False
             End If
         Catch ex As Exception
+            If TempTrans.Connection IsNot Nothing Then TempTrans.Rollback()
             LogEvent(0, "DAL", CallingObjID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
             RaiseEvent ErrorHasHappened("Error moving report ID:" & CallingObjID.ToString, ex.Message, ex.StackTrace.ToString, False)
             Return False
