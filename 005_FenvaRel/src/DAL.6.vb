@@ -43,14 +43,14 @@ Partial Public Class DAL
                         " FROM Syrotor_ProGrp, Syrotor_Lookup_Group_Status" & _
                         " Where Syrotor_ProGrp.UserIDNum =" & ClientID.ToString.Trim & _
                         " AND Syrotor_Lookup_Group_Status.Value = Syrotor_ProGrp.Status" & _
-                        " and DATEDIFf(n,  Syrotor_ProGrp.NextRunDate ,'" & LocalNowTime.ToString & "' ) <=0" & _
+                        " and DATEDIFf(n,  Syrotor_ProGrp.NextRunDate ,'" & LocalNowTime.ToString("s") & "' ) <=0" & _
                         " and Syrotor_ProGrp.Status < 6" & _
                         " order by Syrotor_ProGrp.NextRunDate DESC, Syrotor_ProGrp.Priority DESC ", clsSQLConn1)
                 Else
                     clsSQLDataAdapter = New SQLClient.SqlDataAdapter("Select Syrotor_ProGrp.ProGrpIDNum as [ID No], Syrotor_Lookup_Group_Status.Description as Status, Syrotor_ProGrp.Name, Syrotor_ProGrp.Description, Syrotor_ProGrp.NextRunDate, Syrotor_ProGrp.Priority " & _
                         " FROM Syrotor_ProGrp, Syrotor_Lookup_Group_Status" & _
                         " Where Syrotor_Lookup_Group_Status.Value = Syrotor_ProGrp.Status" & _
-                        " and DATEDIFf(n,  Syrotor_ProGrp.NextRunDate ,'" & LocalNowTime.ToString & "' ) <=0" & _
+                        " and DATEDIFf(n,  Syrotor_ProGrp.NextRunDate ,'" & LocalNowTime.ToString("s") & "' ) <=0" & _
                         " and Syrotor_ProGrp.Status < 6" & _
                         " order by Syrotor_ProGrp.NextRunDate DESC, Syrotor_ProGrp.Priority DESC ", clsSQLConn1)
                 End If
@@ -203,7 +203,7 @@ Partial Public Class DAL
                 Else
                     clsSQLCommand1.CommandText = "select sch.NextRunDate, sch.ProGrpIDNum, sch.SchedIDNum from Syrotor_ProGrp_Schedule sch " & _
                     " inner join Syrotor_ProGrp on sch.ProGrpIDNum = Syrotor_ProGrp.ProGrpIDNum" & _
-                    " Where sch.NextRunDate Between '" & StartingDate.ToString & "' and getdate() and sch.enabled = 1 and sch.Status = 0 and Syrotor_ProGrp.Status <> 6 " & _
+                    " Where sch.NextRunDate Between '" & StartingDate.ToString("s") & "' and getdate() and sch.enabled = 1 and sch.Status = 0 and Syrotor_ProGrp.Status <> 6 " & _
                     " order by sch.NextRunDate"
                 End If
             Else
@@ -215,12 +215,12 @@ Partial Public Class DAL
                     'construct the SQL command
                     clsSQLCommand1.CommandText = "select sch.NextRunDate, sch.ProGrpIDNum, sch.SchedIDNum from Syrotor_ProGrp_Schedule sch " & _
                     " inner join Syrotor_ProGrp on sch.ProGrpIDNum = Syrotor_ProGrp.ProGrpIDNum" & _
-                    " Where datediff(mi,'" & LocalNowTime.ToString & "',sch.NextRunDate) >= 0 and sch.enabled = 1 and sch.Status = 0 and Syrotor_ProGrp.Status <> 6 " & _
+                    " Where datediff(mi,'" & LocalNowTime.ToString("s") & "',sch.NextRunDate) >= 0 and sch.enabled = 1 and sch.Status = 0 and Syrotor_ProGrp.Status <> 6 " & _
                     " order by sch.NextRunDate"
                 Else
                     clsSQLCommand1.CommandText = "select sch.NextRunDate, sch.ProGrpIDNum, sch.SchedIDNum from Syrotor_ProGrp_Schedule sch " & _
                     " inner join Syrotor_ProGrp on sch.ProGrpIDNum = Syrotor_ProGrp.ProGrpIDNum" & _
-                    " Where sch.NextRunDate Between '" & StartingDate.ToString & "' and '" & LocalNowTime.ToString & "' and sch.enabled = 1 and sch.Status = 0 and Syrotor_ProGrp.Status <> 6 " & _
+                    " Where sch.NextRunDate Between '" & StartingDate.ToString("s") & "' and '" & LocalNowTime.ToString("s") & "' and sch.enabled = 1 and sch.Status = 0 and Syrotor_ProGrp.Status <> 6 " & _
                     " order by sch.NextRunDate"
                 End If
             End If
@@ -353,10 +353,18 @@ Partial Public Class DAL
                 End If
             Else
                 LocalNowTime = New Date(Now.Year, Now.Month, Now.Day, Now.Hour, Now.Minute, 0)
-                clsSQLDataAdapter = New SQLClient.SqlDataAdapter("Select Syrotor_ProGrp.ProGrpIDNum as [ID No], Syrotor_Lookup_Group_Status.Description as Status, Syrotor_ProGrp.Name, Syrotor_ProGrp.Description, Syrotor_ProGrp.NextRunDate, Syrotor_ProGrp.Priority" & _
-                   " FROM Syrotor_ProGrp inner join Syrotor_Lookup_Group_Status on Syrotor_ProGrp.Status = Syrotor_Lookup_Group_Status.Value" & _
-                  " Where (DateDiff(n, Syrotor_ProGrp.NextRunDate, '" & LocalNowTime.ToString & "' ) > 0 Or Syrotor_ProGrp.NextRunDate Is null)" & _
-                   " and Syrotor_ProGrp.Status <> 6 ", clsSQLConn1)
+                If ClientID > 0 Then
+                    clsSQLDataAdapter = New SQLClient.SqlDataAdapter("Select Syrotor_ProGrp.ProGrpIDNum as [ID No], Syrotor_Lookup_Group_Status.Description as Status, Syrotor_ProGrp.Name, Syrotor_ProGrp.Description, Syrotor_ProGrp.NextRunDate, Syrotor_ProGrp.Priority" & _
+                    " FROM Syrotor_ProGrp inner join Syrotor_Lookup_Group_Status on Syrotor_ProGrp.Status = Syrotor_Lookup_Group_Status.Value" & _
+                    " Where Syrotor_ProGrp.UserIDNum =" & ClientID.ToString.Trim & _
+                    " AND (DateDiff(n, Syrotor_ProGrp.NextRunDate, '" & LocalNowTime.ToString("s") & "' ) > 0 Or Syrotor_ProGrp.NextRunDate Is null)" & _
+                    " and Syrotor_ProGrp.Status <> 6 ", clsSQLConn1)
+                Else
+                    clsSQLDataAdapter = New SQLClient.SqlDataAdapter("Select Syrotor_ProGrp.ProGrpIDNum as [ID No], Syrotor_Lookup_Group_Status.Description as Status, Syrotor_ProGrp.Name, Syrotor_ProGrp.Description, Syrotor_ProGrp.NextRunDate, Syrotor_ProGrp.Priority" & _
+                    " FROM Syrotor_ProGrp inner join Syrotor_Lookup_Group_Status on Syrotor_ProGrp.Status = Syrotor_Lookup_Group_Status.Value" & _
+                    " Where (DateDiff(n, Syrotor_ProGrp.NextRunDate, '" & LocalNowTime.ToString("s") & "' ) > 0 Or Syrotor_ProGrp.NextRunDate Is null)" & _
+                    " and Syrotor_ProGrp.Status <> 6 ", clsSQLConn1)
+                End If
             End If
             clsDSDatabase = New DataSet
             clsSQLDataAdapter.Fill(clsDSDatabase, "Syrotor_Config_Users")
