@@ -106,41 +106,41 @@ Partial Public Class DAL
                 ' Every save resets Status to 0. A Once schedule blanks Frequency and leaves the
                 ' recurring columns as they were.
                 clsSQLCommand1.CommandText = "Update Syrotor_ProGrp_Schedule set Name = '" & CleanUserString(SchedInfo.Name) & "',Status =0," & _
-                                             "NextRunDate = '" & SchedInfo.NextRunDate.ToString & "',Enabled = " & SchedInfo.Enabled.ToString & _
-                                             ",SchedType = " & CInt(SchedInfo.SchedType).ToString & ",OnceDateTime = '" & SchedInfo.OnceDateTime.ToString & _
+                                             "NextRunDate = '" & SchedInfo.NextRunDate.ToString("s") & "',Enabled = " & SchedInfo.Enabled.ToString & _
+                                             ",SchedType = " & CInt(SchedInfo.SchedType).ToString & ",OnceDateTime = '" & SchedInfo.OnceDateTime.ToString("s") & _
                                              "', Frequency = ''Where SchedIDNum = " & SchedInfo.IDNum.ToString
             ElseIf SchedInfo.SchedType = SDL.ScheduleType.Recurring Then
                 If SchedInfo.Frequency = SDL.ScheduleFreq.Daily Then
                     ' Each frequency branch writes only its own recurrence columns. Columns
                     ' belonging to other frequencies keep their stored values.
                     clsSQLCommand1.CommandText = "Update Syrotor_ProGrp_Schedule Set Name = '" & CleanUserString(SchedInfo.Name) & "',Status =0," & _
-                                                 "NextRunDate = '" & SchedInfo.NextRunDate.ToString & "',Enabled = " & SchedInfo.Enabled.ToString & _
+                                                 "NextRunDate = '" & SchedInfo.NextRunDate.ToString("s") & "',Enabled = " & SchedInfo.Enabled.ToString & _
                                                  ",SchedType = " & CInt(SchedInfo.SchedType).ToString & ",Frequency = " & CInt(SchedInfo.Frequency).ToString & _
                                                  ",DailyFreqOption =" & CInt(SchedInfo.DailyFreqOption).ToString & ",DailyOnceAt = '" & SQLQuoted(SchedInfo.DailyOnceAt) & "',DailyEveryInc = " & _
                                                  SchedInfo.DailyEveryInc.ToString & ",DailyEveryUnit = " & CInt(SchedInfo.DailyEveryUnit).ToString & ",DailyStarting = '" & _
                                                  SQLQuoted(SchedInfo.DailyStarting) & "',DailyEnding = '" & SQLQuoted(SchedInfo.DailyEnding) & "',DurStartingDate = '" & _
-                                                 SchedInfo.DurStartDate.ToString & "',DurEndingOption = " & CInt(SchedInfo.DurEndingOption).ToString & _
-                                                 ",DurEndingDate = '" & SchedInfo.DurEnding.ToString & "',DayRecursEvery = " & SchedInfo.DayRecursEvery.ToString & _
+                                                 SchedInfo.DurStartDate.ToString("s") & "',DurEndingOption = " & CInt(SchedInfo.DurEndingOption).ToString & _
+                                                 ",DurEndingDate = '" & SchedInfo.DurEnding.ToString("s") & "',DayRecursEvery = " & SchedInfo.DayRecursEvery.ToString & _
                                                  " Where SchedIDNum = " & SchedInfo.IDNum.ToString
                 ElseIf SchedInfo.Frequency = SDL.ScheduleFreq.Weekly Then
                     clsSQLCommand1.CommandText = "Update Syrotor_ProGrp_Schedule Set Name = '" & CleanUserString(SchedInfo.Name) & "',status =0," & _
-                                                 "NextRunDate = '" & SchedInfo.NextRunDate.ToString & "',Enabled = " & SchedInfo.Enabled.ToString & _
+                                                 "NextRunDate = '" & SchedInfo.NextRunDate.ToString("s") & "',Enabled = " & SchedInfo.Enabled.ToString & _
                                                  ",SchedType = " & CInt(SchedInfo.SchedType).ToString & ",Frequency = " & CInt(SchedInfo.Frequency).ToString & _
                                                  ",DailyFreqOption = " & CInt(SchedInfo.DailyFreqOption).ToString & ",DailyOnceAt = '" & SQLQuoted(SchedInfo.DailyOnceAt) & "',DailyEveryInc = " & _
                                                  SchedInfo.DailyEveryInc.ToString & ",DailyEveryUnit = " & CInt(SchedInfo.DailyEveryUnit).ToString & ",DailyStarting = '" & _
                                                  SQLQuoted(SchedInfo.DailyStarting) & "',DailyEnding = '" & SQLQuoted(SchedInfo.DailyEnding) & "',DurStartingDate = '" & _
-                                                 SchedInfo.DurStartDate.ToString & "',DurEndingOption = " & CInt(SchedInfo.DurEndingOption).ToString & _
-                                                 ",DurEndingDate = '" & SchedInfo.DurEnding.ToString & "',WeeklyRecursEvery = " & SchedInfo.WeeklyRecursEvery.ToString & _
+                                                 SchedInfo.DurStartDate.ToString("s") & "',DurEndingOption = " & CInt(SchedInfo.DurEndingOption).ToString & _
+                                                 ",DurEndingDate = '" & SchedInfo.DurEnding.ToString("s") & "',WeeklyRecursEvery = " & SchedInfo.WeeklyRecursEvery.ToString & _
                                                  ",WeeklyDays = '" & SQLQuoted(SchedInfo.WeeklyDays) & "' Where SchedIDNum = " & SchedInfo.IDNum.ToString
                 ElseIf SchedInfo.Frequency = SDL.ScheduleFreq.Monthly Then
                     clsSQLCommand1.CommandText = "Update Syrotor_ProGrp_Schedule Set Name = '" & CleanUserString(SchedInfo.Name) & "',status =0," & _
-                                                 "NextRunDate = '" & SchedInfo.NextRunDate.ToString & "',Enabled = " & SchedInfo.Enabled.ToString & _
+                                                 "NextRunDate = '" & SchedInfo.NextRunDate.ToString("s") & "',Enabled = " & SchedInfo.Enabled.ToString & _
                                                  ",SchedType = " & CInt(SchedInfo.SchedType).ToString & ",Frequency = " & CInt(SchedInfo.Frequency).ToString & _
                                                  ",DailyFreqOption = " & CInt(SchedInfo.DailyFreqOption).ToString & ",DailyOnceAt = '" & SQLQuoted(SchedInfo.DailyOnceAt) & "',DailyEveryInc = " & _
                                                  SchedInfo.DailyEveryInc.ToString & ",DailyEveryUnit = " & CInt(SchedInfo.DailyEveryUnit).ToString & ",DailyStarting = '" & _
                                                  SQLQuoted(SchedInfo.DailyStarting) & "',DailyEnding = '" & SQLQuoted(SchedInfo.DailyEnding) & "',DurStartingDate = '" & _
-                                                 SchedInfo.DurStartDate.ToString & "',DurEndingOption = " & CInt(SchedInfo.DurEndingOption).ToString & _
-                                                 ",DurEndingDate = '" & SchedInfo.DurEnding.ToString & "',MonthlyOccursOption = " & CInt(SchedInfo.MonthlyOccursOption).ToString & _
+                                                 SchedInfo.DurStartDate.ToString("s") & "',DurEndingOption = " & CInt(SchedInfo.DurEndingOption).ToString & _
+                                                 ",DurEndingDate = '" & SchedInfo.DurEnding.ToString("s") & "',MonthlyOccursOption = " & CInt(SchedInfo.MonthlyOccursOption).ToString & _
                                                  ",MonthlyDay = " & CInt(SchedInfo.MonthlyDay).ToString & ",MonthlyEveryMonths = " & SchedInfo.MonthlyEvery.ToString & _
                                                  ",MonthlyUnit = " & CInt(SchedInfo.MonthlyUnit).ToString & ",MonthlySelected = " & CInt(SchedInfo.MonthlySelected).ToString & _
                                                  " Where SchedIDNum = " & SchedInfo.IDNum.ToString
@@ -318,7 +318,7 @@ Partial Public Class DAL
                     ' qualifies. For example, 10:15:42 becomes 10:15:00, which keeps a 10:15:00
                     ' run.
                     NextRunDateTime = New Date(Now.Year, Now.Month, Now.Day, Now.Hour, Now.Minute, 0)
-                    clsSQLCommand1.CommandText = "Update Syrotor_ProGrp set NextRunDate = (select min(NextRunDate) from Syrotor_ProGrp_Schedule where ProGrpIDNum = " & GrpIDNum.ToString.Trim & "and NextRunDate >= '" & NextRunDateTime.ToString & "' and Enabled = 1 ) where ProGrpIDNum = " & GrpIDNum.ToString.Trim
+                    clsSQLCommand1.CommandText = "Update Syrotor_ProGrp set NextRunDate = (select min(NextRunDate) from Syrotor_ProGrp_Schedule where ProGrpIDNum = " & GrpIDNum.ToString.Trim & "and NextRunDate >= '" & NextRunDateTime.ToString("s") & "' and Enabled = 1 ) where ProGrpIDNum = " & GrpIDNum.ToString.Trim
                 End If
                 clsSQLCommand1.ExecuteNonQuery()
 
@@ -334,6 +334,11 @@ Partial Public Class DAL
                 Return True
             Else
                 ' no schedules
+                SQLReader.Close()
+                clsSQLCommand1.CommandText = "Update Syrotor_ProGrp set NextRunDate = NULL where ProGrpIDNum = " & GrpIDNum.ToString.Trim
+                clsSQLCommand1.ExecuteNonQuery()
+                If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", ProcedureNum, "Exiting proceedure", "")
+                Return True
             End If
         Catch Ex As Exception
             ErrDetails = Ex
@@ -342,8 +347,8 @@ Partial Public Class DAL
             RaiseEvent ErrorHasHappened("Error recalculating all Schedules ID:" & ProcedureNum.ToString, ErrDetails.Message, ErrDetails.StackTrace.ToString, False)
             Return False
         Finally
-            ' The Finally block also closes the reader on the early False return and on the
-            ' success path, whichever reader is current at that point.
+            ' The Finally block also closes the reader on the success paths, whichever reader
+            ' is current at that point.
             If SQLReader IsNot Nothing AndAlso SQLReader.IsClosed = False Then SQLReader.Close()
         End Try
     End Function
