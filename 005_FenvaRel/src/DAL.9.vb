@@ -154,11 +154,11 @@ Partial Public Class DAL
                         If SchedObject.MonthlyOccursOption = SDL.ScheduleMonthOccurs.OnADay Then
                             ' The ordinal suffix is chosen from the day number alone. Below 1 no
                             ' text is set here, and the month text is appended to an empty start.
-                            If SchedObject.MonthlyDay = 1 Then
+                            If SchedObject.MonthlyDay Mod 10 = 1 AndAlso SchedObject.MonthlyDay <> 11 Then
                                 strScheduleText = "Occurs on the " & SchedObject.MonthlyDay.ToString & "st day of "
-                            ElseIf SchedObject.MonthlyDay = 2 Then
+                            ElseIf SchedObject.MonthlyDay Mod 10 = 2 AndAlso SchedObject.MonthlyDay <> 12 Then
                                 strScheduleText = "Occurs on the " & SchedObject.MonthlyDay.ToString & "nd day of "
-                            ElseIf SchedObject.MonthlyDay = 3 Then
+                            ElseIf SchedObject.MonthlyDay Mod 10 = 3 AndAlso SchedObject.MonthlyDay <> 13 Then
                                 strScheduleText = "Occurs on the " & SchedObject.MonthlyDay.ToString & "rd day of "
                             ElseIf SchedObject.MonthlyDay > 3 Then
                                 strScheduleText = "Occurs on the " & SchedObject.MonthlyDay.ToString & "th day of "
@@ -290,7 +290,7 @@ Partial Public Class DAL
 
             ElseIf SchedObject.DailyFreqOption = SDL.ScheduleDailyOccurs.Muliple Then
                 dteEndResault = New DateTime(SchedObject.DurStartDate.Year, SchedObject.DurStartDate.Month, SchedObject.DurStartDate.Day, CDate(SchedObject.DailyStarting).Hour, CDate(SchedObject.DailyStarting).Minute, 0)
-                dteEveryEnd = New DateTime(Now.Year, Now.Month, Now.Day, CDate(SchedObject.DailyEnding).Hour, CDate(SchedObject.DailyEnding).Minute, 0)
+                dteEveryEnd = New DateTime(dteCurrentTime.Year, dteCurrentTime.Month, dteCurrentTime.Day, CDate(SchedObject.DailyEnding).Hour, CDate(SchedObject.DailyEnding).Minute, 0)
             End If
 
             Do While True
