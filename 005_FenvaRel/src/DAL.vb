@@ -753,6 +753,11 @@ Partial Public Class DAL
 
         Catch ex As Exception
 
+            If SR1 IsNot Nothing Then
+                SR1.Close()
+            ElseIf FS1 IsNot Nothing Then
+                FS1.Close()
+            End If
             LogEvent(0, "DAL", CallID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
             RaiseEvent ErrorHasHappened("Error loading system information ID:" & CallID.ToString, ex.Message, ex.StackTrace.ToString, False)
             Return False
@@ -798,10 +803,11 @@ Partial Public Class DAL
                 End If
 
 
+            ElseIf System.IO.File.Exists(PrivateFile) Then
+                Return True
             End If
 
-            ' StreamWriter(path) truncates an existing file, so the file ends up holding these
-            ' defaults whether or not OverWright is set. ClientMode starts off and ShowWelcome
+            ' Without OverWright an existing file is kept. ClientMode starts off and ShowWelcome
             ' starts on.
             SW1 = New StreamWriter(PrivateFile)
             SW1.WriteLine("ClientMode = 0")
