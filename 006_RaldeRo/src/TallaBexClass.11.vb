@@ -112,9 +112,10 @@ Partial Public Class TallaBexClass
 
             ' Drops the trailing dash. With Variable1 = "CustID" (1001) and Variable3 = "Region"
             ' (West), "1001-West-" becomes "1001-West". A set column holding an empty value still
-            ' adds a dash, giving "1001--West". If no variable is set, the string is empty,
-            ' Substring is called with length -1 and throws, and the Catch below handles it.
-            CLS_MassIdString = CLS_MassIdString.Substring(0, CLS_MassIdString.Length - 1)
+            ' adds a dash, giving "1001--West". If no variable is set, the string stays empty.
+            If CLS_MassIdString.Length > 0 Then
+                CLS_MassIdString = CLS_MassIdString.Substring(0, CLS_MassIdString.Length - 1)
+            End If
 
         Catch ex As System.Exception
             SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", errorLocation, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
@@ -272,7 +273,7 @@ Partial Public Class TallaBexClass
             RaiseEvent ErrorHasHappened("Error CRXI Engine ID:" & errorLocation.ToString, ex.Message, ex.StackTrace.ToString, True)
             Return False
         Finally
-            If CLS_SystemLogLevel >= 3 Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.ProGrpID, "CR12", errorLocation, "Exiting proceedure", "")
+            If CLS_SystemLogLevel >= 3 Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", errorLocation, "Exiting proceedure", "")
         End Try
 
     End Function
