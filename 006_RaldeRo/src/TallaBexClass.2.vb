@@ -38,76 +38,77 @@ Partial Public Class TallaBexClass
                                     ' Trim lets padded type text still match, but the comparison
                                     ' is case-sensitive.
                                     If ParmValueResult.VariStartType.Trim = "ODBC Import" Then
-                                        Dim SourceConnection As New System.Data.Odbc.OdbcConnection
-                                        ' The item and its connection are loaded again for each
-                                        ' "ODBC Import" row.
-                                        Dim ThisItem As FenvaRel.SDL.ItemDetail = SyrotorDataAccess.GetItemObject(ItemIDNum)
-                                        SourceConnection.ConnectionString = "DSN=" & ThisItem.ImportDSNName & ";UID=" & ThisItem.ImportUserName & ";PWD=" & ThisItem.ImportPassword & ";"
-                                        SourceConnection.Open()
+                                        Using SourceConnection As New System.Data.Odbc.OdbcConnection
+                                            ' The item and its connection are loaded again for each
+                                            ' "ODBC Import" row.
+                                            Dim ThisItem As FenvaRel.SDL.ItemDetail = SyrotorDataAccess.GetItemObject(ItemIDNum)
+                                            SourceConnection.ConnectionString = "DSN=" & ThisItem.ImportDSNName & ";UID=" & ThisItem.ImportUserName & ";PWD=" & ThisItem.ImportPassword & ";"
+                                            SourceConnection.Open()
 
-                                        Dim SourceCommand As Data.Odbc.OdbcCommand
-                                        Dim SourceReader As Data.Odbc.OdbcDataReader
-                                        Dim SQLCode As String = Nothing
-                                        If ThisItem.ImportTable.IndexOf("SP:") >= 0 Then
-                                            'execute a stored proc to return data
-                                            SourceReader = Nothing
-                                            SourceCommand = New Odbc.OdbcCommand("", SourceConnection)
-                                            ' The "SP:" marker may sit anywhere in ImportTable and
-                                            ' every copy of it is removed. Each "]" is doubled so
-                                            ' the name stays inside one bracketed identifier:
-                                            ' "SP:Get]List" becomes "EXEC [Get]]List]".
-                                            SourceCommand.CommandText = "EXEC [" & ThisItem.ImportTable.Replace("SP:", "").Replace("]", "]]") & "]"
-                                            SourceReader = SourceCommand.ExecuteReader()
+                                            Dim SourceCommand As Data.Odbc.OdbcCommand
+                                            Dim SourceReader As Data.Odbc.OdbcDataReader
+                                            Dim SQLCode As String = Nothing
+                                            If ThisItem.ImportTable.IndexOf("SP:") >= 0 Then
+                                                'execute a stored proc to return data
+                                                SourceReader = Nothing
+                                                SourceCommand = New Odbc.OdbcCommand("", SourceConnection)
+                                                ' The "SP:" marker may sit anywhere in ImportTable and
+                                                ' every copy of it is removed. Each "]" is doubled so
+                                                ' the name stays inside one bracketed identifier:
+                                                ' "SP:Get]List" becomes "EXEC [Get]]List]".
+                                                SourceCommand.CommandText = "EXEC [" & ThisItem.ImportTable.Replace("SP:", "").Replace("]", "]]") & "]"
+                                                SourceReader = SourceCommand.ExecuteReader()
 
-                                            While SourceReader.Read()
-                                                Dim CRNewParm As New ParameterDiscreteValue
-                                                ' The column is looked up by the name in
-                                                ' ImportField. Each row adds one discrete value, and
-                                                ' zero rows add nothing.
-                                                CRNewParm.Value = SourceReader(ThisItem.ImportField)
-                                                CRParmNewValue.Add(CRNewParm)
-                                            End While
-                                            SourceReader.Close()
-                                        Else
-                                            'otherwise build SQL from the table, field and optional filter
-                                            Dim UseFilterParm As Boolean = False
-                                            SQLCode = "SELECT [" & ThisItem.ImportField.Replace("]", "]]") & "] FROM [" & ThisItem.ImportTable.Replace("]", "]]") & "] "
-                                            ' The WHERE clause is added only when filter field,
-                                            ' condition and filter value are all non-empty.
-                                            ' Otherwise every row of the table is read.
-                                            If Not ThisItem.ImportFilterField = "" Then
-                                                If Not ThisItem.ImportFilterCondition = "" Then
-                                                    If Not ThisItem.ImportFilter = "" Then
-                                                        ' With field "Name", table "Cust", filter field
-                                                        ' "Region", condition "=" and filter "West", this
-                                                        ' gives "SELECT [Name] FROM [Cust] WHERE [Region] =
-                                                        ' ?", with "West" bound to the "?".
-                                                        SQLCode = SQLCode & "WHERE [" & ThisItem.ImportFilterField.Replace("]", "]]") & "] " & ThisItem.ImportFilterCondition & " ?"
-                                                        UseFilterParm = True
+                                                While SourceReader.Read()
+                                                    Dim CRNewParm As New ParameterDiscreteValue
+                                                    ' The column is looked up by the name in
+                                                    ' ImportField. Each row adds one discrete value, and
+                                                    ' zero rows add nothing.
+                                                    CRNewParm.Value = SourceReader(ThisItem.ImportField)
+                                                    CRParmNewValue.Add(CRNewParm)
+                                                End While
+                                                SourceReader.Close()
+                                            Else
+                                                'otherwise build SQL from the table, field and optional filter
+                                                Dim UseFilterParm As Boolean = False
+                                                SQLCode = "SELECT [" & ThisItem.ImportField.Replace("]", "]]") & "] FROM [" & ThisItem.ImportTable.Replace("]", "]]") & "] "
+                                                ' The WHERE clause is added only when filter field,
+                                                ' condition and filter value are all non-empty.
+                                                ' Otherwise every row of the table is read.
+                                                If Not ThisItem.ImportFilterField = "" Then
+                                                    If Not ThisItem.ImportFilterCondition = "" Then
+                                                        If Not ThisItem.ImportFilter = "" Then
+                                                            ' With field "Name", table "Cust", filter field
+                                                            ' "Region", condition "=" and filter "West", this
+                                                            ' gives "SELECT [Name] FROM [Cust] WHERE [Region] =
+                                                            ' ?", with "West" bound to the "?".
+                                                            SQLCode = SQLCode & "WHERE [" & ThisItem.ImportFilterField.Replace("]", "]]") & "] " & ThisItem.ImportFilterCondition & " ?"
+                                                            UseFilterParm = True
+                                                        End If
                                                     End If
                                                 End If
+
+                                                SourceReader = Nothing
+                                                SourceCommand = New Odbc.OdbcCommand(SQLCode, SourceConnection)
+                                                ' ODBC binds parameters by position to the "?", so the
+                                                ' name "@Filter" is ignored. ImportFilterCondition is
+                                                ' placed into the SQL text as written, between the
+                                                ' field and the "?".
+                                                If UseFilterParm Then SourceCommand.Parameters.AddWithValue("@Filter", ThisItem.ImportFilter)
+                                                SourceReader = SourceCommand.ExecuteReader()
+
+                                                While SourceReader.Read()
+                                                    Dim CRNewParm As New ParameterDiscreteValue
+                                                    CRNewParm.Value = SourceReader(ThisItem.ImportField)
+                                                    CRParmNewValue.Add(CRNewParm)
+                                                End While
+                                                SourceReader.Close()
+
                                             End If
 
-                                            SourceReader = Nothing
-                                            SourceCommand = New Odbc.OdbcCommand(SQLCode, SourceConnection)
-                                            ' ODBC binds parameters by position to the "?", so the
-                                            ' name "@Filter" is ignored. ImportFilterCondition is
-                                            ' placed into the SQL text as written, between the
-                                            ' field and the "?".
-                                            If UseFilterParm Then SourceCommand.Parameters.AddWithValue("@Filter", ThisItem.ImportFilter)
-                                            SourceReader = SourceCommand.ExecuteReader()
 
-                                            While SourceReader.Read()
-                                                Dim CRNewParm As New ParameterDiscreteValue
-                                                CRNewParm.Value = SourceReader(ThisItem.ImportField)
-                                                CRParmNewValue.Add(CRNewParm)
-                                            End While
-                                            SourceReader.Close()
-
-                                        End If
-
-
-                                        SourceConnection.Close()
+                                            SourceConnection.Close()
+                                        End Using
                                     Else
                                         Dim CRNewParm As New ParameterDiscreteValue
                                         Dim ParmResult As FenvaRel.SDL.DBParameterObject = ApplyDynamicVariables(ParmValueResult)
@@ -150,18 +151,17 @@ Partial Public Class TallaBexClass
                                             ' Crystal's RangeBoundType, so their numeric values
                                             ' must match.
                                             CRNewParm.LowerBoundType = ParmValueResult.RangeStartType
+                                        End If
 
-                                            Dim ParmResultEnd As FenvaRel.SDL.DBParameterObject = ApplyDynamicVariables(ParmValueResult)
-                                            Dim ParmFinalEnd As String = ParmResultEnd.RangeEnd
-                                            If ParmFinalEnd Is Nothing Then
-                                                CRParmNewValue.IsNoValue = True
-                                            Else
-                                                If Not ParmValueResult.RangeEndType = FenvaRel.SDL.RangeType.NoBound Then
-                                                    CRNewParm.EndValue = ParmFinalEnd.ToString()
-                                                End If
-                                                CRNewParm.UpperBoundType = ParmValueResult.RangeEndType
+                                        Dim ParmResultEnd As FenvaRel.SDL.DBParameterObject = ApplyDynamicVariables(ParmValueResult)
+                                        Dim ParmFinalEnd As String = ParmResultEnd.RangeEnd
+                                        If ParmFinalEnd Is Nothing Then
+                                            CRParmNewValue.IsNoValue = True
+                                        Else
+                                            If Not ParmValueResult.RangeEndType = FenvaRel.SDL.RangeType.NoBound Then
+                                                CRNewParm.EndValue = ParmFinalEnd.ToString()
                                             End If
-
+                                            CRNewParm.UpperBoundType = ParmValueResult.RangeEndType
                                         End If
 
                                         CRParmNewValue.Add(CRNewParm)
