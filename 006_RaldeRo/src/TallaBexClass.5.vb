@@ -39,8 +39,8 @@ Partial Public Class TallaBexClass
         Dim DestinationAttempts As Short = 0
 
         ' Captured once, so every mass start, completed and failed event for all records of this
-        ' run carries the same start time.
-        varJobStarted = Now.ToString
+        ' run carries the same start time. The sortable form reads the same on any server language.
+        varJobStarted = Now.ToString("s")
 
         ' Add the information to the run log.
         CLS_ProcessInfo.ProGrpID = obj_GroupInfo.IDNum
@@ -85,11 +85,12 @@ Partial Public Class TallaBexClass
                 DatabaseDataSet = New DataSet
                 DatabaseDataAdapter.Fill(DatabaseDataSet, 0)
 
-                ' Do...Loop While tests at the bottom, so the record loop body runs at least once
-                ' even when the query returns no rows. The loop ends when MassCurrRecord reaches
-                ' this count.
+                ' Do...Loop While tests at the bottom and would run the record loop once, so a
+                ' query that returns no rows ends the job here. The loop ends when MassCurrRecord
+                ' reaches this count.
                 CLS_ProcessInfo.MassTotalRecords = DatabaseDataSet.Tables(0).Rows.Count
                 CLS_ProcessInfo.MassCurrRecord = 0
+                If CLS_ProcessInfo.MassTotalRecords = 0 Then Return True
 
             Else
 
@@ -129,6 +130,8 @@ Partial Public Class TallaBexClass
             Else
 
                 Do
+
+                    Dim EncryptionFailed As Boolean = False
 
                     'Check for User Stop
                     If CLS_UserStopped = True Then Return True
@@ -176,7 +179,7 @@ Partial Public Class TallaBexClass
                                 If EncryptJob(obj_JobDetail) = True Then
 
                                 Else
-                                    Return False
+                                    EncryptionFailed = True
                                 End If
                             Else
                                 If CLS_SystemLogLevel >= 3 Then Me.SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", TaskCode, "Encryption module not enabled", "")
@@ -188,7 +191,9 @@ Partial Public Class TallaBexClass
 
 
                         'Begin :: Process job destination
-                        If obj_JobDetail.ExportType = 0 Then
+                        If EncryptionFailed = True Then
+                            ProcessDestination = False
+                        ElseIf obj_JobDetail.ExportType = 0 Then
                             'Printer :: No other process
                             ProcessDestination = True
                         Else
@@ -296,7 +301,7 @@ Partial Public Class TallaBexClass
 
                     End If
 
-                Loop While CLS_ProcessInfo.MassCurrRecord < CLS_ProcessInfo.MassTotalRecords
+                Loop While obj_JobDetail.JobType = 3 AndAlso CLS_ProcessInfo.MassCurrRecord < CLS_ProcessInfo.MassTotalRecords
 
             End If
 
@@ -678,7 +683,7 @@ Partial Public Class TallaBexClass
 
         Catch ex As Exception
 
-            SyrotorDataAccess.LogEvent(CLS_ProcessInfo.ProGrpID, "CR12", TaskCode, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
+            SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", TaskCode, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
             RaiseEvent ErrorHasHappened("Error CRXI Engine ID:" & TaskCode.ToString, ex.Message, ex.StackTrace.ToString, True)
             Return False
 
