@@ -126,7 +126,7 @@ Partial Public Class TallaBexClass
                                 NotifyErrorByEmail(FenvaRel.SDL.ErrorType.Proceed, False, False, True)
                             End If
 
-                            Return True 'Proceed with failed item
+                            Exit Do 'Proceed with the next item
                         ElseIf obj_JobInfo.ErrorMode.ErrorType = FenvaRel.SDL.ErrorType.Pause Then
                             'Check retries
                             If ErrorCount >= obj_JobInfo.ErrorMode.ErrorRetry Then
@@ -365,6 +365,7 @@ Partial Public Class TallaBexClass
             SyrotorDataAccess.LogEvent(CLS_ProcessInfo.CurrentRptIdNum, "CR12", At, "Thread Aborting", Nothing)
         Catch ex As System.Threading.ThreadInterruptedException
             SyrotorDataAccess.LogEvent(CLS_ProcessInfo.CurrentRptIdNum, "CR12", At, "Thread Aborting", Nothing)
+            Return False
         Catch ex As Exception
             SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", At, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
             RaiseEvent ErrorHasHappened("Error CRXI Engine ID:" & At.ToString, ex.Message, ex.StackTrace.ToString, True)
@@ -389,7 +390,7 @@ Partial Public Class TallaBexClass
         If CLS_SystemLogLevel >= SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.ProGrpID, "CR12", At, "Entering proceedure (ProcessExport)", "")
         Try
             Collection = SyrotorDataAccess.GetCollectionofExports(obj_ItemDetail.IDNum)
-            If CLS_DisplayProgress Then
+            If CLS_DisplayProgress AndAlso Collection IsNot Nothing Then
                 CLS_FormProgress.txtExportTotal.Text = Collection.Count
                 CLS_FormProgress.Refresh()
             End If
