@@ -376,9 +376,15 @@ Partial Public Class TallaBexClass
                 ' empty string is returned.
                 Dim buffer(sr.Length - 1) As [Byte]
                 Dim temp As UTF8Encoding = New UTF8Encoding(True)
-                While (sr.Read(buffer, 0, buffer.Length) > 0)
-                    sb.Append(temp.GetString(buffer))
+                Dim dec As Decoder = temp.GetDecoder()
+                Dim n As Integer = sr.Read(buffer, 0, buffer.Length)
+                While (n > 0)
+                    Dim chars(dec.GetCharCount(buffer, 0, n) - 1) As Char
+                    dec.GetChars(buffer, 0, n, chars, 0)
+                    sb.Append(chars)
+                    n = sr.Read(buffer, 0, buffer.Length)
                 End While
+                If sb.Length > 0 AndAlso sb(0) = ChrW(&HFEFF) Then sb.Remove(0, 1)
                 Return sb.ToString()
             End Using
         Catch exErr As Exception
@@ -405,12 +411,12 @@ Partial Public Class TallaBexClass
 
         Try
 
-            s = html.Replace("\r", String.Empty)
-            s = s.Replace("\n", String.Empty)
+            s = html.Replace(vbCr, String.Empty)
+            s = s.Replace(vbLf, String.Empty)
             ' CRLF pairs are removed so the block patterns below can span what were separate
             ' lines. Without RegexOptions.Singleline, "." does not match a line feed.
             s = s.Replace(vbCrLf, String.Empty)
-            s = s.Replace("\t", String.Empty)
+            s = s.Replace(vbTab, String.Empty)
 
             ' Every run of spaces collapses to one, so the tag patterns below see at most single
             ' spaces.
@@ -436,6 +442,7 @@ Partial Public Class TallaBexClass
             ' without one.
             s = Regex.Replace(s, "<( )*tr([^>])*>", vbCrLf, RegexOptions.IgnoreCase)
             s = Regex.Replace(s, "<( )*p([^>])*>", "", RegexOptions.IgnoreCase)
+            s = Regex.Replace(s, "<[^>]*>", "", RegexOptions.IgnoreCase)
 
             s = Regex.Replace(s, "&nbsp;", " ", RegexOptions.IgnoreCase)
             s = Regex.Replace(s, "&bull;", " * ", RegexOptions.IgnoreCase)
@@ -443,8 +450,8 @@ Partial Public Class TallaBexClass
             s = Regex.Replace(s, "&rsaquo;", ">", RegexOptions.IgnoreCase)
             s = Regex.Replace(s, "&trade;", "(tm)", RegexOptions.IgnoreCase)
             s = Regex.Replace(s, "&frasl;", "/", RegexOptions.IgnoreCase)
-            s = Regex.Replace(s, "<", "<", RegexOptions.IgnoreCase)
-            s = Regex.Replace(s, ">", ">", RegexOptions.IgnoreCase)
+            s = Regex.Replace(s, "&lt;", "<", RegexOptions.IgnoreCase)
+            s = Regex.Replace(s, "&gt;", ">", RegexOptions.IgnoreCase)
             s = Regex.Replace(s, "&copy;", "(c)", RegexOptions.IgnoreCase)
             s = Regex.Replace(s, "&reg;", "(r)", RegexOptions.IgnoreCase)
             ' Any entity of 2 to 6 characters still left is dropped. This must stay after the
