@@ -229,7 +229,7 @@ Partial Public Class TallaBexClass
     ''' The progress form exists only when the constructor was asked to show progress.
     ''' </summary>
     Public Function CloseProgress() As Boolean
-        CLS_FormProgress.Dispose()
+        If CLS_FormProgress IsNot Nothing Then CLS_FormProgress.Dispose()
     End Function
     Public Function CloseReportDocument() As Boolean
         CLS_CrystalReport.Dispose()
