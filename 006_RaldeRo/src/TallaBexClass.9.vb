@@ -333,13 +333,13 @@ Partial Public Class TallaBexClass
             ' LastErrorText holds Chilkat's session log, so it is written at OMG level even after
             ' a successful run.
             If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ErrorID, "FTP log info", FTP.LastErrorText)
-            FTP.Disconnect()
             Return True
         Catch ex As Exception
             SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ErrorID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
             RaiseEvent ErrorHasHappened("Error CRXI Engine ID:" & ErrorID.ToString, ex.Message, ex.StackTrace.ToString, True)
             Return False
         Finally
+            FTP.Disconnect()
             If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ErrorID, "Exiting proceedure.", "")
         End Try
     End Function
@@ -424,6 +424,7 @@ Partial Public Class TallaBexClass
             RaiseEvent ErrorHasHappened("Error CRXI Engine ID:" & ErrorID.ToString, ex.Message, ex.StackTrace.ToString, True)
             Return False
         Finally
+            SFTP.Disconnect()
             If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", ErrorID, "Exiting proceedure.", "")
         End Try
     End Function
