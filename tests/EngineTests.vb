@@ -247,6 +247,36 @@ Public Class EngineTests
     End Sub
 
     <Fact>
+    Public Sub ProceedAfterAFailedItemGoesOnToTheNextItem()
+        Dim Group As Short = NewGroup(Data.Dal, "Proceed")
+        Dim Job As SDL.JobDetail = NewJob(Data.Dal, Group, SDL.JobType.Normal, Path.Combine(Data.Output, "proceed"))
+        Job.ErrorMode.ErrorType = SDL.ErrorType.Proceed
+        Assert.True(Data.Dal.PutJobObject(Job))
+        NewExport(Data.Dal, NewItem(Data.Dal, Job.IDNum, Data.MissingRpt), SDL.AttachType.TXT, "Gone.txt")
+        NewExport(Data.Dal, NewItem(Data.Dal, Job.IDNum, Data.StockRpt), SDL.AttachType.TXT, "Stock.txt")
+        Dim Engine As New TallaBexClass(False, False)
+        Assert.True(Engine.LoadGrpIDNum(Group, "GRP" & Group & "_test", False))
+        Engine.ProcessEntireGroup()
+        Assert.Equal({"Stock.txt"}, FilesIn(Path.Combine(Data.Output, "proceed")))
+    End Sub
+
+    <Fact>
+    Public Sub RangeWithNoLowerBoundKeepsItsUpperBound()
+        Dim Group As Short = NewGroup(Data.Dal, "Range")
+        Dim Job As SDL.JobDetail = NewJob(Data.Dal, Group, SDL.JobType.Normal, Path.Combine(Data.Output, "range"))
+        Dim Rpt As Short = TestDatabase.NewReport(Data.Dal, Path.Combine(Data.Folder, "reports", "Letters.rpt"),
+            {"[report]", "name = Letters", "[parameter]", "name = Letters", "kind = Range"})
+        Dim Item As Short = NewItem(Data.Dal, Job.IDNum, Rpt)
+        Assert.True(Data.Dal.PutDBParameterData(New SDL.DBParameterObject With {.ItemIDNum = Item, .ParameterName = "Letters", .VariStartType = "IsNull",
+                                                                            .RangeEnd = "M", .RangeEndType = SDL.RangeType.BoundInclusive}))
+        NewExport(Data.Dal, Item, SDL.AttachType.TXT, "Letters.txt")
+        Dim Engine As New TallaBexClass(False, False)
+        Assert.True(Engine.LoadGrpIDNum(Group, "GRP" & Group & "_test", False))
+        Assert.True(Engine.ProcessEntireGroup())
+        Assert.Contains(" to M", File.ReadAllText(Path.Combine(Data.Output, "range", "Letters.txt")))
+    End Sub
+
+    <Fact>
     Public Sub UserStopEndsTheGroupBeforeAnyExport()
         Dim Group As Short = NewGroup(Data.Dal, "Stopped")
         Dim Job As SDL.JobDetail = NewJob(Data.Dal, Group, SDL.JobType.Normal, Path.Combine(Data.Output, "stopped"))

@@ -141,6 +141,19 @@ Public Class ServiceTests
     End Sub
 
     <Fact>
+    Public Sub AReconnectStartsTheHangWatcherAgainOnceItHasEnded()
+        Connect()
+        ' The watcher's own catch ends it and asks for a reconnect, as on an error in its loop.
+        Watcher.Abort()
+        Assert.True(Watcher.Join(5000))
+        Run("ConnectionToDatabase")
+        Assert.True(ServiceTimer("MainTimer").Enabled, "the service did not reconnect")
+        ' The stop below waits for the new watcher, as it does for the first.
+        Watcher = Part(Of Thread)(Service, "CLS_SearchThread")
+        Assert.True(Watcher.IsAlive)
+    End Sub
+
+    <Fact>
     Public Sub StartUpModeOneReschedulesLateGroups()
         Dim Late As Short = NewGroup(Date.Now.AddMinutes(-10))
         Dal.clsCurrentSoftwareSettings.ServerStartUpMode = SDL.ServiceStart.Reschedule
