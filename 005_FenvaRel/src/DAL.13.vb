@@ -102,7 +102,7 @@ Partial Public Class DAL
     Public Function DeleteMassLog(ByVal JobIDNum As Short) As Boolean
         Dim intAssignedProcId As Short = 2445
 
-        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", intAssignedProcId, "Entering proceedure", "")
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", intAssignedProcId, "Entering proceedure", "")
 
         Try
             ' Removes every mass-distribution log row for the job. On error, the function ends
@@ -114,14 +114,14 @@ Partial Public Class DAL
         Catch ex As Exception
             LogEvent(0, "DAL", intAssignedProcId, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
         Finally
-            If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", intAssignedProcId, "Exiting proceedure", "")
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", intAssignedProcId, "Exiting proceedure", "")
         End Try
     End Function
 
     Public Function GetAllAdditionalFilesObject(ByVal JobIDNum As Short) As SDL.AdditionalFiles()
         Dim intAssignedProcId As Short = 2446
 
-        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", intAssignedProcId, "Entering proceedure", "")
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", intAssignedProcId, "Entering proceedure", "")
 
         Dim dtrJobInfo As SqlDataReader = Nothing
 
@@ -165,7 +165,7 @@ Partial Public Class DAL
             LogEvent(0, "DAL", intAssignedProcId, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
             Return Nothing
         Finally
-            If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", intAssignedProcId, "Exiting proceedure", "")
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", intAssignedProcId, "Exiting proceedure", "")
         End Try
     End Function
 
@@ -175,7 +175,7 @@ Partial Public Class DAL
         Dim dadJobView As SqlDataAdapter = Nothing
         Dim ddsJobView As DataSet = Nothing
 
-        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", intAssignedProcId, "Entering proceedure", "")
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", intAssignedProcId, "Entering proceedure", "")
 
         Try
             ' This is the same query as GetAllAdditionalFilesObject but returned as a DataSet,
@@ -183,7 +183,7 @@ Partial Public Class DAL
             dadJobView = New SqlDataAdapter("Select Syrotor_ProGrp_Job_AddFiles.AddIDnum, Syrotor_ProGrp_Job_AddFiles.Path, Syrotor_Lookup_ScheduleEnabled.Description as [All Files] FROM Syrotor_ProGrp_Job_AddFiles  , Syrotor_Lookup_ScheduleEnabled WHERE Syrotor_Lookup_ScheduleEnabled.Value =  Syrotor_ProGrp_Job_AddFiles.AllFiles and Syrotor_ProGrp_Job_AddFiles.JobIDNum = " + JobIDNum.ToString, clsSQLConn1)
             ddsJobView = New DataSet
             dadJobView.Fill(ddsJobView, "Syrotor_ProGrp_Job_AddFiles")
-            If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", intAssignedProcId, "Exiting proceedure", "")
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", intAssignedProcId, "Exiting proceedure", "")
             Return ddsJobView
         Catch ex As Exception
             dadJobView.Dispose()
@@ -197,7 +197,7 @@ Partial Public Class DAL
     Public Function PutAdditionalFile(ByVal FileInfo As SDL.AdditionalFiles) As Boolean
         Dim intAssignedProcId As Short = 2420
 
-        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", intAssignedProcId, "Entering proceedure", "")
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", intAssignedProcId, "Entering proceedure", "")
 
         Try
             clsSQLCommand1.CommandText = "Insert into Syrotor_ProGrp_Job_AddFiles (JobIDNum, Path, AllFiles ) Values (" + FileInfo.JobIDNum.ToString + ",@Path," + FileInfo.AllFiles.ToString + ")"
@@ -206,7 +206,7 @@ Partial Public Class DAL
             clsSQLCommand1.Parameters.AddWithValue("@Path", If(FileInfo.Path, ""))
             clsSQLCommand1.ExecuteNonQuery()
             clsSQLCommand1.Parameters.Clear()
-            If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", intAssignedProcId, "Exiting proceedure", "")
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", intAssignedProcId, "Exiting proceedure", "")
             Return True
         Catch ex As Exception
             LogEvent(0, "DAL", intAssignedProcId, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
@@ -218,14 +218,14 @@ Partial Public Class DAL
     Public Function DeleteAdditionalFile(ByVal IDNum As Short) As Boolean
         Dim intAssignedProcId As Short = 2449
 
-        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", intAssignedProcId, "Entering proceedure", "")
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", intAssignedProcId, "Entering proceedure", "")
 
 
         Try
             ' Deletes one attached file by its own ID, not by job.
             clsSQLCommand1.CommandText = "Delete From Syrotor_ProGrp_Job_AddFiles Where AddIDNum = " + IDNum.ToString
             clsSQLCommand1.ExecuteNonQuery()
-            If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", intAssignedProcId, "Exiting proceedure", "")
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", intAssignedProcId, "Exiting proceedure", "")
             Return True
         Catch ex As Exception
             LogEvent(0, "DAL", intAssignedProcId, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
@@ -242,7 +242,7 @@ Partial Public Class DAL
         Dim dadJobView As SqlDataAdapter = Nothing
         Dim ddsJobView As DataSet = Nothing
 
-        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", intAssignedProcId, "Entering proceedure", "")
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", intAssignedProcId, "Entering proceedure", "")
 
         Try
             ' Returns the ID, name and description of every item for the job. The ID column is
@@ -250,7 +250,7 @@ Partial Public Class DAL
             dadJobView = New SqlDataAdapter("Select Syrotor_ProGrp_Item.ItemIDNum as [ID No], Syrotor_ProGrp_Item.Name, Syrotor_ProGrp_Item.Description FROM Syrotor_ProGrp_Item where JobIDNum =" + JobIDNum.ToString.Trim, clsSQLConn1)
             ddsJobView = New DataSet
             dadJobView.Fill(ddsJobView, "Syrotor_ProGrp_Item")
-            If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", intAssignedProcId, "Exiting proceedure", "")
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", intAssignedProcId, "Exiting proceedure", "")
             Return ddsJobView
         Catch ex As Exception
             dadJobView.Dispose()
@@ -265,7 +265,7 @@ Partial Public Class DAL
     Public Function GetNextJobItemNumber() As Short
         Dim intAssignedProcId As Short = 2451
 
-        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", intAssignedProcId, "Entering proceedure", "")
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", intAssignedProcId, "Entering proceedure", "")
 
         Dim dtrConfig As SqlDataReader = Nothing
         Dim currentItemNumber As Short
@@ -305,7 +305,7 @@ Partial Public Class DAL
             ' rolls back and returns 0.
             If newItemNumber = currentItemNumber + 1 Then
                 transaction.Commit()
-                If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", intAssignedProcId, "Exiting proceedure", "")
+                If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", intAssignedProcId, "Exiting proceedure", "")
                 Return newItemNumber
             Else
                 ' A mismatch means the counter moved by other than one inside the transaction.
@@ -330,7 +330,7 @@ Partial Public Class DAL
     Public Function PutItemobject(ByVal ItemInfo As SDL.ItemDetail) As Boolean
         Dim intAssignedProcId As Short = 2452
 
-        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", intAssignedProcId, "Entering proceedure", "")
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", intAssignedProcId, "Entering proceedure", "")
 
         Dim dtrJobInfo As SqlDataReader = Nothing
 
@@ -389,7 +389,7 @@ Partial Public Class DAL
             clsSQLCommand1.ExecuteNonQuery()
             clsSQLCommand1.Parameters.Clear()
 
-            If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", intAssignedProcId, "Exiting proceedure", "")
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", intAssignedProcId, "Exiting proceedure", "")
             Return True
         Catch ex As Exception
             If dtrJobInfo IsNot Nothing AndAlso Not dtrJobInfo.IsClosed Then dtrJobInfo.Close()

@@ -9,7 +9,7 @@ Partial Public Class DAL
         Const intProcID As Short = 2453
         Dim drReader As sqlclient.SqlDataReader = Nothing
         ' Entry and exit are logged only at debug level 3 or above.
-        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
             LogEvent(0, "DAL", intProcID, "Entering proceedure", "")
         End If
         Try
@@ -145,7 +145,7 @@ Partial Public Class DAL
 
             End If
             drReader.Close()
-            If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
                 LogEvent(0, "DAL", intProcID, "Exiting proceedure", "")
             End If
             Return ReturnValue
@@ -167,7 +167,7 @@ Partial Public Class DAL
         Const intProcID As Short = 2454
 
         Dim clsTrans1 As System.Data.SqlClient.SqlTransaction
-        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
             LogEvent(0, "DAL", intProcID, "Entering proceedure", "")
         End If
         ' Starting the transaction sits outside the Try, so a failure here reaches the caller as
@@ -228,7 +228,7 @@ Partial Public Class DAL
             clsSQLCommand1.Parameters.Clear()
             ' Nothing is committed until every value row has been inserted.
             clsTrans1.Commit()
-            If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
                 LogEvent(0, "DAL", intProcID, "Exiting proceedure", "")
             End If
             Return True
@@ -257,7 +257,7 @@ Partial Public Class DAL
     Public Function GetParameterData(ByVal ItemIDNum As Short, ByVal ParmName As String, ByVal ParmKind As sdl.ParmKind) As SDL.DBParameterObject()
         Const intProcID As Short = 2455
         Dim drReader As sqlclient.SqlDataReader = Nothing
-        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
             LogEvent(0, "DAL", intProcID, "Entering proceedure", "")
         End If
         Try
@@ -332,7 +332,7 @@ Partial Public Class DAL
                 i = i + 1
             End While
             drReader.Close()
-            If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
                 LogEvent(0, "DAL", intProcID, "Exiting proceedure", "")
             End If
             ' If no rows match, this returns Nothing, not an empty array.
@@ -350,7 +350,7 @@ Partial Public Class DAL
     Public Function DeleteItemObject(ByVal IDNum As Short) As Boolean
         Const intProcID As Short = 2456
         Dim clsTrans1 As System.Data.SqlClient.SqlTransaction
-        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
             LogEvent(0, "DAL", intProcID, "Entering proceedure", "")
         End If
         clsTrans1 = clsSQLConn1.BeginTransaction(IsolationLevel.Serializable)
@@ -364,7 +364,7 @@ Partial Public Class DAL
             clsSQLCommand1.CommandText = "Delete from Syrotor_ProGrp_Item where ItemIdNum = " & IDNum.ToString.Trim
             clsSQLCommand1.ExecuteNonQuery()
             clsTrans1.Commit()
-            If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
                 LogEvent(0, "DAL", intProcID, "Exiting proceedure", "")
             End If
             Return True
@@ -378,7 +378,7 @@ Partial Public Class DAL
     Public Function GetCollectionOfItems(ByVal JobIDNum As Short) As SDL.ItemDetail()
         Const intProcID As Short = 2457
         Dim drReader As sqlclient.SqlDataReader = Nothing
-        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
             LogEvent(0, "DAL", intProcID, "Entering proceedure", "")
         End If
         Try
@@ -416,7 +416,7 @@ Partial Public Class DAL
             Else
                 drReader.Close()
             End If
-            If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
                 LogEvent(0, "DAL", intProcID, "Exiting proceedure", "")
             End If
             ' A job with no items returns Nothing, not an empty array.

@@ -23,7 +23,7 @@ Partial Public Class DAL
         Dim ProcID As Int16 = 2458
         Dim ItemGrpSQLReader As SqlDataReader = Nothing
 
-        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", ProcID, "Entering proceedure", "")
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", ProcID, "Entering proceedure", "")
 
         Try
             Dim SenderObjects() As SDL.DBParameterObject = Nothing
@@ -66,7 +66,7 @@ Partial Public Class DAL
 
             ItemGrpSQLReader.Close()
 
-            If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", ProcID, "Exiting proceedure", "")
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", ProcID, "Exiting proceedure", "")
 
             Return SenderObjects
 
@@ -90,7 +90,7 @@ Partial Public Class DAL
 
         Dim ItemGrpSQLReader As SqlDataReader = Nothing
 
-        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", ProcID, "Entering proceedure", "")
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", ProcID, "Entering proceedure", "")
 
         Try
 
@@ -136,7 +136,7 @@ Partial Public Class DAL
         Dim OrigItemIDnum As Int16
         Dim ProcID As Int16 = 2462
 
-        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", ProcID, "Entering proceedure", "")
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", ProcID, "Entering proceedure", "")
 
         Try
             Dim AllItems() As SDL.ItemDetail = Me.GetCollectionOfItems(CShort(JobID))
@@ -197,7 +197,7 @@ Partial Public Class DAL
             Return False
 
         Finally
-            If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", ProcID, "Exiting proceedure", "")
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", ProcID, "Exiting proceedure", "")
         End Try
 
     End Function
@@ -206,7 +206,7 @@ Partial Public Class DAL
     Public Function CopyItem(ByVal ItemIDNum As Int32) As Boolean
         Dim ProcID As Int16 = 2463
 
-        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", ProcID, "Entering proceedure", "")
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", ProcID, "Entering proceedure", "")
 
         Try
             'Get the details of the existing item
@@ -252,7 +252,7 @@ Partial Public Class DAL
             Return False
 
         Finally
-            If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", ProcID, "Exiting proceedure", "")
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", ProcID, "Exiting proceedure", "")
         End Try
 
     End Function
@@ -261,7 +261,7 @@ Partial Public Class DAL
     Public Function MoveItemDetail(ByVal ItemIDNum As Int16, ByVal NewJobIDNum As Int16) As Boolean
         Dim ProcID As Int16 = 2465
 
-        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", ProcID, "Entering proceedure", "")
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", ProcID, "Entering proceedure", "")
 
         Try
             ' Only the item row changes. Parameters and exports are keyed by ItemIDNum, so they
@@ -288,7 +288,7 @@ Partial Public Class DAL
     Public Function GetNextExportNumber() As Int16
         Dim ProcID As Int16 = 2470
 
-        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", ProcID, "Entering proceedure", "")
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", ProcID, "Entering proceedure", "")
         Dim ClientSQLReader As SqlDataReader = Nothing
 
         ' Serializable isolation holds the locks from the first read until commit or rollback, so
@@ -332,7 +332,7 @@ Partial Public Class DAL
 
                 clsSQLTran.Commit()
 
-                If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", ProcID, "Exiting proceedure", "")
+                If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", ProcID, "Exiting proceedure", "")
                 TempInt16 = CurrentExportNumber
             Else
 
@@ -363,7 +363,7 @@ Partial Public Class DAL
         Dim ProcID As Int16 = 2471
 
         Dim ClientSQLReader As SqlDataReader = Nothing
-        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", ProcID, "Entering proceedure", "")
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", ProcID, "Entering proceedure", "")
         Try
             clsSQLCommand1.CommandText = "Select * from Syrotor_ProGrp_Item_Export where ExportIDNum = " & ExportObject.IDNum.ToString
 
@@ -508,7 +508,7 @@ Partial Public Class DAL
             clsSQLCommand1.CommandText &= " Where ExportIDNum =" & ExportObject.IDNum.ToString
             clsSQLCommand1.ExecuteNonQuery()
 
-            If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", ProcID, "Exiting proceedure", "")
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", ProcID, "Exiting proceedure", "")
 
             Return True
 

@@ -18,7 +18,7 @@ Partial Public Class DAL
         Dim MyTempExport As SDL.ExportObject
         Dim TempReader As SqlDataReader = Nothing
 
-        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
             LogEvent(0, "DAL", CurProcedure, "Entering proceedure", "")
         End If
 
@@ -133,7 +133,7 @@ Partial Public Class DAL
             End If
             TempReader.Close()
 
-            If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
                 LogEvent(0, "DAL", CurProcedure, "Exiting proceedure", "")
             End If
             Return MyTempExport
@@ -159,7 +159,7 @@ Partial Public Class DAL
         Dim ds As DataSet = Nothing
 
         'Function to return a dataset of all export names. Used when populating list of exports on items with exports.
-        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
             LogEvent(0, "DAL", CurProcedure, "Entering proceedure", "")
         End If
 
@@ -172,7 +172,7 @@ Partial Public Class DAL
             Da.Fill(ds, "Syrotor_ProGrp_Item_Export")
             'Return my dataset
 
-            If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
                 LogEvent(0, "DAL", CurProcedure, "Exiting proceedure", "")
             End If
 
@@ -197,7 +197,7 @@ Partial Public Class DAL
 
         'Function to remove an item from the Syrotor_ProGrp_Item_Export table. Only this procedure
         'should know the structure of that there is a Syrotor_ProGrp_Item_Export table.
-        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
             LogEvent(0, "DAL", CurProcedure, "Entering proceedure", "")
         End If
 
@@ -207,7 +207,7 @@ Partial Public Class DAL
             'Execute the command
             clsSQLCommand1.ExecuteNonQuery()
 
-            If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
                 LogEvent(0, "DAL", CurProcedure, "Exiting proceedure", "")
             End If
 
@@ -232,7 +232,7 @@ Partial Public Class DAL
         Dim TempCounter As Short = 0
 
         'Function to return a collection of export objects. Is used when loading
-        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
             LogEvent(0, "DAL", CurProcedure, "Entering proceedure", "")
         End If
 
@@ -257,13 +257,13 @@ Partial Public Class DAL
                     TempArray(TempLoop) = GetExportObject(CType(TempArray2(TempLoop), Short))
                 Next
             Else
-                If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
+                If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
                     LogEvent(0, "DAL", CurProcedure, "Exiting proceedure", "")
                 End If
                 Return Nothing
             End If
 
-            If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
                 LogEvent(0, "DAL", CurProcedure, "Exiting proceedure", "")
             End If
 
@@ -292,7 +292,7 @@ Partial Public Class DAL
         Dim CurProcedure As Short = 2500
 
         'Function to put into Syrotor_Config what we are doing with the batch. Just marks up the DB with what we are doing
-        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
             LogEvent(0, "DAL", CurProcedure, "Entering proceedure", "")
         End If
         'Check for proper length of msg
@@ -304,7 +304,7 @@ Partial Public Class DAL
             clsSQLCommand1.CommandText = "Update Syrotor_Config set ProcessActivity ='" + CleanUserString(MSG) + "'"
             clsSQLCommand1.ExecuteNonQuery()
 
-            If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
                 LogEvent(0, "DAL", CurProcedure, "Exiting proceedure", "")
             End If
 
@@ -351,7 +351,7 @@ Partial Public Class DAL
         Dim CurProcedure As Short = 2610
         Dim TempReader As SqlDataReader = Nothing
 
-        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
             LogEvent(0, "DAL", CurProcedure, "Entering proceedure", "")
         End If
         Try
@@ -416,7 +416,7 @@ Partial Public Class DAL
         Dim ds As DataSet = Nothing
 
         'Function to return a dataset of all custom periods. 
-        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
             LogEvent(0, "DAL", CurProcedure, "Entering proceedure", "")
         End If
 
@@ -436,7 +436,7 @@ Partial Public Class DAL
             Da.Fill(ds, 0)
             'Return my dataset
 
-            If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
                 LogEvent(0, "DAL", CurProcedure, "Exiting proceedure", "")
             End If
 
@@ -457,7 +457,7 @@ Partial Public Class DAL
         Dim CurProcedure As Short = 2630
         Dim TempReader As SqlDataReader = Nothing
 
-        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
             LogEvent(0, "DAL", CurProcedure, "Entering proceedure", "")
         End If
 
@@ -493,7 +493,7 @@ Partial Public Class DAL
             RaiseEvent ErrorHasHappened("Error loading custom period SeqNum:" + CurProcedure.ToString, ex.Message, ex.StackTrace.ToString, False)
 
         Finally
-            If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
                 LogEvent(0, "DAL", CurProcedure, "Exiting proceedure", "")
             End If
 
@@ -503,7 +503,7 @@ Partial Public Class DAL
 
     Public Function MoveCustomPeriodUp(ByVal SeqNum As Integer) As Boolean
         Dim CurProcedure As Short = 2640
-        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
             LogEvent(0, "DAL", CurProcedure, "Entering proceedure", "")
         End If
 
@@ -529,7 +529,7 @@ Partial Public Class DAL
             Return False
 
         Finally
-            If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
                 LogEvent(0, "DAL", CurProcedure, "Exiting proceedure", "")
             End If
 

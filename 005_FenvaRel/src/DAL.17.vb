@@ -10,7 +10,7 @@ Partial Public Class DAL
     Public Function MoveCustomPeriodDown(ByVal SeqNum As Integer) As Boolean
         Dim EventID As Short = 2650
 
-        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
             LogEvent(0, "DAL", EventID, "Entering proceedure", "")
         End If
 
@@ -36,7 +36,7 @@ Partial Public Class DAL
             RaiseEvent ErrorHasHappened("Error loading custom period SeqNum:" & EventID.ToString, ex.Message, ex.StackTrace.ToString, False)
             Return False
         Finally
-            If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
                 LogEvent(0, "DAL", EventID, "Exiting proceedure", "")
             End If
         End Try
@@ -59,7 +59,7 @@ Partial Public Class DAL
             RaiseEvent ErrorHasHappened("Error calculating custom period ID:" & EventID.ToString, ex.Message, ex.StackTrace.ToString, False)
             Return False
         Finally
-            If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
                 LogEvent(0, "DAL", EventID, "Exiting proceedure", "")
             End If
         End Try
@@ -72,7 +72,7 @@ Partial Public Class DAL
 
         Dim clsReader As SqlDataReader = Nothing
         Dim temp As String = Nothing
-        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
             LogEvent(0, "DAL", EventID, "Entering proceedure", "")
         End If
 
@@ -166,7 +166,7 @@ Partial Public Class DAL
             ' them apart through the ErrorHasHappened event.
             Return Nothing
         Finally
-            If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
                 LogEvent(0, "DAL", EventID, "Exiting proceedure", "")
             End If
         End Try

@@ -136,7 +136,7 @@ Partial Public Class DAL
     Public Function ClearLogEvent() As Boolean
         'Procedure Id
         Dim ProcIDNum As Short = 2037
-        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", ProcIDNum, "Entering proceedure", "")
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", ProcIDNum, "Entering proceedure", "")
         Try
             clsSQLCommand1.CommandText = "DELETE FROM Syrotor_Config_Events "
             ' The whole table is deleted in one statement, so it gets 60 seconds. The timeout is
@@ -144,7 +144,7 @@ Partial Public Class DAL
             clsSQLCommand1.CommandTimeout = 60
             clsSQLCommand1.ExecuteNonQuery()
             clsSQLCommand1.CommandTimeout = 30
-            If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", ProcIDNum, "Exiting proceedure", "")
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", ProcIDNum, "Exiting proceedure", "")
             Return True
 
         Catch ex As Exception
@@ -163,7 +163,7 @@ Partial Public Class DAL
         Dim ReturnValue As SDL.DBConfig
         Dim clsSQLDataReader As SqlClient.SqlDataReader = Nothing
         ReturnValue = New SDL.DBConfig
-        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", ProcIDNum, "Entering proceedure", "")
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", ProcIDNum, "Entering proceedure", "")
         Try
             clsSQLCommand1.CommandText = "SELECT * FROM Syrotor_Config"
             clsSQLDataReader = clsSQLCommand1.ExecuteReader
@@ -176,7 +176,7 @@ Partial Public Class DAL
             If Not clsSQLDataReader("DefaultEmailAccount") Is DBNull.Value Then ReturnValue.DefaultEmailAccount = clsSQLDataReader("DefaultEmailAccount")
             If Not clsSQLDataReader("EmailOnError") Is DBNull.Value Then ReturnValue.EmailOnError = clsSQLDataReader("EmailOnError")
             clsSQLDataReader.Close()
-            If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", ProcIDNum, "Exiting proceedure", "")
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", ProcIDNum, "Exiting proceedure", "")
             Return ReturnValue
 
         Catch ex As Exception
@@ -194,7 +194,7 @@ Partial Public Class DAL
         Dim clsSQLDataReader As SqlClient.SqlDataReader = Nothing
         Dim ReturnValue As New SDL.DBConfig
 
-        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", ProcIDNum, "Entering proceedure", "")
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", ProcIDNum, "Entering proceedure", "")
         Try
             ' Style 101 gives mm/dd/yyyy. The LEFT JOIN yields a NULL MAX when no backup exists,
             ' so "Not Yet Taken" is returned. An unknown database name gives no row, and the
@@ -219,7 +219,7 @@ Partial Public Class DAL
 
         'Procedure Id
         Dim ProcIDNum As Short = 2045
-        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", ProcIDNum, "Entering proceedure", "")
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", ProcIDNum, "Entering proceedure", "")
         Try
             ' There is no WHERE clause, so every Syrotor_Config row is updated. GetDBConfig reads only
             ' the first row.
@@ -240,7 +240,7 @@ Partial Public Class DAL
         Dim ProcIDNum As Short = 2047
         Dim clsSQLDataReader As SqlClient.SqlDataReader = Nothing
         Dim ReturnValue As DateTime = Nothing
-        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", ProcIDNum, "Entering proceedure", "")
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", ProcIDNum, "Entering proceedure", "")
         Try
             ' Reads the server clock, not the client's. Nothing as a DateTime is
             ' DateTime.MinValue.
@@ -258,7 +258,7 @@ Partial Public Class DAL
             LogEvent(0, "DAL", ProcIDNum, "Error in proceedure: " + ex.Message, ex.StackTrace.ToString)
             Return Nothing
         Finally
-            If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", ProcIDNum, "Exiting proceedure", "")
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", ProcIDNum, "Exiting proceedure", "")
         End Try
     End Function
 
@@ -266,7 +266,7 @@ Partial Public Class DAL
 
         'Procedure Id
         Dim ProcIDNum As Short = 2049
-        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", ProcIDNum, "Entering proceedure", "")
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", ProcIDNum, "Entering proceedure", "")
         Try
             ' Like SaveDefaultEmail, this updates every Syrotor_Config row. The Short renders as
             ' digits only, so it needs no quoting.
@@ -294,12 +294,12 @@ Partial Public Class DAL
         Dim ProcIDNum As Short = 2051
         Dim sqlAdapter As SqlClient.SqlDataAdapter = Nothing
         Dim sqlDS As DataSet = Nothing
-        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", ProcIDNum, "Entering proceedure", "")
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", ProcIDNum, "Entering proceedure", "")
         Try
             sqlAdapter = New SqlClient.SqlDataAdapter("Select EmailIDNum as [ID No], Description, ServerName as [Server Name], PortNum as [Port No], Reply, AnonymousLogin as [Anonymous Login], UserName as [User Name] FROM Syrotor_Config_EmailAccounts", clsSQLConn1)
             sqlDS = New DataSet
             sqlAdapter.Fill(sqlDS, "Syrotor_Config_EmailAccounts")
-            If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", ProcIDNum, "Exiting proceedure", "")
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", ProcIDNum, "Exiting proceedure", "")
             Return sqlDS
         Catch ex As Exception
             sqlAdapter.Dispose()
@@ -314,7 +314,7 @@ Partial Public Class DAL
         'Procedure Id
         Dim ProcIDNum As Short = 2052
         Dim clsSQLDataReader As SqlClient.SqlDataReader = Nothing
-        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", ProcIDNum, "Entering proceedure", "")
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", ProcIDNum, "Entering proceedure", "")
         Dim RetVal As New SDL.EmailAccount
         Try
             clsSQLCommand1.CommandText = "SELECT * from Syrotor_Config_EmailAccounts WHERE EmailIDNum = " & IDNum.ToString
@@ -337,7 +337,7 @@ Partial Public Class DAL
             RetVal.UseSSLTSL = clsSQLDataReader("SSLTSL")
             'Close the Data Set
             clsSQLDataReader.Close()
-            If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", ProcIDNum, "Exiting proceedure", "")
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", ProcIDNum, "Exiting proceedure", "")
             Return RetVal
         Catch ex As Exception
             If clsSQLDataReader IsNot Nothing AndAlso Not clsSQLDataReader.IsClosed Then clsSQLDataReader.Close()
@@ -354,11 +354,11 @@ Partial Public Class DAL
     Public Function DeleteEmailAccount(ByVal IDNum As Short) As Boolean
         'Procedure Id
         Dim ProcIDNum As Short = 2053
-        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", ProcIDNum, "Entering proceedure", "")
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", ProcIDNum, "Entering proceedure", "")
         Try
             clsSQLCommand1.CommandText = "DELETE FROM Syrotor_Config_EmailAccounts where EmailIDNum =" & IDNum
             clsSQLCommand1.ExecuteNonQuery()
-            If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", ProcIDNum, "Exiting proceedure", "")
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", ProcIDNum, "Exiting proceedure", "")
             Return True
         Catch ex As Exception
             LogEvent(0, "DAL", ProcIDNum, "Error in proceedure: " + ex.Message, ex.StackTrace.ToString)
@@ -370,7 +370,7 @@ Partial Public Class DAL
     Public Function AddUpdateEmailAccount(ByVal AccountInfo As SDL.EmailAccount) As Boolean
         'Procedure Id
         Dim ProcIDNum As Short = 2054
-        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", ProcIDNum, "Entering proceedure", "")
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", ProcIDNum, "Entering proceedure", "")
         ' This runs before the Try, so a Nothing PortNum raises to the caller. A blank port is
         ' saved as "0".
         If AccountInfo.PortNum.Trim = "" Then AccountInfo.PortNum = "0"
@@ -391,7 +391,7 @@ Partial Public Class DAL
             End If
 
             clsSQLCommand1.ExecuteNonQuery()
-            If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", ProcIDNum, "Exiting proceedure", "")
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", ProcIDNum, "Exiting proceedure", "")
             Return True
         Catch ex As Exception
             LogEvent(0, "DAL", ProcIDNum, "Error in proceedure: " + ex.Message, ex.StackTrace.ToString)
@@ -408,7 +408,7 @@ Partial Public Class DAL
     Public Function FindLastEmailAdded() As Short
         'Procedure Id
         Dim ProcIDNum As Short = 2054
-        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", ProcIDNum, "Entering proceedure", "")
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", ProcIDNum, "Entering proceedure", "")
         Dim clsSQLDataReader As SqlClient.SqlDataReader = Nothing
         Try
             clsSQLCommand1.CommandText = "SELECT Max(EmailIDNum)as lastID from Syrotor_Config_EmailAccounts"
@@ -421,7 +421,7 @@ Partial Public Class DAL
             Return Nothing
         Finally
             If clsSQLDataReader IsNot Nothing Then clsSQLDataReader.Close()
-            If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", ProcIDNum, "Exiting proceedure", "")
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", ProcIDNum, "Exiting proceedure", "")
         End Try
     End Function
 
@@ -437,12 +437,12 @@ Partial Public Class DAL
         Dim ProcIDNum As Short = 2100
         Dim sqlDS As DataSet = Nothing
         Dim sqlAdapter As SqlClient.SqlDataAdapter = Nothing
-        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", ProcIDNum, "Entering proceedure", "")
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", ProcIDNum, "Entering proceedure", "")
         Try
             sqlAdapter = New SqlClient.SqlDataAdapter("Select RPTGrpIDNum as [ID Num],GrpName as Name, Description, PublicDisplay from Syrotor_RPT_Group", clsSQLConn1)
             sqlDS = New DataSet
             sqlAdapter.Fill(sqlDS, "Syrotor_RPT_Group")
-            If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", ProcIDNum, "Exiting proceedure", "")
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", ProcIDNum, "Exiting proceedure", "")
             Return sqlDS
         Catch ex As Exception
             sqlAdapter.Dispose()
@@ -458,7 +458,7 @@ Partial Public Class DAL
         Dim ProcIDNum As Short = 2101
         Dim clsSQLDataReader As SqlClient.SqlDataReader = Nothing
         Dim RetVal As New SDL.RPTGroup
-        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", ProcIDNum, "Entering proceedure", "")
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", ProcIDNum, "Entering proceedure", "")
         Try
             clsSQLCommand1.CommandText = "SELECT * from Syrotor_RPT_Group WHERE RPTGrpIDNum = " & IDNum.ToString
             clsSQLDataReader = clsSQLCommand1.ExecuteReader
@@ -470,7 +470,7 @@ Partial Public Class DAL
             RetVal.Description = clsSQLDataReader("Description")
             RetVal.PublicGrp = clsSQLDataReader("PublicDisplay")
             clsSQLDataReader.Close()
-            If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", ProcIDNum, "Exiting proceedure", "")
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", ProcIDNum, "Exiting proceedure", "")
             Return RetVal
         Catch ex As Exception
 
@@ -484,11 +484,11 @@ Partial Public Class DAL
     Public Function DeleteRPTGroup(ByVal IDNum As Short) As Boolean
         'Procedure Id
         Dim ProcIDNum As Short = 2102
-        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", ProcIDNum, "Entering proceedure", "")
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", ProcIDNum, "Entering proceedure", "")
         Try
             clsSQLCommand1.CommandText = "DELETE FROM Syrotor_RPT_Group where RPTGrpIDNum =" & IDNum
             clsSQLCommand1.ExecuteNonQuery()
-            If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", ProcIDNum, "Exiting proceedure", "")
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", ProcIDNum, "Exiting proceedure", "")
             Return True
         Catch ex As Exception
             LogEvent(0, "DAL", ProcIDNum, "Error in proceedure: " + ex.Message, ex.StackTrace.ToString)
@@ -500,7 +500,7 @@ Partial Public Class DAL
     Public Function AddUpdateRPTGroup(ByVal RPTGrpInfo As SDL.RPTGroup) As Boolean
         'Procedure Id
         Dim ProcIDNum As Short = 2103
-        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", ProcIDNum, "Entering proceedure", "")
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", ProcIDNum, "Entering proceedure", "")
         Try
             ' An IDNum of 0 inserts a new group. Any other value updates the group with that ID.
             If RPTGrpInfo.IDNum = 0 Then 'New Account
@@ -511,7 +511,7 @@ Partial Public Class DAL
             End If
 
             clsSQLCommand1.ExecuteNonQuery()
-            If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", ProcIDNum, "Exiting proceedure", "")
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", ProcIDNum, "Exiting proceedure", "")
             Return True
         Catch ex As Exception
             LogEvent(0, "DAL", ProcIDNum, "Error in proceedure: " + ex.Message, ex.StackTrace.ToString)

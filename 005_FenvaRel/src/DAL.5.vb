@@ -113,7 +113,7 @@ Partial Public Class DAL
         Dim CallingObjID As Short = 2207
         'Returns the next number and sets one in the table
 
-        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
             LogEvent(0, "DAL", CallingObjID, "Entering proceedure", "")
         End If
 
@@ -148,7 +148,7 @@ Partial Public Class DAL
 
             If TmpTempFinal = (TmpTemp + 1) Then
                 TempTrans.Commit()
-                If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
+                If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
                     LogEvent(0, "DAL", CallingObjID, "Exiting proceedure", "")
                 End If
                 ' The value returned is the one after the increment, so the column holds the
@@ -178,7 +178,7 @@ Partial Public Class DAL
     Public Function CopyRpt(ByVal OrgJobNum As Short, ByVal NewJobNum As Short, ByVal SetNewAsTemp As Boolean) As Boolean
         Dim CallingObjID As Short = 2208
 
-        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
             LogEvent(0, "DAL", CallingObjID, "Entering proceedure", "")
         End If
 
@@ -252,7 +252,7 @@ Partial Public Class DAL
             clsSQLCommand1.ExecuteNonQuery()
             If TempTrans IsNot Nothing Then TempTrans.Commit()
 
-            If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
                 LogEvent(0, "DAL", CallingObjID, "Exiting proceedure", "")
             End If
             Return True
@@ -270,7 +270,7 @@ Partial Public Class DAL
     Public Function MoveRpt(ByVal OrgJobNum As Short, ByVal NewJobNum As Short) As Boolean
         Dim CallingObjID As Short = 2209
 
-        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
             LogEvent(0, "DAL", CallingObjID, "Entering proceedure", "")
         End If
 
@@ -288,7 +288,7 @@ Partial Public Class DAL
                     ' function returns False, its default.
                     If DeleteRPTNumber(NewJobNum) Then
                         TempTrans.Commit()
-                        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
+                        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
                             LogEvent(0, "DAL", CallingObjID, "Exiting proceedure", "")
                         End If
                         Return True
@@ -296,14 +296,14 @@ Partial Public Class DAL
                     TempTrans.Rollback()
                 Else
                     TempTrans.Rollback()
-                    If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
+                    If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
                         LogEvent(0, "DAL", CallingObjID, "Exiting proceedure", "")
                     End If
                     Return False
                 End If
             Else
                 TempTrans.Rollback()
-                If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
+                If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
                     LogEvent(0, "DAL", CallingObjID, "Exiting proceedure", "")
                 End If
                 Return False
@@ -319,7 +319,7 @@ Partial Public Class DAL
 
         Dim CallingObjID As Short = 2210
 
-        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
             LogEvent(0, "DAL", CallingObjID, "Entering proceedure", "")
         End If
 
@@ -331,7 +331,7 @@ Partial Public Class DAL
             clsSQLCommand1.CommandText = "Delete from Syrotor_RPT where RptIDNum =" & JobNum.ToString.Trim
             clsSQLCommand1.ExecuteNonQuery()
 
-            If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
                 LogEvent(0, "DAL", CallingObjID, "Exiting proceedure", "")
             End If
             Return True
@@ -346,7 +346,7 @@ Partial Public Class DAL
 
         Dim CallingObjID As Short = 2220
 
-        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
             LogEvent(0, "DAL", CallingObjID, "Entering proceedure", "")
         End If
 
@@ -360,7 +360,7 @@ Partial Public Class DAL
             clsMyDataSet = New DataSet
             clsSQLAdapter.Fill(clsMyDataSet, "Syrotor_ProGrp")
 
-            If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
                 LogEvent(0, "DAL", CallingObjID, "Exiting proceedure", "")
             End If
             Return clsMyDataSet
@@ -377,7 +377,7 @@ Partial Public Class DAL
     Public Function GetUsersAllowedRPT(ByVal UserIDNum As Integer) As DataSet
 
         Dim CallingObjID As Short = 2225
-        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
             LogEvent(0, "DAL", CallingObjID, "Entering proceedure", "")
         End If
 
@@ -389,7 +389,7 @@ Partial Public Class DAL
             clsSQLAdapter = New SqlDataAdapter("Select RptIDNum FROM Syrotor_RPT_User where UserIDNum =" & UserIDNum.ToString, clsSQLConn1)
             clsMyDataSet = New DataSet
             clsSQLAdapter.Fill(clsMyDataSet, "Syrotor_RPT_User")
-            If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
                 LogEvent(0, "DAL", CallingObjID, "Exiting proceedure", "")
             End If
             Return clsMyDataSet
@@ -405,7 +405,7 @@ Partial Public Class DAL
     Public Function RemoveUsersAllowedRPT(ByVal UserIDNum As Integer) As Boolean
 
         Dim CallingObjID As Short = 2226
-        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
             LogEvent(0, "DAL", CallingObjID, "Entering proceedure", "")
         End If
 
@@ -413,7 +413,7 @@ Partial Public Class DAL
             ' Deleting when the user has no rows still returns True.
             clsSQLCommand1.CommandText = "DELETE FROM Syrotor_RPT_User where UserIDNum =" & UserIDNum.ToString
             clsSQLCommand1.ExecuteNonQuery()
-            If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
                 LogEvent(0, "DAL", CallingObjID, "Exiting proceedure", "")
             End If
             Return True
@@ -428,7 +428,7 @@ Partial Public Class DAL
     Public Function AddUserRPT(ByVal UserIDNum As Integer, ByVal RptIDNum As Integer) As Boolean
 
         Dim CallingObjID As Short = 2227
-        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
             LogEvent(0, "DAL", CallingObjID, "Entering proceedure", "")
         End If
 
@@ -437,7 +437,7 @@ Partial Public Class DAL
             ' which case False is returned.
             clsSQLCommand1.CommandText = "INSERT INTO Syrotor_RPT_User (UserIDNum,RPTIDNum) VALUES(" & UserIDNum.ToString & "," & RptIDNum.ToString & ")"
             clsSQLCommand1.ExecuteNonQuery()
-            If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
                 LogEvent(0, "DAL", CallingObjID, "Exiting proceedure", "")
             End If
             Return True
@@ -452,7 +452,7 @@ Partial Public Class DAL
 
         Dim CallingObjID As Short = 2300
 
-        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
             LogEvent(0, "DAL", CallingObjID, "Entering proceedure", "")
         End If
 
@@ -481,7 +481,7 @@ Partial Public Class DAL
             SQLReader.Close()
             If TmpTempFinal = (TmpVal + 1) Then
                 TempTrans.Commit()
-                If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
+                If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
                     LogEvent(0, "DAL", CallingObjID, "Exiting proceedure", "")
                 End If
                 ' Works like GetNextRptNumber. Example: 7 becomes 8 and 8 is returned.
@@ -506,7 +506,7 @@ Partial Public Class DAL
 
         Dim CallingObjID As Short = 2301
 
-        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
             LogEvent(0, "DAL", CallingObjID, "Entering proceedure", "")
         End If
 
@@ -529,7 +529,7 @@ Partial Public Class DAL
             SQLReader.Close()
             clsSQLCommand1.ExecuteNonQuery()
 
-            If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
                 LogEvent(0, "DAL", CallingObjID, "Exiting proceedure", "")
             End If
             Return True

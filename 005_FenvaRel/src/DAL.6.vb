@@ -11,7 +11,7 @@ Partial Public Class DAL
         Dim LocalNowTime As Date
         ' Entry and exit are logged only at debug level 3 or higher. Errors are logged at every
         ' level.
-        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
             LogEvent(0, "DAL", CurrentProcessID, "Entering proceedure")
         End If
         Try
@@ -60,7 +60,7 @@ Partial Public Class DAL
             ' Callers that look the table up by name depend on this exact string.
             clsSQLDataAdapter.Fill(clsDSDatabase, "Syrotor_Config_Users")
 
-            If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
                 LogEvent(0, "DAL", CurrentProcessID, "Exiting proceedure")
             End If
             Return clsDSDatabase
@@ -76,7 +76,7 @@ Partial Public Class DAL
         Const CurrentProcessID As Int16 = 2303
         Dim clsSQLReader As SqlDataReader = Nothing
         Dim ReturnProcessGrp As New SDL.ProcessGroup
-        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
             LogEvent(0, "DAL", CurrentProcessID, "Entering proceedure")
         End If
         Try
@@ -131,7 +131,7 @@ Partial Public Class DAL
             ' Closing here frees the shared connection for the next command, since it allows one
             ' open reader.
             clsSQLReader.Close()
-            If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
                 LogEvent(0, "DAL", CurrentProcessID, "Exiting proceedure")
             End If
             Return ReturnProcessGrp
@@ -148,7 +148,7 @@ Partial Public Class DAL
     End Function
     Public Function DeleteProcessGrp(ByVal ProGrpIDNum As Int16) As Boolean
         Const CurrentProcessID As Int16 = 2304
-        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
             LogEvent(0, "DAL", CurrentProcessID, "Entering proceedure")
         End If
         Dim clsSQLTrans As SqlTransaction
@@ -163,7 +163,7 @@ Partial Public Class DAL
             clsSQLCommand1.CommandText = "Delete from Syrotor_ProGrp where ProGrpIDNum = " & ProGrpIDNum.ToString.Trim
             clsSQLCommand1.ExecuteNonQuery()
             clsSQLTrans.Commit()
-            If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
                 LogEvent(0, "DAL", CurrentProcessID, "Exiting proceedure")
             End If
             Return True
@@ -187,7 +187,7 @@ Partial Public Class DAL
         Const CurrentProcessID As Int16 = 2305
         Dim clsSQLReader As SqlDataReader = Nothing
         Dim LocalNowTime As Date
-        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
             LogEvent(0, "DAL", CurrentProcessID, "Entering proceedure")
         End If
         Dim ReturnData As New SDL.CurrentActivity
@@ -275,7 +275,7 @@ Partial Public Class DAL
             Else
                 UpdateDBActivity(ReturnData.TextData)
             End If
-            If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
                 LogEvent(0, "DAL", CurrentProcessID, "Exiting proceedure")
             End If
             Return ReturnData
@@ -300,7 +300,7 @@ Partial Public Class DAL
         Const CurrentProcessID As Int16 = 2307
         Dim clsSQLDataAdapter As SqlDataAdapter = Nothing
         Dim clsDSDatabase As DataSet = Nothing
-        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
             LogEvent(0, "DAL", CurrentProcessID, "Entering proceedure")
         End If
         Try
@@ -317,7 +317,7 @@ Partial Public Class DAL
             End If
             clsDSDatabase = New DataSet
             clsSQLDataAdapter.Fill(clsDSDatabase, "Syrotor_Config_Users")
-            If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
                 LogEvent(0, "DAL", CurrentProcessID, "Exiting proceedure")
             End If
             Return clsDSDatabase
@@ -334,7 +334,7 @@ Partial Public Class DAL
         Dim clsSQLDataAdapter As SqlDataAdapter = Nothing
         Dim clsDSDatabase As DataSet = Nothing
         Dim LocalNowTime As Date
-        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
             LogEvent(0, "DAL", CurrentProcessID, "Entering proceedure")
         End If
         Try
@@ -368,7 +368,7 @@ Partial Public Class DAL
             End If
             clsDSDatabase = New DataSet
             clsSQLDataAdapter.Fill(clsDSDatabase, "Syrotor_Config_Users")
-            If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
                 LogEvent(0, "DAL", CurrentProcessID, "Exiting proceedure")
             End If
             Return clsDSDatabase
@@ -382,7 +382,7 @@ Partial Public Class DAL
     End Function
     Public Sub UpdateGrpStatus(ByVal GrpIDNum As Int16, ByVal Status As SDL.GroupStatus, Optional ByVal ForceUpdate As Boolean = False)
         Const CurrentProcessID As Int16 = 2310
-        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
             LogEvent(0, "DAL", CurrentProcessID, "Entering proceedure")
         End If
         Try
@@ -397,7 +397,7 @@ Partial Public Class DAL
             ' ExecuteNonQuery needs clsSQLConn1 to be open already. The data adapter Fill calls
             ' elsewhere open and close the connection themselves when it is closed.
             clsSQLCommand1.ExecuteNonQuery()
-            If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
                 LogEvent(0, "DAL", CurrentProcessID, "Exiting proceedure")
             End If
         Catch ex As System.Exception
@@ -414,7 +414,7 @@ Partial Public Class DAL
         Dim clsSQLDataAdapter As SqlDataAdapter = Nothing
         Dim clsDSDatabase As DataSet = Nothing
 
-        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
             LogEvent(0, "DAL", CurrentProcessID, "Entering proceedure")
         End If
         Try
@@ -424,7 +424,7 @@ Partial Public Class DAL
                        " and UserIdNum = " & UserID.ToString, clsSQLConn1)
             clsDSDatabase = New DataSet
             clsSQLDataAdapter.Fill(clsDSDatabase, "Syrotor_Config_Users")
-            If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
                 LogEvent(0, "DAL", CurrentProcessID, "Exiting proceedure")
             End If
             Return clsDSDatabase

@@ -19,7 +19,7 @@ Partial Public Class DAL
         Dim ErrDetails As Exception
         Dim ReturnValue As New SDL.Schedule
         ' At DebugLevel 3 or higher, entry and exit of each procedure are logged.
-        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", ProcedureNum, "Entering proceedure", "")
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", ProcedureNum, "Entering proceedure", "")
         Try
             clsSQLCommand1.CommandText = "Select * from Syrotor_ProGrp_Schedule where SchedIDNum =" & SchedIDNum.ToString
             SQLReader = clsSQLCommand1.ExecuteReader
@@ -67,7 +67,7 @@ Partial Public Class DAL
                 End If
             End If
             SQLReader.Close()
-            If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", ProcedureNum, "Exiting proceedure", "")
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", ProcedureNum, "Exiting proceedure", "")
             Return ReturnValue
         Catch Ex As Exception
             ' The reader is closed here so the shared connection can run later commands after a
@@ -82,13 +82,13 @@ Partial Public Class DAL
     Public Function DeleteSchedule(ByVal SchedIDNum As Short) As Boolean
         Const ProcedureNum As Short = 2355
         Dim ErrDetails As Exception
-        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", ProcedureNum, "Entering proceedure", "")
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", ProcedureNum, "Entering proceedure", "")
         Try
             clsSQLCommand1.CommandText = "Delete from Syrotor_ProGrp_Schedule where SchedIdNum = " & SchedIDNum.ToString.Trim
             ' The affected-row count is ignored, so deleting an ID that does not exist still
             ' returns True.
             clsSQLCommand1.ExecuteNonQuery()
-            If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", ProcedureNum, "Exiting proceedure", "")
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", ProcedureNum, "Exiting proceedure", "")
             Return True
         Catch Ex As Exception
             ErrDetails = Ex
@@ -100,7 +100,7 @@ Partial Public Class DAL
     Public Function UpdateSchedule(ByVal SchedInfo As SDL.Schedule) As Boolean
         Const ProcedureNum As Short = 2356
         Dim ErrDetails As Exception
-        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", ProcedureNum, "Entering proceedure", "")
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", ProcedureNum, "Entering proceedure", "")
         Try
             If SchedInfo.SchedType = SDL.ScheduleType.Once Then
                 ' Every save resets Status to 0. A Once schedule blanks Frequency and leaves the
@@ -147,7 +147,7 @@ Partial Public Class DAL
                 End If
             End If
             clsSQLCommand1.ExecuteNonQuery()
-            If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", ProcedureNum, "Exiting proceedure", "")
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", ProcedureNum, "Exiting proceedure", "")
             Return True
         Catch Ex As Exception
             ErrDetails = Ex
@@ -166,13 +166,13 @@ Partial Public Class DAL
     Public Function DeleteAllSchedules(ByVal ProGrpIDNum As Short) As Boolean
         Const ProcedureNum As Short = 2357
         Dim ErrDetails As Exception
-        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", ProcedureNum, "Entering proceedure", "")
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", ProcedureNum, "Entering proceedure", "")
         Try
             ' This removes every schedule of the group, but the group's own NextRunDate is not
             ' changed here. Zero matching rows still returns True.
             clsSQLCommand1.CommandText = "Delete from Syrotor_ProGrp_Schedule where ProGrpIdNum = " & ProGrpIDNum.ToString.Trim
             clsSQLCommand1.ExecuteNonQuery()
-            If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", ProcedureNum, "Exiting proceedure", "")
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", ProcedureNum, "Exiting proceedure", "")
             Return True
         Catch Ex As Exception
             ErrDetails = Ex
@@ -191,7 +191,7 @@ Partial Public Class DAL
         ' If SchedType or Frequency matches no branch, this default ScheduleInfo is returned as
         ' is.
         Dim ReturnValue As New SDL.ScheduleInfo
-        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", ProcedureNum, "Entering proceedure", "")
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", ProcedureNum, "Entering proceedure", "")
         Try
             If SchedObject.SchedType = SDL.ScheduleType.Once Then
                 ReturnValue = CalculateScheduleOnce(SchedObject)
@@ -210,7 +210,7 @@ Partial Public Class DAL
                     If Reschedule = False Then ReturnValue.ScheduleText = CalculateScheduleText(SchedObject)
                 End If
             End If
-            If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", ProcedureNum, "Exiting proceedure", "")
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", ProcedureNum, "Exiting proceedure", "")
             Return ReturnValue
         Catch Ex As Exception
             ErrDetails = Ex
@@ -229,7 +229,7 @@ Partial Public Class DAL
         Dim NewSchedInfo As SDL.ScheduleInfo
         Dim NewSchedObject As SDL.Schedule
         Dim ErrDetails As Exception
-        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", ProcedureNum, "Entering proceedure", "")
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", ProcedureNum, "Entering proceedure", "")
         Try
             ' GetScheduleDetails returns Nothing on error. The overload called next then fails
             ' inside its own Try and returns Nothing.
@@ -260,7 +260,7 @@ Partial Public Class DAL
             ' UpdateSchedule's own log entry and ErrorHasHappened event, and this method still
             ' returns True.
             UpdateSchedule(NewSchedObject)
-            If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", ProcedureNum, "Exiting proceedure", "")
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", ProcedureNum, "Exiting proceedure", "")
             Return True
         Catch Ex As Exception
             ErrDetails = Ex
@@ -281,7 +281,7 @@ Partial Public Class DAL
         Dim SchedIDNumArray() As Short
         Dim SchedCount As Short
         Dim ErrDetails As Exception
-        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", ProcedureNum, "Entering proceedure", "")
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", ProcedureNum, "Entering proceedure", "")
         Try
             'get a list of schedules in the group
             clsSQLCommand1.CommandText = "select * from Syrotor_ProGrp_Schedule where ProGrpIDNum = " & GrpIDNum.ToString.Trim
@@ -330,14 +330,14 @@ Partial Public Class DAL
                 TempString = SQLReader("NextRunDate").ToString
                 SQLReader.Close()
                 LogEvent(GrpIDNum, "DAL", ProcedureNum, "Process Group Rescheduled for :" & TempString, "")
-                If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", ProcedureNum, "Exiting proceedure", "")
+                If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", ProcedureNum, "Exiting proceedure", "")
                 Return True
             Else
                 ' no schedules
                 SQLReader.Close()
                 clsSQLCommand1.CommandText = "Update Syrotor_ProGrp set NextRunDate = NULL where ProGrpIDNum = " & GrpIDNum.ToString.Trim
                 clsSQLCommand1.ExecuteNonQuery()
-                If clsCurrentSoftwareSettings.DebugLevel >= 3 Then LogEvent(0, "DAL", ProcedureNum, "Exiting proceedure", "")
+                If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then LogEvent(0, "DAL", ProcedureNum, "Exiting proceedure", "")
                 Return True
             End If
         Catch Ex As Exception

@@ -30,7 +30,7 @@ Partial Public Class DAL
         Dim strScheduleText As String
         Dim strDays As String
 
-        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
             LogEvent(Nothing, "DAL", intErrorID, "Entering proceedure", "")
         End If
 
@@ -193,7 +193,7 @@ Partial Public Class DAL
 
             End If
 
-            If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
                 LogEvent(Nothing, "DAL", intErrorID, "Exiting proceedure", "")
             End If
             CalculateScheduleText = strScheduleText
@@ -219,7 +219,7 @@ Partial Public Class DAL
         Dim dteCurrentTime As DateTime
         Dim dteRunNext As SDL.ScheduleInfo
 
-        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
             LogEvent(Nothing, "DAL", intErrorID, "Entering proceedure", "")
         End If
 
@@ -242,7 +242,7 @@ Partial Public Class DAL
                 dteRunNext.NextRunDate = SchedObject.NextRunDate
             End If
 
-            If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
                 LogEvent(Nothing, "DAL", intErrorID, "Exiting proceedure", "")
             End If
             CalculateScheduleOnce = dteRunNext
@@ -268,7 +268,7 @@ Partial Public Class DAL
         Dim dteEveryEnd As DateTime
         Dim dteEndResault As DateTime
 
-        If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
+        If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
             LogEvent(Nothing, "DAL", intErrorID, "Entering proceedure", "")
         End If
 
@@ -383,7 +383,7 @@ Partial Public Class DAL
             End If
 
             dteRunNext.NextRunDate = dteEndResault
-            If clsCurrentSoftwareSettings.DebugLevel >= 3 Then
+            If clsCurrentSoftwareSettings.DebugLevel >= SDL.SystemLogLevel.OMG Then
                 LogEvent(Nothing, "DAL", intErrorID, "Exiting proceedure", "")
             End If
             CalculateScheduleDaily = dteRunNext

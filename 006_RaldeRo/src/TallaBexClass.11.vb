@@ -21,7 +21,7 @@ Partial Public Class TallaBexClass
         Dim errorLocation As Short = 3500
         ' A stop request leaves the slots and CLS_MassIdString as the previous record set them.
         If CLS_UserStopped Then Exit Sub
-        If CLS_SystemLogLevel >= 3 Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", errorLocation, "Entering proceedure", "")
+        If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", errorLocation, "Entering proceedure", "")
         ' Reset before the Try, so a failure part way through leaves a partly built id string.
         CLS_MassIdString = ""
         Try
@@ -132,7 +132,7 @@ Partial Public Class TallaBexClass
         Dim errorLocation As Short = 3600
         Dim files() As String
         Dim objZip As New Zip()
-        If CLS_SystemLogLevel >= 3 Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", errorLocation, "Entering proceedure", "")
+        If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", errorLocation, "Entering proceedure", "")
 
         ' A stop request counts as success, so callers do not treat it as a failed job.
         If CLS_UserStopped Then
@@ -188,13 +188,13 @@ Partial Public Class TallaBexClass
 
 
                 If success = True Then
-                    If CLS_SystemLogLevel >= 3 Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", errorLocation, "Zip file Name set to:" & tmpPath + "\Attachment.zip", "")
+                    If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", errorLocation, "Zip file Name set to:" & tmpPath + "\Attachment.zip", "")
                 End If
                 ' Every collected file goes into the one archive, no matter which subfolder it
                 ' came from.
                 For Each str As String In files
                     objZip.AppendOneFileOrDir(str)
-                    If CLS_SystemLogLevel >= 3 Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", errorLocation, "Adding export:" & str, "")
+                    If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", errorLocation, "Adding export:" & str, "")
                 Next
 
                 objZip.Encryption = 4
@@ -210,7 +210,7 @@ Partial Public Class TallaBexClass
                     tmpPass = JobInfo.Password
                 End If
                 objZip.EncryptPassword = tmpPass
-                If CLS_SystemLogLevel >= 3 Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", errorLocation, "password set.", "")
+                If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", errorLocation, "password set.", "")
 
                 If JobInfo.AttachmentType = FenvaRel.SDL.AttachmentType.AttachEXE Then
                     objZip.SetExeConfigParam("MainTitle", "Fabrikam Zip Self-Extractor")
@@ -224,11 +224,11 @@ Partial Public Class TallaBexClass
                                 IO.File.Delete(str)
                             Next
                         Catch ex As Exception
-                            If CLS_SystemLogLevel >= 3 Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", errorLocation, "Failed to delete original files.", "")
+                            If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", errorLocation, "Failed to delete original files.", "")
                             Return False
                         End Try
                     Else
-                        If CLS_SystemLogLevel >= 3 Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", errorLocation, "Failed to create exe file.", "")
+                        If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", errorLocation, "Failed to create exe file.", "")
                         Return False
                     End If
                 Else
@@ -239,11 +239,11 @@ Partial Public Class TallaBexClass
                                 IO.File.Delete(str)
                             Next
                         Catch ex As Exception
-                            If CLS_SystemLogLevel >= 3 Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", errorLocation, "Failed to delete original files.", "")
+                            If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", errorLocation, "Failed to delete original files.", "")
                             Return False
                         End Try
                     Else
-                        If CLS_SystemLogLevel >= 3 Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", errorLocation, "Failed to create zip file.", "")
+                        If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", errorLocation, "Failed to create zip file.", "")
                         Return False
                     End If
                 End If
@@ -253,7 +253,7 @@ Partial Public Class TallaBexClass
                     If EmailPassword(tmpPass, JobInfo) Then
                         Return True
                     Else
-                        If CLS_SystemLogLevel >= 3 Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", errorLocation, "fail to email paasword.", "")
+                        If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", errorLocation, "fail to email paasword.", "")
                         Return False
                     End If
                 Else
@@ -262,7 +262,7 @@ Partial Public Class TallaBexClass
 
             Else
                 'No files found to zip
-                If CLS_SystemLogLevel >= 3 Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", errorLocation, "No files found to zip.", "")
+                If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", errorLocation, "No files found to zip.", "")
                 ' An empty export tree is not an error. No archive or folder is created and no
                 ' password is sent.
                 Return True
@@ -273,7 +273,7 @@ Partial Public Class TallaBexClass
             RaiseEvent ErrorHasHappened("Error CRXI Engine ID:" & errorLocation.ToString, ex.Message, ex.StackTrace.ToString, True)
             Return False
         Finally
-            If CLS_SystemLogLevel >= 3 Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", errorLocation, "Exiting proceedure", "")
+            If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", errorLocation, "Exiting proceedure", "")
         End Try
 
     End Function
@@ -285,7 +285,7 @@ Partial Public Class TallaBexClass
         Dim errorLocation As Short = 3620
         Dim files() As String
         Dim objZip As New Zip()
-        If CLS_SystemLogLevel >= 3 Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", errorLocation, "Entering proceedure", "")
+        If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", errorLocation, "Entering proceedure", "")
         ' A stop request counts as success, as in EncryptJob.
         If CLS_UserStopped Then
             Return True
@@ -328,11 +328,11 @@ Partial Public Class TallaBexClass
 
 
                 If success = True Then
-                    If CLS_SystemLogLevel >= 3 Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", errorLocation, "Zip file Name set to:" & tmpPath + "\Attachment.zip", "")
+                    If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", errorLocation, "Zip file Name set to:" & tmpPath + "\Attachment.zip", "")
                 End If
                 For Each str As String In files
                     objZip.AppendOneFileOrDir(str)
-                    If CLS_SystemLogLevel >= 3 Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", errorLocation, "Adding export:" & str, "")
+                    If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", errorLocation, "Adding export:" & str, "")
                 Next
 
                 objZip.Encryption = 4
@@ -349,7 +349,7 @@ Partial Public Class TallaBexClass
                     tmpPass = obj_ItemDetail.Password
                 End If
                 objZip.EncryptPassword = tmpPass
-                If CLS_SystemLogLevel >= 3 Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", errorLocation, "password set.", "")
+                If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", errorLocation, "password set.", "")
 
                 If obj_ItemDetail.AttachmentType = FenvaRel.SDL.AttachmentType.AttachEXE Then
                     objZip.SetExeConfigParam("MainTitle", "Fabrikam Zip Self-Extractor")
@@ -362,11 +362,11 @@ Partial Public Class TallaBexClass
                                 IO.File.Delete(str)
                             Next
                         Catch ex As Exception
-                            If CLS_SystemLogLevel >= 3 Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", errorLocation, "Failed to delete original files.", "")
+                            If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", errorLocation, "Failed to delete original files.", "")
                             Return False
                         End Try
                     Else
-                        If CLS_SystemLogLevel >= 3 Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", errorLocation, "Failed to create exe file.", "")
+                        If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", errorLocation, "Failed to create exe file.", "")
                         Return False
                     End If
                 Else
@@ -377,11 +377,11 @@ Partial Public Class TallaBexClass
                                 IO.File.Delete(str)
                             Next
                         Catch ex As Exception
-                            If CLS_SystemLogLevel >= 3 Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", errorLocation, "Failed to delete original files.", "")
+                            If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", errorLocation, "Failed to delete original files.", "")
                             Return False
                         End Try
                     Else
-                        If CLS_SystemLogLevel >= 3 Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", errorLocation, "Failed to create zip file.", "")
+                        If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", errorLocation, "Failed to create zip file.", "")
                         Return False
                     End If
                 End If
@@ -391,7 +391,7 @@ Partial Public Class TallaBexClass
                     If EmailPassword(tmpPass, JobInfo) Then
                         Return True
                     Else
-                        If CLS_SystemLogLevel >= 3 Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", errorLocation, "fail to email paasword.", "")
+                        If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", errorLocation, "fail to email paasword.", "")
                         Return False
                     End If
                 Else
@@ -400,7 +400,7 @@ Partial Public Class TallaBexClass
 
             Else
                 'No files found to zip
-                If CLS_SystemLogLevel >= 3 Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", errorLocation, "No files found to zip.", "")
+                If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", errorLocation, "No files found to zip.", "")
                 ' An empty folder is not an error. No archive is created and no password is sent.
                 Return True
             End If
@@ -409,7 +409,7 @@ Partial Public Class TallaBexClass
             RaiseEvent ErrorHasHappened("Error CRXI Engine ID:" & errorLocation.ToString, ex.Message, ex.StackTrace.ToString, True)
             Return False
         Finally
-            If CLS_SystemLogLevel >= 3 Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.ProGrpID, "CR12", errorLocation, "Exiting proceedure", "")
+            If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.ProGrpID, "CR12", errorLocation, "Exiting proceedure", "")
         End Try
 
     End Function

@@ -23,7 +23,7 @@ Partial Public Class TallaBexClass
         ' This number tags this procedure's log entries and the error text raised to the host.
         Dim SyrotorIDnumber As Int16 = 3230
 
-        If CLS_SystemLogLevel >= 3 Then
+        If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then
             SyrotorDataAccess.LogEvent(CLS_ProcessInfo.CurrentRptIdNum, "CR12", SyrotorIDnumber, "Entering proceedure", "")
         End If
         Try
@@ -197,7 +197,7 @@ Partial Public Class TallaBexClass
             End If
 
 
-            If CLS_SystemLogLevel >= 3 Then
+            If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then
                 SyrotorDataAccess.LogEvent(CLS_ProcessInfo.CurrentRptIdNum, "CR12", SyrotorIDnumber, "Exiting proceedure", "")
             End If
             Return StoredValue

@@ -51,7 +51,7 @@ Partial Public Class TallaBexClass
         CLS_ProcessInfo.JobDesc = obj_JobDetail.Description
         CLS_ProcessInfo.Archive = obj_JobDetail.Archive
 
-        If CLS_SystemLogLevel >= 3 Then Me.SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", TaskCode, "Entering proceedure (DoJobNumber)", "")
+        If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then Me.SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", TaskCode, "Entering proceedure (DoJobNumber)", "")
 
         Try
 
@@ -117,12 +117,12 @@ Partial Public Class TallaBexClass
                 End If
 
                 Try
-                    If CLS_SystemLogLevel >= 2 Then Me.SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", TaskCode, "Launching alternate application.", "")
+                    If CLS_SystemLogLevel >= SDL.SystemLogLevel.High Then Me.SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", TaskCode, "Launching alternate application.", "")
                     ' Wait is False, so Shell returns as soon as the process starts. The
                     ' "completed" entry that follows does not mean the program has exited, and no
                     ' exit code is checked.
                     Call Shell(obj_JobDetail.AltAppLocation, AppWinStyle.MinimizedFocus, False)
-                    If CLS_SystemLogLevel >= 3 Then Me.SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", TaskCode, "Alternate application completed.", "")
+                    If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then Me.SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", TaskCode, "Alternate application completed.", "")
                 Catch ex As Exception
                     Me.SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", TaskCode, "Error launching alternate application:" & ex.Message, "")
                 End Try
@@ -182,10 +182,10 @@ Partial Public Class TallaBexClass
                                     EncryptionFailed = True
                                 End If
                             Else
-                                If CLS_SystemLogLevel >= 3 Then Me.SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", TaskCode, "Encryption module not enabled", "")
+                                If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then Me.SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", TaskCode, "Encryption module not enabled", "")
                             End If
                         Else
-                            If CLS_SystemLogLevel >= 3 Then Me.SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", TaskCode, "Encryption module not enabled", "")
+                            If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then Me.SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", TaskCode, "Encryption module not enabled", "")
                         End If
                         'End :: Encrypt job
 
@@ -255,24 +255,24 @@ Partial Public Class TallaBexClass
 
                             Dim exportdir As DirectoryInfo
                             For Each exportdir In masterexportdir.GetDirectories
-                                If CLS_SystemLogLevel >= 3 Then Me.SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", TaskCode, "Removing sub export directory. (" & exportdir.Name & ")", "")
+                                If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then Me.SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", TaskCode, "Removing sub export directory. (" & exportdir.Name & ")", "")
                                 Directory.Delete(exportdir.FullName, True)
-                                If CLS_SystemLogLevel >= 3 Then Me.SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", TaskCode, "Removal complete. (" & exportdir.Name & ")", "")
+                                If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then Me.SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", TaskCode, "Removal complete. (" & exportdir.Name & ")", "")
                             Next
                         Catch ex As Exception
 
-                            If CLS_SystemLogLevel >= 3 Then Me.SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", TaskCode, "Error removing sub export directory. I will wait and try again. : " & ex.Message, ex.StackTrace.ToString)
+                            If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then Me.SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", TaskCode, "Error removing sub export directory. I will wait and try again. : " & ex.Message, ex.StackTrace.ToString)
 
                             Try
                                 PauseMe(3)
                                 Dim exportdir As DirectoryInfo
                                 For Each exportdir In masterexportdir.GetDirectories
-                                    If CLS_SystemLogLevel >= 3 Then Me.SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", TaskCode, "Removing sub export directory. (" & exportdir.Name & ")", "")
+                                    If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then Me.SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", TaskCode, "Removing sub export directory. (" & exportdir.Name & ")", "")
                                     Directory.Delete(exportdir.FullName, True)
-                                    If CLS_SystemLogLevel >= 3 Then Me.SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", TaskCode, "Removal complete. (" & exportdir.Name & ")", "")
+                                    If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then Me.SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", TaskCode, "Removal complete. (" & exportdir.Name & ")", "")
                                 Next
                             Catch ex2 As Exception
-                                If CLS_SystemLogLevel >= 3 Then Me.SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", TaskCode, "Error removing sub export directory." & ex2.Message, ex2.StackTrace.ToString)
+                                If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then Me.SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", TaskCode, "Error removing sub export directory." & ex2.Message, ex2.StackTrace.ToString)
                             End Try
 
                         End Try
@@ -284,10 +284,10 @@ Partial Public Class TallaBexClass
                     If obj_JobDetail.JobType = 3 Then
 
                         If ProcessDestination = True Then
-                            If CLS_SystemLogLevel >= 2 Then Me.SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", TaskCode, "Mass distribution item completed successfully:" & CLS_MassIdString, "")
+                            If CLS_SystemLogLevel >= SDL.SystemLogLevel.High Then Me.SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", TaskCode, "Mass distribution item completed successfully:" & CLS_MassIdString, "")
                         Else
                             SyrotorDataAccess.LogMassFailedEvent(varJobStarted, obj_Mass, obj_JobDetail.IDNum)
-                            If CLS_SystemLogLevel >= 2 Then Me.SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", TaskCode, "Mass distribution item failed:" & CLS_MassIdString, "")
+                            If CLS_SystemLogLevel >= SDL.SystemLogLevel.High Then Me.SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", TaskCode, "Mass distribution item failed:" & CLS_MassIdString, "")
                         End If
 
                     Else
@@ -327,7 +327,7 @@ Partial Public Class TallaBexClass
 
         Finally
 
-            If CLS_SystemLogLevel >= 3 Then Me.SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", TaskCode, "Exiting proceedure", "")
+            If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then Me.SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", TaskCode, "Exiting proceedure", "")
 
             'Close the database connection
             If Not CLS_DatabaseConnection Is Nothing Then
@@ -364,7 +364,7 @@ Partial Public Class TallaBexClass
         TaskCode = 3308
 
         ' Add the information to the run log.
-        If CLS_SystemLogLevel >= 3 Then Me.SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", TaskCode, "Entering proceedure", "")
+        If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then Me.SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", TaskCode, "Entering proceedure", "")
 
         Try
 
@@ -408,7 +408,7 @@ Partial Public Class TallaBexClass
 
                 Next
             Else
-                If CLS_SystemLogLevel >= 3 Then SyrotorDataAccess.LogEvent(0, "DAL", TaskCode, "No additional file found", "")
+                If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(0, "DAL", TaskCode, "No additional file found", "")
             End If
 
             Return True
@@ -420,7 +420,7 @@ Partial Public Class TallaBexClass
 
         Finally
 
-            If CLS_SystemLogLevel >= 3 Then Me.SyrotorDataAccess.LogEvent(0, "DAL", TaskCode, "Exiting proceedure", "")
+            If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then Me.SyrotorDataAccess.LogEvent(0, "DAL", TaskCode, "Exiting proceedure", "")
 
         End Try
 
@@ -446,7 +446,7 @@ Partial Public Class TallaBexClass
         TaskCode = 3310
 
         ' Add the information to the run log.
-        If CLS_SystemLogLevel >= 3 Then Me.SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", TaskCode, "Entering proceedure (ProcessErrorExport)", "")
+        If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then Me.SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", TaskCode, "Entering proceedure (ProcessErrorExport)", "")
 
         Try
 
@@ -456,7 +456,7 @@ Partial Public Class TallaBexClass
                 If CLS_UserStopped = True Then Return True
 
                 DestinationAttempts = DestinationAttempts + 1
-                If CLS_SystemLogLevel >= 1 Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", TaskCode, "Processing job destination", "")
+                If CLS_SystemLogLevel >= SDL.SystemLogLevel.Medium Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", TaskCode, "Processing job destination", "")
 
                 If CLS_DisplayProgress = True Then
                     CLS_FormProgress.txtDestStatus.Text = "Processing"
@@ -468,7 +468,7 @@ Partial Public Class TallaBexClass
                     'Check for User Stop
                     If CLS_UserStopped = True Then Return True
 
-                    If CLS_SystemLogLevel >= 1 Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", TaskCode, "Job destination completed", "")
+                    If CLS_SystemLogLevel >= SDL.SystemLogLevel.Medium Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", TaskCode, "Job destination completed", "")
 
                     If CLS_DisplayProgress = True Then
                         CLS_FormProgress.txtDestStatus.Text = "Completed"
@@ -490,7 +490,7 @@ Partial Public Class TallaBexClass
 
                     If obj_GroupInfo.ErrorMode.ErrorType = 1 Then
                         'Module :: Fail after n attempts
-                        If CLS_SystemLogLevel >= 1 Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", TaskCode, "Processing job destination failed!", "")
+                        If CLS_SystemLogLevel >= SDL.SystemLogLevel.Medium Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", TaskCode, "Processing job destination failed!", "")
 
                         If CLS_DisplayProgress = True Then
                             CLS_FormProgress.txtDestStatus.Text = "Failed"
@@ -505,7 +505,7 @@ Partial Public Class TallaBexClass
                     ElseIf obj_GroupInfo.ErrorMode.ErrorType = 0 Then
                         'Module :: continue with error
 
-                        If CLS_SystemLogLevel >= 1 Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", TaskCode, "Processing job destination failed but proceeding", "")
+                        If CLS_SystemLogLevel >= SDL.SystemLogLevel.Medium Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", TaskCode, "Processing job destination failed but proceeding", "")
 
                         If CLS_DisplayProgress = True Then
                             CLS_FormProgress.txtDestStatus.Text = "Failed/Proceeding"
@@ -521,7 +521,7 @@ Partial Public Class TallaBexClass
                         If DestinationAttempts >= obj_GroupInfo.ErrorMode.ErrorRetry Then
                             'Maximum number of retries reached, shut down job
 
-                            If CLS_SystemLogLevel >= 1 Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", TaskCode, "Processing job destination failed!", "")
+                            If CLS_SystemLogLevel >= SDL.SystemLogLevel.Medium Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", TaskCode, "Processing job destination failed!", "")
 
                             If CLS_DisplayProgress = True Then
                                 CLS_FormProgress.txtDestStatus.Text = "Failed"
@@ -533,7 +533,7 @@ Partial Public Class TallaBexClass
                             Return False
                         Else
 
-                            If CLS_SystemLogLevel >= 1 Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", TaskCode, "Processing job destination failed but pausing", "")
+                            If CLS_SystemLogLevel >= SDL.SystemLogLevel.Medium Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", TaskCode, "Processing job destination failed but pausing", "")
 
                             If CLS_DisplayProgress = True Then
                                 CLS_FormProgress.txtDestStatus.Text = "Paused"
@@ -567,7 +567,7 @@ Partial Public Class TallaBexClass
 
         Finally
 
-            If CLS_SystemLogLevel >= 3 Then Me.SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", TaskCode, "Exiting proceedure", "")
+            If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then Me.SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", TaskCode, "Exiting proceedure", "")
 
         End Try
 
@@ -587,7 +587,7 @@ Partial Public Class TallaBexClass
         TaskCode = 3320
 
         ' Add the information to the run log.
-        If CLS_SystemLogLevel >= 3 Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", TaskCode, "Entering proceedure (DoJobDestination)", "")
+        If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", TaskCode, "Entering proceedure (DoJobDestination)", "")
 
         Try
             ' Cleared at the start of every attempt, so each retry from ProcessErrorDestination
@@ -689,7 +689,7 @@ Partial Public Class TallaBexClass
 
         Finally
 
-            If CLS_SystemLogLevel >= 3 Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", TaskCode, "Exiting proceedure", "")
+            If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", TaskCode, "Exiting proceedure", "")
 
         End Try
 

@@ -27,10 +27,10 @@ Partial Public Class TallaBexClass
         Dim ExportSubLoc2 As String
         Dim TempExportFileLocation As String
 
-        If CLS_SystemLogLevel >= 3 Then
+        If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then
             SyrotorDataAccess.LogEvent(CLS_ProcessInfo.ExportID, "CR12", IDNumber, "Entering proceedure", "")
         End If
-        If CLS_SystemLogLevel >= 2 Then
+        If CLS_SystemLogLevel >= SDL.SystemLogLevel.High Then
             SyrotorDataAccess.LogEvent(CLS_ProcessInfo.ExportID, "CR12", IDNumber, "Processing export ID:" & ExportObject.IDNum.ToString, "")
         End If
 
@@ -319,7 +319,7 @@ Partial Public Class TallaBexClass
             ' returns True.
             Try
                 If CLS_ProcessInfo.Archive = True Then
-                    If CLS_SystemLogLevel >= 2 Then
+                    If CLS_SystemLogLevel >= SDL.SystemLogLevel.High Then
                         SyrotorDataAccess.LogEvent(CLS_ProcessInfo.ExportID, "CR12", IDNumber, "Sending to archive", "")
                     End If
                     If SyrotorDataAccess.clsCurrentSoftwareSettings.ArchiveLocation.Trim = "" Then
@@ -357,7 +357,7 @@ Partial Public Class TallaBexClass
                 SyrotorDataAccess.LogEvent(CLS_ProcessInfo.ExportID, "CR12", IDNumber, "Error in proceedure(archive): " & ex.Message, ex.StackTrace.ToString)
             End Try
 
-            If CLS_SystemLogLevel >= 2 Then
+            If CLS_SystemLogLevel >= SDL.SystemLogLevel.High Then
                 SyrotorDataAccess.LogEvent(CLS_ProcessInfo.ExportID, "CR12", IDNumber, "Processing export completed ID:" & ExportObject.IDNum.ToString, "")
             End If
 
@@ -368,7 +368,7 @@ Partial Public Class TallaBexClass
 
             Try
                 If Directory.Exists(ExportSubLoc) = True Then
-                    If CLS_SystemLogLevel >= 3 Then
+                    If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then
                         SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", IDNumber, "Removing export directory. (" & ExportSubLoc & ")", "")
                     End If
                     Directory.Delete(ExportSubLoc, True)
@@ -378,7 +378,7 @@ Partial Public Class TallaBexClass
             End Try
             Return False
         Finally
-            If CLS_SystemLogLevel >= 3 Then
+            If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then
                 SyrotorDataAccess.LogEvent(CLS_ProcessInfo.ExportID, "CR12", IDNumber, "Exiting proceedure", "")
             End If
         End Try
@@ -397,10 +397,10 @@ Partial Public Class TallaBexClass
             Return True
         End If
 
-        If CLS_SystemLogLevel >= 3 Then
+        If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then
             SyrotorDataAccess.LogEvent(JobInfo.IDNum, "CR12", IDNumber, "Entering proceedure", "")
         End If
-        If CLS_SystemLogLevel >= 2 Then
+        If CLS_SystemLogLevel >= SDL.SystemLogLevel.High Then
             SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", IDNumber, "Sending to email", "")
         End If
         Try
@@ -468,7 +468,7 @@ Partial Public Class TallaBexClass
                     Return True
                 End If
             Else
-                If CLS_SystemLogLevel >= 3 Then
+                If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then
                     SyrotorDataAccess.LogEvent(JobInfo.IDNum, "CR12", IDNumber, "Skipping file attachments", "")
                 End If
             End If
@@ -538,10 +538,10 @@ Partial Public Class TallaBexClass
                 Return False
             End If
 
-            If CLS_SystemLogLevel >= 3 Then
+            If CLS_SystemLogLevel >= SDL.SystemLogLevel.OMG Then
                 SyrotorDataAccess.LogEvent(JobInfo.IDNum, "CR12", IDNumber, "Exiting proceedure", "")
             End If
-            If CLS_SystemLogLevel >= 2 Then
+            If CLS_SystemLogLevel >= SDL.SystemLogLevel.High Then
                 SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", IDNumber, "Sending to email completed", "")
             End If
             Return True
