@@ -413,7 +413,7 @@ Partial Public Class DBUtility
 
                 Else
                     lstImportDetails.Items.Add("Adding Job type 'Normal' ")
-                    V6JobObject.JobType = 1     ' Normal job
+                    V6JobObject.JobType = JobType.Normal
                 End If
 
                 'Sort out export type.

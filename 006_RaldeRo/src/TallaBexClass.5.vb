@@ -55,7 +55,7 @@ Partial Public Class TallaBexClass
 
         Try
 
-            If obj_JobDetail.JobType = 3 Then
+            If obj_JobDetail.JobType = JobType.Mass Then
 
                 If SyrotorDataAccess.clsCurrentSoftwareState.HasMassEnabled = False Then
                     ' DateDiff counts day boundaries crossed. The module still runs on
@@ -109,7 +109,7 @@ Partial Public Class TallaBexClass
                 CLS_FormProgress.CLS_JobComplete = False
             End If
 
-            If obj_JobDetail.JobType = 0 Then
+            If obj_JobDetail.JobType = JobType.Alternate Then
 
                 If CLS_DisplayProgress = True Then
                     CLS_FormProgress.grpMassOptions.Enabled = False
@@ -136,7 +136,7 @@ Partial Public Class TallaBexClass
                     'Check for User Stop
                     If CLS_UserStopped = True Then Return True
 
-                    If obj_JobDetail.JobType = 3 Then
+                    If obj_JobDetail.JobType = JobType.Mass Then
                         ' Assign the new link.
                         Call AssignMassLinking(obj_Mass, DatabaseDataSet)
                         ' The counter is raised after AssignMassLinking. The progress form shows 1
@@ -162,7 +162,7 @@ Partial Public Class TallaBexClass
                         ' The completed event is written before extra files, encryption and
                         ' delivery. If delivery later fails, a failed event is written for the
                         ' same record below.
-                        If obj_JobDetail.JobType = 3 Then SyrotorDataAccess.LogMassCompletedEvent(varJobStarted, obj_Mass, obj_JobDetail.IDNum)
+                        If obj_JobDetail.JobType = JobType.Mass Then SyrotorDataAccess.LogMassCompletedEvent(varJobStarted, obj_Mass, obj_JobDetail.IDNum)
 
                         'Process additional files
                         If ProcessAdditionalFiles(obj_JobDetail.IDNum) = False Then
@@ -193,7 +193,7 @@ Partial Public Class TallaBexClass
                         'Begin :: Process job destination
                         If EncryptionFailed = True Then
                             ProcessDestination = False
-                        ElseIf obj_JobDetail.ExportType = 0 Then
+                        ElseIf obj_JobDetail.ExportType = ExportType.Printer Then
                             'Printer :: No other process
                             ProcessDestination = True
                         Else
@@ -232,7 +232,7 @@ Partial Public Class TallaBexClass
 
                     Else
 
-                        If obj_JobDetail.JobType = 3 Then SyrotorDataAccess.LogMassFailedEvent(varJobStarted, obj_Mass, obj_JobDetail.IDNum)
+                        If obj_JobDetail.JobType = JobType.Mass Then SyrotorDataAccess.LogMassFailedEvent(varJobStarted, obj_Mass, obj_JobDetail.IDNum)
 
                         'Process error proceed with error
                         ProcessDestination = False
@@ -243,7 +243,7 @@ Partial Public Class TallaBexClass
                     ' each record. They are removed here so they do not carry over into the next
                     ' record. Only subfolders are removed; files directly in the master path stay.
                     ' Printer jobs skip this step.
-                    If obj_JobDetail.ExportType <> 0 Then
+                    If obj_JobDetail.ExportType <> ExportType.Printer Then
 
                         'Check that the export folder is empty.
                         Dim masterexportdir As New DirectoryInfo(CLS_MasterExportPath)
@@ -281,7 +281,7 @@ Partial Public Class TallaBexClass
 
                     ' For mass jobs, a failed record is logged and the loop moves on to the next
                     ' record. For other job types, a failed delivery ends the job with False.
-                    If obj_JobDetail.JobType = 3 Then
+                    If obj_JobDetail.JobType = JobType.Mass Then
 
                         If ProcessDestination = True Then
                             If CLS_SystemLogLevel >= SDL.SystemLogLevel.High Then Me.SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", TaskCode, "Mass distribution item completed successfully:" & CLS_MassIdString, "")
@@ -301,7 +301,7 @@ Partial Public Class TallaBexClass
 
                     End If
 
-                Loop While obj_JobDetail.JobType = 3 AndAlso CLS_ProcessInfo.MassCurrRecord < CLS_ProcessInfo.MassTotalRecords
+                Loop While obj_JobDetail.JobType = JobType.Mass AndAlso CLS_ProcessInfo.MassCurrRecord < CLS_ProcessInfo.MassTotalRecords
 
             End If
 
