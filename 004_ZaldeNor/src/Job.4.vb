@@ -543,146 +543,146 @@ Partial Public Class Job
     End Sub
 
     Private Sub ListBox1_MouseDown(ByVal sender As Object, ByVal e As EventArgs) Handles ListBox1.MouseDown
-        Dim blahstring As String = Nothing
+        Dim strSelText As String = Nothing
         ' Each Case index must match the item order in ListBox1. Reordering the list changes which
         ' placeholder is dragged.
         Select Case ListBox1.SelectedIndex
             Case 0
-                blahstring = "%grpid%"
+                strSelText = "%grpid%"
             Case 1
-                blahstring = "%grpname%"
+                strSelText = "%grpname%"
             Case 2
-                blahstring = "%grpdes%"
+                strSelText = "%grpdes%"
             Case 3
-                blahstring = "%jobid%"
+                strSelText = "%jobid%"
             Case 4
-                blahstring = "%jobname%"
+                strSelText = "%jobname%"
             Case 5
-                blahstring = "%jobdes%"
+                strSelText = "%jobdes%"
             Case 6
-                blahstring = "%itemid%"
+                strSelText = "%itemid%"
             Case 7
-                blahstring = "%itemname%"
+                strSelText = "%itemname%"
             Case 8
-                blahstring = "%itemdes%"
+                strSelText = "%itemdes%"
             Case 9
-                blahstring = "%exportid%"
+                strSelText = "%exportid%"
             Case 10
-                blahstring = "%date%"
+                strSelText = "%date%"
             Case 11
-                blahstring = "%time%"
+                strSelText = "%time%"
             Case 12
-                blahstring = "%month%"
+                strSelText = "%month%"
             Case 13
-                blahstring = "%day%"
+                strSelText = "%day%"
             Case 14
-                blahstring = "%year%"
+                strSelText = "%year%"
             Case 15
-                blahstring = "%rptnames%"
+                strSelText = "%rptnames%"
             Case 16
                 ' Placeholders ending in "X*" are templates. The user must replace X with a
                 ' position number, and the body drop handler asks for this.
-                blahstring = "%rptnamespos%X*"
+                strSelText = "%rptnamespos%X*"
             Case 17
-                blahstring = "%exportlocs%"
+                strSelText = "%exportlocs%"
             Case 18
-                blahstring = "%exportpos%X*"
+                strSelText = "%exportpos%X*"
             Case 19
-                blahstring = "%filenames%"
+                strSelText = "%filenames%"
             Case 20
-                blahstring = "%filepos%X*"
+                strSelText = "%filepos%X*"
             Case 21
-                blahstring = "%linkstart%"
+                strSelText = "%linkstart%"
             Case 22
-                blahstring = "%linkend%"
+                strSelText = "%linkend%"
             Case 23
-                blahstring = "%md1%"
+                strSelText = "%md1%"
             Case 24
-                blahstring = "%md2%"
+                strSelText = "%md2%"
             Case 25
-                blahstring = "%md3%"
+                strSelText = "%md3%"
             Case 26
-                blahstring = "%md4%"
+                strSelText = "%md4%"
             Case 27
-                blahstring = "%md5%"
+                strSelText = "%md5%"
             Case 28
-                blahstring = "%md6%"
+                strSelText = "%md6%"
             Case 29
-                blahstring = "%md7%"
+                strSelText = "%md7%"
             Case 30
-                blahstring = "%md8%"
+                strSelText = "%md8%"
             Case 31
-                blahstring = "%md9%"
+                strSelText = "%md9%"
             Case 32
-                blahstring = "%md10%"
+                strSelText = "%md10%"
         End Select
-        If blahstring <> Nothing Then
-            ListBox1.DoDragDrop(blahstring, DragDropEffects.Copy)
+        If strSelText <> Nothing Then
+            ListBox1.DoDragDrop(strSelText, DragDropEffects.Copy)
         End If
     End Sub
 
     Private Sub ListBox2_MouseDown(ByVal sender As Object, ByVal e As EventArgs) Handles ListBox2.MouseDown
-        Dim blahstring As String = Nothing
+        Dim strSelText As String = Nothing
         ' ListBox2 offers a smaller set: the singular %rptname% and no positional templates. Its
         ' indexes must match ListBox2's item order.
         Select Case ListBox2.SelectedIndex
             Case 0
-                blahstring = "%grpid%"
+                strSelText = "%grpid%"
             Case 1
-                blahstring = "%grpname%"
+                strSelText = "%grpname%"
             Case 2
-                blahstring = "%grpdes%"
+                strSelText = "%grpdes%"
             Case 3
-                blahstring = "%jobid%"
+                strSelText = "%jobid%"
             Case 4
-                blahstring = "%jobname%"
+                strSelText = "%jobname%"
             Case 5
-                blahstring = "%jobdes%"
+                strSelText = "%jobdes%"
             Case 6
-                blahstring = "%itemid%"
+                strSelText = "%itemid%"
             Case 7
-                blahstring = "%itemname%"
+                strSelText = "%itemname%"
             Case 8
-                blahstring = "%itemdes%"
+                strSelText = "%itemdes%"
             Case 9
-                blahstring = "%exportid%"
+                strSelText = "%exportid%"
             Case 10
-                blahstring = "%date%"
+                strSelText = "%date%"
             Case 11
-                blahstring = "%time%"
+                strSelText = "%time%"
             Case 12
-                blahstring = "%month%"
+                strSelText = "%month%"
             Case 13
-                blahstring = "%day%"
+                strSelText = "%day%"
             Case 14
-                blahstring = "%year%"
+                strSelText = "%year%"
             Case 15
-                blahstring = "%rptname%"
+                strSelText = "%rptname%"
             Case 16
-                blahstring = "%md1%"
+                strSelText = "%md1%"
             Case 17
-                blahstring = "%md2%"
+                strSelText = "%md2%"
             Case 18
-                blahstring = "%md3%"
+                strSelText = "%md3%"
             Case 19
-                blahstring = "%md4%"
+                strSelText = "%md4%"
             Case 20
-                blahstring = "%md5%"
+                strSelText = "%md5%"
             Case 21
-                blahstring = "%md6%"
+                strSelText = "%md6%"
             Case 22
-                blahstring = "%md7%"
+                strSelText = "%md7%"
             Case 23
-                blahstring = "%md8%"
+                strSelText = "%md8%"
             Case 24
-                blahstring = "%md9%"
+                strSelText = "%md9%"
             Case 25
-                blahstring = "%md10%"
+                strSelText = "%md10%"
         End Select
         ' In VB, comparing a String with Nothing treats an empty string as equal to Nothing. Only
         ' a matched index therefore starts a drag.
-        If blahstring <> Nothing Then
-            ListBox1.DoDragDrop(blahstring, DragDropEffects.Copy)
+        If strSelText <> Nothing Then
+            ListBox1.DoDragDrop(strSelText, DragDropEffects.Copy)
         End If
     End Sub
 
