@@ -31,9 +31,9 @@ Partial Public Class DAL
         Const constThisPartName As Short = 1255
         Const constDirectory As String = "\Example Software\Settings\"
         Dim FileNameWithPath As String = Nothing
-        Dim x As String = Nothing
-        Dim y As String = Nothing
-        Dim z As String = Nothing
+        Dim SettingLine As String = Nothing
+        Dim SettingName As String = Nothing
+        Dim SettingValue As String = Nothing
         Dim Loc As Short = Nothing
         Dim PubInfo As FileStream = Nothing
         Dim InFile As StreamReader = Nothing
@@ -48,32 +48,32 @@ Partial Public Class DAL
             InFile = New StreamReader(PubInfo)
             InFile.BaseStream.Seek(0, SeekOrigin.Begin)
             Do While InFile.Peek() > -1
-                x = InFile.ReadLine()
-                Loc = InStr(x, "=")
+                SettingLine = InFile.ReadLine()
+                Loc = InStr(SettingLine, "=")
                 If Loc = 0 Then Continue Do
-                y = x.Substring(0, Loc - 1).Trim.ToLower
-                z = x.Substring(Loc).Trim
-                Select Case y
+                SettingName = SettingLine.Substring(0, Loc - 1).Trim.ToLower
+                SettingValue = SettingLine.Substring(Loc).Trim
+                Select Case SettingName
                     Case "dbuserid"
-                        clsCurrentSoftwareSettings.DBUserId = z
+                        clsCurrentSoftwareSettings.DBUserId = SettingValue
                     Case "dbname"
-                        clsCurrentSoftwareSettings.DBName = z
+                        clsCurrentSoftwareSettings.DBName = SettingValue
                     Case "dbpassword"
-                        clsCurrentSoftwareSettings.DBPassword = z
+                        clsCurrentSoftwareSettings.DBPassword = SettingValue
                     Case "dbservername"
-                        clsCurrentSoftwareSettings.DBServerName = z
+                        clsCurrentSoftwareSettings.DBServerName = SettingValue
                     Case "localcypherkey"
-                        clsCurrentSoftwareSettings.LocalCypherKey = z
+                        clsCurrentSoftwareSettings.LocalCypherKey = SettingValue
                     Case "queuedepth"
-                        clsCurrentSoftwareSettings.QueueDepth = CShort(z)
+                        clsCurrentSoftwareSettings.QueueDepth = CShort(SettingValue)
                     Case "servicestartmode"
-                        clsCurrentSoftwareSettings.ServerStartUpMode = CInt(z)
+                        clsCurrentSoftwareSettings.ServerStartUpMode = CInt(SettingValue)
                     Case "servicehangtime"
-                        clsCurrentSoftwareSettings.ServerHangTime = CShort(z)
+                        clsCurrentSoftwareSettings.ServerHangTime = CShort(SettingValue)
                     Case "archivelocation"
-                        clsCurrentSoftwareSettings.ArchiveLocation = z
+                        clsCurrentSoftwareSettings.ArchiveLocation = SettingValue
                     Case "timefromsource"
-                        clsCurrentSoftwareSettings.TimeFrom = CInt(z)
+                        clsCurrentSoftwareSettings.TimeFrom = CInt(SettingValue)
                 End Select
             Loop
             InFile.Close()

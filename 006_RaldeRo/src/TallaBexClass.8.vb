@@ -25,7 +25,7 @@ Partial Public Class TallaBexClass
     Public Function EmailPDFPassword(ByVal Password As String, ByVal ExportObject As FenvaRel.SDL.ExportObject) As Boolean
         If CLS_UserStopped = True Then Return True
         Dim tParameters As FenvaRel.SDL.EmailAccount
-        Dim x As Short
+        Dim errorLocation As Short
         Dim RI As Short
         Dim RI2 As Short
         Dim RI3 As Short
@@ -35,15 +35,15 @@ Partial Public Class TallaBexClass
         Dim tMailman As Chilkat.MailMan
         Dim Success As Boolean
 
-        x = 3351
+        errorLocation = 3351
 
-        If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.High Then SyrotorDataAccess.LogEvent(ExportObject.IDNum, "CR12", x, "Entering proceedure")
+        If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.High Then SyrotorDataAccess.LogEvent(ExportObject.IDNum, "CR12", errorLocation, "Entering proceedure")
 
         ' This call runs before the Try, so an exception from it reaches the caller instead of
         ' being logged here.
         tParameters = SyrotorDataAccess.GetEmailAccountDetails(ExportObject.PreSendEmailIDNum)
 
-        If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.Medium Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", x, "Sending email notification")
+        If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.Medium Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", errorLocation, "Sending email notification")
 
         Try
             If SyrotorDataAccess.clsCurrentSoftwareState.Authorized = True Then
@@ -109,22 +109,22 @@ Partial Public Class TallaBexClass
 
             Success = tMailman.SendEmail(tEmail)
             If Success <> True Then
-                SyrotorDataAccess.LogEvent(ExportObject.IDNum, "CR12", x, "Error in proceedure: " & tMailman.LastErrorText)
-                RaiseEvent ErrorHasHappened("Error sending SPDF to email ID:" & x.ToString, tMailman.LastErrorText, Nothing, False)
+                SyrotorDataAccess.LogEvent(ExportObject.IDNum, "CR12", errorLocation, "Error in proceedure: " & tMailman.LastErrorText)
+                RaiseEvent ErrorHasHappened("Error sending SPDF to email ID:" & errorLocation.ToString, tMailman.LastErrorText, Nothing, False)
                 Return False
             Else
                 ' Only a successful send waits in PauseMe before returning.
                 PauseMe(10)
             End If
 
-            If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.High Then SyrotorDataAccess.LogEvent(ExportObject.IDNum, "CR12", x, "Exiting proceedure")
-            If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.Medium Then SyrotorDataAccess.LogEvent(ExportObject.IDNum, "CR12", x, "Sending email notice completed")
+            If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.High Then SyrotorDataAccess.LogEvent(ExportObject.IDNum, "CR12", errorLocation, "Exiting proceedure")
+            If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.Medium Then SyrotorDataAccess.LogEvent(ExportObject.IDNum, "CR12", errorLocation, "Sending email notice completed")
             Return True
 
         Catch exErr As Exception
 
-            SyrotorDataAccess.LogEvent(ExportObject.IDNum, "CR12", x, "Error in proceedure: " & exErr.Message, exErr.StackTrace.ToString)
-            RaiseEvent ErrorHasHappened("Error CRXI Engine ID:" & x.ToString & ".3", exErr.Message, exErr.StackTrace.ToString, True)
+            SyrotorDataAccess.LogEvent(ExportObject.IDNum, "CR12", errorLocation, "Error in proceedure: " & exErr.Message, exErr.StackTrace.ToString)
+            RaiseEvent ErrorHasHappened("Error CRXI Engine ID:" & errorLocation.ToString & ".3", exErr.Message, exErr.StackTrace.ToString, True)
             Return False
 
         End Try
@@ -137,7 +137,7 @@ Partial Public Class TallaBexClass
     ''' </summary>
     Private Function SendToEmbeddedEmail(ByVal EmailAccountInfo As FenvaRel.SDL.EmailAccount, ByVal JobInfo As FenvaRel.SDL.JobDetail) As Boolean
         If CLS_UserStopped = True Then Return True
-        Dim x As Short
+        Dim errorLocation As Short
         Dim RI As Short
         Dim RI2 As Short
         Dim RI3 As Short
@@ -155,10 +155,10 @@ Partial Public Class TallaBexClass
         Dim drc As IO.DirectoryInfo
         Dim drd As IO.DirectoryInfo
 
-        x = 3353
+        errorLocation = 3353
 
-        If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.High Then SyrotorDataAccess.LogEvent(JobInfo.IDNum, "CR12", x, "Entering proceedure")
-        If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.Medium Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", x, "Sending to embedded email")
+        If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.High Then SyrotorDataAccess.LogEvent(JobInfo.IDNum, "CR12", errorLocation, "Entering proceedure")
+        If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.Medium Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", errorLocation, "Sending to embedded email")
 
         Try
             tMailman = New Chilkat.MailMan
@@ -187,7 +187,7 @@ Partial Public Class TallaBexClass
             Dim diar1 As IO.DirectoryInfo() = di.GetDirectories()
 
             For Each dra In diar1
-                If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.Medium Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", x, "Found directory :" & dra.Name)
+                If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.Medium Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", errorLocation, "Found directory :" & dra.Name)
 
                 ' The body follows the order GetFiles returns, and .NET does not guarantee that
                 ' order is sorted.
@@ -200,7 +200,7 @@ Partial Public Class TallaBexClass
                             'Add header segment to body
                             Body = Body
                         End If
-                        If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.Medium Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", x, "Adding file: " & FI.Name)
+                        If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.Medium Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", errorLocation, "Adding file: " & FI.Name)
                         Body = Body & GetFileAsString(FI.FullName)
                     Else
                         tEmail.AddFileAttachment(FI.FullName)
@@ -210,7 +210,7 @@ Partial Public Class TallaBexClass
 
                 For Each drb In dra.GetDirectories()
 
-                    If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.Medium Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", x, "Found directory :" & drb.Name)
+                    If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.Medium Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", errorLocation, "Found directory :" & drb.Name)
 
                     fiArr = drb.GetFiles()
 
@@ -220,7 +220,7 @@ Partial Public Class TallaBexClass
                             If JobInfo.AddHeader = FenvaRel.SDL.EnabledDisabled.Enabled Then
                                 'Add header segment to body
                             End If
-                            If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.Medium Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", x, "Adding file: " & FI.Name)
+                            If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.Medium Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", errorLocation, "Adding file: " & FI.Name)
                             Body = Body & GetFileAsString(FI.FullName)
                         Else
                             tEmail.AddFileAttachment(FI.FullName)
@@ -239,7 +239,7 @@ Partial Public Class TallaBexClass
                                     'Add header segment to body
                                     Body = Body
                                 End If
-                                If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.Medium Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", x, "Adding file: " & FI.Name)
+                                If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.Medium Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", errorLocation, "Adding file: " & FI.Name)
                                 Body = Body & GetFileAsString(FI.FullName)
                             Else
                                 tEmail.AddFileAttachment(FI.FullName)
@@ -249,7 +249,7 @@ Partial Public Class TallaBexClass
 
                         For Each drd In drc.GetDirectories()
 
-                            If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.Medium Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", x, "Found directory :" & drd.Name)
+                            If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.Medium Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", errorLocation, "Found directory :" & drd.Name)
 
                             fiArr = drd.GetFiles()
 
@@ -259,7 +259,7 @@ Partial Public Class TallaBexClass
                                     If JobInfo.AddHeader = FenvaRel.SDL.EnabledDisabled.Enabled Then
                                         'Add header segment to body
                                     End If
-                                    If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.Medium Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", x, "Adding file: " & FI.Name)
+                                    If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.Medium Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", errorLocation, "Adding file: " & FI.Name)
                                     Body = Body & GetFileAsString(FI.FullName)
                                 Else
                                     tEmail.AddFileAttachment(FI.FullName)
@@ -321,7 +321,7 @@ Partial Public Class TallaBexClass
             ' Only the .htm files build the body. When none was read, or all read back empty,
             ' nothing is sent and True is returned, even if attachments were added.
             If tEmail.GetHtmlBody = "" Then
-                SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", x, "No attachment found.")
+                SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", errorLocation, "No attachment found.")
                 Return True
             End If
 
@@ -335,19 +335,19 @@ Partial Public Class TallaBexClass
 
             Success = tMailman.SendEmail(tEmail)
             If Success <> True Then
-                SyrotorDataAccess.LogEvent(JobInfo.IDNum, "CR12", x, "Error in proceedure: " & tMailman.LastErrorText)
+                SyrotorDataAccess.LogEvent(JobInfo.IDNum, "CR12", errorLocation, "Error in proceedure: " & tMailman.LastErrorText)
                 RaiseEvent ErrorHasHappened("Error sending job to email ID:3353.1", tMailman.LastErrorText, Nothing, False)
                 Return False
             End If
 
-            If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.High Then SyrotorDataAccess.LogEvent(JobInfo.IDNum, "CR12", x, "Exiting proceedure")
-            If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.Medium Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", x, "Sending to email completed")
+            If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.High Then SyrotorDataAccess.LogEvent(JobInfo.IDNum, "CR12", errorLocation, "Exiting proceedure")
+            If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.Medium Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", errorLocation, "Sending to email completed")
             Return True
 
         Catch exErr As Exception
 
-            SyrotorDataAccess.LogEvent(JobInfo.IDNum, "CR12", x, "Error in proceedure: " & exErr.Message, exErr.StackTrace.ToString)
-            RaiseEvent ErrorHasHappened("Error CRXI Engine ID:" & x.ToString & ".3", exErr.Message, exErr.StackTrace.ToString, True)
+            SyrotorDataAccess.LogEvent(JobInfo.IDNum, "CR12", errorLocation, "Error in proceedure: " & exErr.Message, exErr.StackTrace.ToString)
+            RaiseEvent ErrorHasHappened("Error CRXI Engine ID:" & errorLocation.ToString & ".3", exErr.Message, exErr.StackTrace.ToString, True)
             Return False
 
         End Try
@@ -363,11 +363,11 @@ Partial Public Class TallaBexClass
     ''' </summary>
     Private Function GetFileAsString(ByVal fileName As String) As String
         If CLS_UserStopped = True Then Return Nothing
-        Dim x As Short
+        Dim errorLocation As Short
 
-        x = 3355
+        errorLocation = 3355
 
-        If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.High Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", x, "Entering proceedure")
+        If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.High Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", errorLocation, "Entering proceedure")
 
         Try
             Using sr As FileStream = File.OpenRead(fileName)
@@ -388,11 +388,11 @@ Partial Public Class TallaBexClass
                 Return sb.ToString()
             End Using
         Catch exErr As Exception
-            SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", x, "Error in proceedure: " & exErr.Message, exErr.StackTrace.ToString)
-            RaiseEvent ErrorHasHappened("Error CRXI Engine ID:" & x.ToString, exErr.Message, exErr.StackTrace.ToString, True)
+            SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", errorLocation, "Error in proceedure: " & exErr.Message, exErr.StackTrace.ToString)
+            RaiseEvent ErrorHasHappened("Error CRXI Engine ID:" & errorLocation.ToString, exErr.Message, exErr.StackTrace.ToString, True)
             Return Nothing
         Finally
-            If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.High Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.ExportID, "CR12", x, "Exiting proceedure")
+            If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.High Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.ExportID, "CR12", errorLocation, "Exiting proceedure")
         End Try
     End Function
     ''' <summary>
@@ -403,11 +403,11 @@ Partial Public Class TallaBexClass
         If CLS_UserStopped = True Then Return Nothing
         Dim y As String
         Dim s As String = ""
-        Dim x As Short
+        Dim errorLocation As Short
 
-        x = 3358
+        errorLocation = 3358
 
-        If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.High Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", x, "Entering proceedure")
+        If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.High Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", errorLocation, "Entering proceedure")
 
         Try
 
@@ -477,11 +477,11 @@ Partial Public Class TallaBexClass
             Return s
 
         Catch exErr As Exception
-            SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", x, "Error in proceedure: " & exErr.Message, exErr.StackTrace.ToString)
-            RaiseEvent ErrorHasHappened("Error CRXI Engine ID:" & x.ToString, exErr.Message, exErr.StackTrace.ToString, True)
+            SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", errorLocation, "Error in proceedure: " & exErr.Message, exErr.StackTrace.ToString)
+            RaiseEvent ErrorHasHappened("Error CRXI Engine ID:" & errorLocation.ToString, exErr.Message, exErr.StackTrace.ToString, True)
             Return Nothing
         Finally
-            If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.High Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.ExportID, "CR12", x, "Exiting proceedure")
+            If CLS_SystemLogLevel >= FenvaRel.SDL.SystemLogLevel.High Then SyrotorDataAccess.LogEvent(CLS_ProcessInfo.ExportID, "CR12", errorLocation, "Exiting proceedure")
         End Try
     End Function
 
