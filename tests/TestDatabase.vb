@@ -77,7 +77,7 @@ Public Class TestDatabase
         Catch ex As SqlException
         End Try
         Scalar("master", "create database [" & Name & "]")
-        RunScript(Name, Path.Combine(Root, "001_DatabaseUtility", "src", "createdatabase_V6.sql"))
+        RunScript(Name, Path.Combine(Root, "Database_Utility", "createdatabase_V6.sql"))
         Dim Dal As New DAL
         With Dal.clsCurrentSoftwareSettings
             .DBServerName = ServerName
