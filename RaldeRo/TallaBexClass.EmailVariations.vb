@@ -371,21 +371,11 @@ Partial Public Class TallaBexClass
 
         Try
             Using sr As FileStream = File.OpenRead(fileName)
-                Dim sb As New StringBuilder
-                ' A zero-length file gives a zero-length buffer, so the loop never runs and an
-                ' empty string is returned.
-                Dim buffer(sr.Length - 1) As [Byte]
-                Dim temp As UTF8Encoding = New UTF8Encoding(True)
-                Dim dec As Decoder = temp.GetDecoder()
-                Dim n As Integer = sr.Read(buffer, 0, buffer.Length)
-                While (n > 0)
-                    Dim chars(dec.GetCharCount(buffer, 0, n) - 1) As Char
-                    dec.GetChars(buffer, 0, n, chars, 0)
-                    sb.Append(chars)
-                    n = sr.Read(buffer, 0, buffer.Length)
-                End While
-                If sb.Length > 0 AndAlso sb(0) = ChrW(&HFEFF) Then sb.Remove(0, 1)
-                Return sb.ToString()
+                ' The reader decodes the file as UTF-8 and drops its byte order mark. A zero-length
+                ' file gives an empty string.
+                Using reader As New StreamReader(sr, New UTF8Encoding(True), False)
+                    Return reader.ReadToEnd()
+                End Using
             End Using
         Catch exErr As Exception
             SyrotorDataAccess.LogEvent(CLS_ProcessInfo.JobID, "CR12", errorLocation, "Error in proceedure: " & exErr.Message, exErr.StackTrace.ToString)
