@@ -139,7 +139,7 @@ Partial Public Class DAL
             Return MyTempExport
 
         Catch ex As Exception
-            If TempReader.IsClosed = False Then
+            If TempReader IsNot Nothing AndAlso TempReader.IsClosed = False Then
                 TempReader.Close()
             End If
             LogEvent(0, "DAL", CurProcedure, "Error in proceedure: " + ex.Message _
@@ -270,7 +270,7 @@ Partial Public Class DAL
             Return TempArray
 
         Catch ex As Exception
-            If TempReader.IsClosed = False Then
+            If TempReader IsNot Nothing AndAlso TempReader.IsClosed = False Then
                 TempReader.Close()
             End If
             LogEvent(0, "DAL", CurProcedure, "Error in proceedure: " + ex.Message, ex.StackTrace.ToString)
@@ -278,7 +278,7 @@ Partial Public Class DAL
             Return Nothing
 
         Finally
-            If TempReader.IsClosed = False Then
+            If TempReader IsNot Nothing AndAlso TempReader.IsClosed = False Then
                 TempReader.Close()
             End If
 
@@ -485,7 +485,7 @@ Partial Public Class DAL
             Return MyTempCustPeriod
 
         Catch ex As Exception
-            If TempReader.IsClosed = False Then
+            If TempReader IsNot Nothing AndAlso TempReader.IsClosed = False Then
                 TempReader.Close()
             End If
             LogEvent(0, "DAL", CurProcedure, "Error in proceedure: " + ex.Message _

@@ -207,7 +207,7 @@ Partial Public Class DAL
             clsSQLDataReader.Close()
             Return RetVal
         Catch ex As Exception
-            If Not clsSQLDataReader.IsClosed Then clsSQLDataReader.Close()
+            If clsSQLDataReader IsNot Nothing AndAlso Not clsSQLDataReader.IsClosed Then clsSQLDataReader.Close()
             LogEvent(0, "DAL", ProcIDNum, "Error in proceedure ID:" & ex.Message, ex.StackTrace.ToString)
             Return Nothing
         End Try
@@ -254,7 +254,7 @@ Partial Public Class DAL
             clsSQLDataReader.Close()
             Return ReturnValue
         Catch ex As Exception
-            If Not clsSQLDataReader.IsClosed Then clsSQLDataReader.Close()
+            If clsSQLDataReader IsNot Nothing AndAlso Not clsSQLDataReader.IsClosed Then clsSQLDataReader.Close()
             LogEvent(0, "DAL", ProcIDNum, "Error in proceedure: " + ex.Message, ex.StackTrace.ToString)
             Return Nothing
         Finally
@@ -474,7 +474,7 @@ Partial Public Class DAL
             Return RetVal
         Catch ex As Exception
 
-            If Not clsSQLDataReader.IsClosed Then clsSQLDataReader.Close()
+            If clsSQLDataReader IsNot Nothing AndAlso Not clsSQLDataReader.IsClosed Then clsSQLDataReader.Close()
             LogEvent(0, "DAL", ProcIDNum, "Error in proceedure: " + ex.Message, ex.StackTrace.ToString)
             RaiseEvent ErrorHasHappened("Error retrieving report group details ID:" & ProcIDNum.ToString, ex.Message, ex.StackTrace.ToString, False)
             Return Nothing

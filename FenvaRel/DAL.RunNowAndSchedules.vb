@@ -172,7 +172,7 @@ Partial Public Class DAL
             ' cannot be told apart from none.
             Return intGrpIDNum
         Catch ex As Exception
-            If clsSQLDR.IsClosed = False Then
+            If clsSQLDR IsNot Nothing AndAlso clsSQLDR.IsClosed = False Then
                 clsSQLDR.Close()
             End If
             LogEvent(0, "DAL", clngThisProceedureID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
@@ -265,7 +265,7 @@ Partial Public Class DAL
 
         Catch ex As Exception
             clsTran.Rollback()
-            If clsSQLDR.IsClosed = False Then
+            If clsSQLDR IsNot Nothing AndAlso clsSQLDR.IsClosed = False Then
                 clsSQLDR.Close()
             End If
             LogEvent(0, "DAL", 2350, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)
@@ -414,7 +414,7 @@ Partial Public Class DAL
             End If
             Return True
         Catch ex As Exception
-            If clsSQLDR.IsClosed = False Then
+            If clsSQLDR IsNot Nothing AndAlso clsSQLDR.IsClosed = False Then
                 clsSQLDR.Close()
             End If
             LogEvent(0, "DAL", clngThisProceedureID, "Error in proceedure: " & ex.Message, ex.StackTrace.ToString)

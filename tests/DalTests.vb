@@ -27,6 +27,20 @@ Public Class DalTests
         Assert.Contains("520", Raised)
     End Sub
 
+    ''' <summary>A connection lost after the start: each read logs the error and gives its failure value.</summary>
+    <Fact>
+    Public Sub ReadsOnALostConnectionGiveTheirFailureValue()
+        Dal.Close()
+        Assert.Equal(0, Dal.GetNextRunNow())
+        Assert.False(Dal.xCopySchedule(1, 2, False))
+        Assert.Equal(Date.MinValue, Dal.GetDatabaseDateTime())
+        Assert.Null(Dal.GetDBBackupDate())
+        Assert.Equal(0, CInt(Dal.GetRPTGrpDetails(1).IDNum))
+        Assert.Equal(0, CInt(Dal.GetExportObject(1).IDNum))
+        Assert.Null(Dal.GetCollectionofExports(1))
+        Assert.Equal(0, CInt(Dal.GetCustPeriodObject(10).SeqNum))
+    End Sub
+
     <Fact>
     Public Sub ABlankLineInTheSettingsFileIsPassedOver()
         File.AppendAllText(Path.Combine(Environment.GetEnvironmentVariable("ALLUSERSPROFILE"), "Example Software", "Settings", "Syrotor_RMv6.ini"), vbCrLf)
