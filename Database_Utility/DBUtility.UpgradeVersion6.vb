@@ -190,7 +190,7 @@ Partial Public Class DBUtility
                                     End Try
                                 End If
                             Catch ex As Exception
-                                Exit Do
+                                Return False
                             End Try
                         Case 2
                             Try
